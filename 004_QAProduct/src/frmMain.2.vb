@@ -1,0 +1,4 @@
+Partial Public Class frmMain
+    Inherits Crownwood.DotNetMagic.Forms.DotNetMagicForm
+
+End Class

@@ -1,0 +1,53 @@
+Partial Class frmMain
+    Inherits Crownwood.DotNetMagic.Forms.DotNetMagicForm
+
+    Friend WithEvents QNumberingToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents QBulletsToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents QDecIndentToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents QIncIndentToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator31 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents QTernContextMenuStrip As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents QUndoContextMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents QRedoContextMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents QCutContextMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents QCopyContextMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents QPasteContextMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator32 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents QFontContextMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents QParagraphContextMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents QBulletsContextMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents QNumberingContextMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator33 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents QSelectAllContextMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripPanel As System.Windows.Forms.Panel
+    Friend WithEvents ToolStrip4 As System.Windows.Forms.ToolStrip
+    Friend WithEvents FormulaBarTSButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator34 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RowColHeaderTSButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator35 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents WBTabTSButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator36 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolbarTernTSButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator37 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RulersTernTSButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator38 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents EvalVerTSButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator39 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ShowButtonsToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents AuthorModeToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TmpPanel As System.Windows.Forms.Panel
+    Friend WithEvents ToolStripLabel3 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripLabel5 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripSeparator26 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Timer3 As System.Windows.Forms.Timer
+    Friend WithEvents GenRepToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents PrevRepToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ReportContentToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ExpRepToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator44 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ParagraphToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,49 @@
+Partial Class frmMain
+    Inherits Crownwood.DotNetMagic.Forms.DotNetMagicForm
+
+    Friend WithEvents ToolStripContainer1 As System.Windows.Forms.ToolStripContainer
+    Friend WithEvents TabControl1 As Crownwood.DotNetMagic.Controls.TabControl
+    Friend WithEvents TreeControl1 As Crownwood.DotNetMagic.Controls.TreeControl
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Private WithEvents imageList As System.Windows.Forms.ImageList
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents WorkbookView1 As SpreadsheetGear.Windows.Forms.WorkbookView
+    Friend WithEvents FormulaBar1 As SpreadsheetGear.Windows.Forms.FormulaBar
+    Friend WithEvents FontDialog1 As System.Windows.Forms.FontDialog
+    Friend WithEvents MTernContextMenuStrip As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents UndoContextMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RedoContextMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CutContextMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CopyContextMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PasteContextMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator23 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents UpdateFieldToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator24 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents FontContextMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ParagraphContextMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BulletsContextMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NumberingContextMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SelectAllContextMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripContainer2 As System.Windows.Forms.ToolStripContainer
+    Friend WithEvents SplitContainer2 As System.Windows.Forms.SplitContainer
+    Friend WithEvents TabControlQ As Crownwood.DotNetMagic.Controls.TabControl
+    Friend WithEvents ATableLayoutPanel As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents APanel As System.Windows.Forms.Panel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents ToolStrip2 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripLabel1 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents CloseReportToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents ToolStrip3 As System.Windows.Forms.ToolStrip
+    Friend WithEvents StyleToolStripComboBox As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents FontToolStripComboBox As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents SizeToolStripComboBox As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents BoldToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ItalicToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents UnderlineToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+End Class
