@@ -10,7 +10,7 @@ Module ModCommon
     Public Decrypted_FileDir As String = _
     My.Computer.FileSystem.SpecialDirectories.Temp
     Public gbMsgBox As PiracyDotNET.frmMsgBox
-    Public gbFullVerMSG As PiracyDotNET.frmFullVerMSG
+    Public gbFullVerMSG As PiracyDotNET.frmMsgBox
     Public gbINIAcc As INIAccess
     Public gbDecrypted_INIFilePath As String
 End Module

@@ -52,7 +52,7 @@ Public Class Piracy
             CheckDayTrial(DaysLeft, firstRun, TotalDays)
 
             If firstRun = True Then
-                gbFullVerMSG = New frmFullVerMSG
+                gbFullVerMSG = New frmMsgBox
                 Dim ActionType As String
                 Dim DemoMsg As String
                 Dim TotalDaysLeftMsg As String
@@ -65,9 +65,9 @@ Public Class Piracy
                     DemoMsg = ""
                     TotalDaysLeftMsg = "Please register the product within " & TotalDays.ToString & " days."
                 End If
-                gbFullVerMSG.ShowMsgBox("Thank you for " & ActionType & DemoMsg & " " & gbAppTitle & ". You have launched the product for the first time." & vbCrLf & vbCrLf & TotalDaysLeftMsg)
-                gbFullVerMSG = New frmFullVerMSG
-                gbFullVerMSG.ShowMsgBox("We strive for a high level of customer service. " & vbCrLf & vbCrLf & "Please contact us should you encounter any problems whilst using this product. Our contact details are as follows" & vbCrLf & vbCrLf & "BRADANOR Technical Support:" & vbCrLf & "           Email - support@bradanor.example" & vbCrLf & "           Phone - 1300 555 010")
+                gbFullVerMSG.ShowMsgBox("Thank you for " & ActionType & DemoMsg & " " & gbAppTitle & ". You have launched the product for the first time." & vbCrLf & vbCrLf & TotalDaysLeftMsg, gbAppTitle)
+                gbFullVerMSG = New frmMsgBox
+                gbFullVerMSG.ShowMsgBox("We strive for a high level of customer service. " & vbCrLf & vbCrLf & "Please contact us should you encounter any problems whilst using this product. Our contact details are as follows" & vbCrLf & vbCrLf & "BRADANOR Technical Support:" & vbCrLf & "           Email - support@bradanor.example" & vbCrLf & "           Phone - 1300 555 010", gbAppTitle)
                 ProductIsReady = True
                 clsCommonMod.EncryptFile(gbDecrypted_INIFilePath, PSettingsINIPath)
                 Return ProductIsReady
