@@ -1,0 +1,57 @@
+Imports System.Windows.Forms
+
+''' <summary>
+''' Answers the modal dialogs that a call under test opens: each time a new form is shown modally,
+''' the next scripted step runs on it (clicks, typing), from a timer on the test's own UI thread.
+''' </summary>
+Public Class DialogDriver
+    Implements IDisposable
+
+    Private ReadOnly steps As New Queue(Of Action(Of Form))
+    Private ReadOnly answered As New HashSet(Of Form)
+    Private WithEvents tmr As New Timer With {.Interval = 100}
+    Public ReadOnly Property Errors As New List(Of Exception)
+
+    Public Sub New(ParamArray scriptedSteps() As Action(Of Form))
+        For Each s In scriptedSteps
+            steps.Enqueue(s)
+        Next
+        tmr.Start()
+    End Sub
+
+    Public ReadOnly Property StepsLeft As Integer
+        Get
+            Return steps.Count
+        End Get
+    End Property
+
+    Private Sub tmr_Tick(sender As Object, e As EventArgs) Handles tmr.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If f.Visible AndAlso f.Modal AndAlso Not answered.Contains(f) AndAlso steps.Count > 0 Then
+                answered.Add(f)
+                Try
+                    steps.Dequeue()(f)
+                Catch ex As Exception
+                    Errors.Add(ex)
+                    f.Dispose()
+                End Try
+                Exit For
+            End If
+        Next
+    End Sub
+
+    ''' <summary>Finds a control by name inside a form or control.</summary>
+    Public Shared Function Find(Of T As Control)(parent As Control, name As String) As T
+        Return CType(parent.Controls.Find(name, True).First(), T)
+    End Function
+
+    ''' <summary>A step that clicks the named button.</summary>
+    Public Shared Function Click(name As String) As Action(Of Form)
+        Return Sub(f) Find(Of Button)(f, name).PerformClick()
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        tmr.Stop()
+        tmr.Dispose()
+    End Sub
+End Class
