@@ -992,8 +992,9 @@ End Class
 
             Try
                 ' A subKeyStr that does not exist gives Nothing here, not an exception, and the
-                ' check below returns 0 for it.
-                subKey = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(subKeyStr, False)
+                ' check below returns 0 for it. The leading \ is dropped, as Mono's registry
+                ' throws on a key name that starts with one.
+                subKey = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(subKeyStr.TrimStart("\"c), False)
 
                 If subKey Is Nothing Then
                     iRtn = 0
