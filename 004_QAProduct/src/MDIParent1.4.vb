@@ -4,6 +4,7 @@ Option Explicit On
 Imports MAUS_Product_Activation
 Imports System.Drawing
 Imports System.IO
+Imports System
 Imports SpreadsheetGear
 Imports System.Data.OleDb
 Imports Microsoft.Office.Interop

@@ -1,6 +1,7 @@
 Imports QAProduct.clsCommonMod
 Imports System.Windows.Forms
 Imports System.IO
+Imports System
 Imports SpreadsheetGear
 Imports System.Drawing.Color
 Imports SpreadsheetGear.Windows.Forms

@@ -1,3 +1,4 @@
+Imports System
 Imports SpreadsheetGear
 ''' <summary>
 ''' Holds the import form and offers three import routes over the same item list. ImportNoExcel

@@ -1,3 +1,4 @@
+Imports System
 Imports SpreadsheetGear
 Imports SpreadsheetGear.Advanced.Cells
 

@@ -2,6 +2,7 @@ Imports System.Drawing.Printing
 Imports Microsoft.Office.Interop
 Imports DotNetMagic.Common
 Imports QAProduct.clsTreeView.TNodeInfo
+Imports System
 Imports SpreadsheetGear
 Imports SpreadsheetGear.Formulas
 Imports SpreadsheetGear.Collections

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System
 Imports SpreadsheetGear
 Imports SpreadsheetGear.Windows.Forms
 Imports System.Xml.XPath

@@ -8,6 +8,7 @@ Imports System.Windows.Forms.FormWindowState
 Imports System.Windows.Forms.CheckState
 Imports System.Drawing.Printing
 Imports System.Threading
+Imports System
 Imports SpreadsheetGear
 
 Partial Public Class frmMain
