@@ -95,14 +95,15 @@ namespace SpreadsheetGear.Windows.Forms
         readonly ComboBox fontName = new ComboBox { Width = 160 }, horizontal = new ComboBox { Width = 120, DropDownStyle = ComboBoxStyle.DropDownList },
             vertical = new ComboBox { Width = 120, DropDownStyle = ComboBoxStyle.DropDownList }, numberFormat = new ComboBox { Width = 160 };
         readonly NumericUpDown fontSize = new NumericUpDown { Minimum = 1, Maximum = 409, DecimalPlaces = 1, Width = 60 };
-        readonly CheckBox bold = new CheckBox { Text = "Bold", AutoSize = true }, italic = new CheckBox { Text = "Italic", AutoSize = true },
-            wrap = new CheckBox { Text = "Wrap text", AutoSize = true };
+        readonly CheckBox bold = new CheckBox { Text = "Bold", Width = 80 }, italic = new CheckBox { Text = "Italic", Width = 80 },
+            wrap = new CheckBox { Text = "Wrap text", Width = 120 };
         readonly Font font;
         readonly string initialFontName, initialNumberFormat;
         readonly decimal initialSize;
         readonly bool initialBold, initialItalic, initialWrap;
         readonly HorizontalAlignment initialHorizontal;
         readonly VerticalAlignment initialVertical;
+        int nextTop = 12;
 
         public RangeExplorer(IWorkbookSet workbookSet, RangeExplorerCategoryFlags flags)
         {
@@ -112,10 +113,6 @@ namespace SpreadsheetGear.Windows.Forms
             FormBorderStyle = FormBorderStyle.FixedDialog;
             MaximizeBox = MinimizeBox = false;
             StartPosition = FormStartPosition.CenterParent;
-            AutoSize = true;
-            AutoSizeMode = AutoSizeMode.GrowAndShrink;
-            var layout = new FlowLayoutPanel { FlowDirection = FlowDirection.TopDown, AutoSize = true, Dock = DockStyle.Fill, Padding = new Padding(8) };
-            Controls.Add(layout);
 
             initialFontName = font.Name;
             initialSize = (decimal)font.Size;
@@ -133,7 +130,8 @@ namespace SpreadsheetGear.Windows.Forms
                 fontSize.Value = Math.Max(fontSize.Minimum, initialSize);
                 bold.Checked = initialBold;
                 italic.Checked = initialItalic;
-                layout.Controls.Add(Group("Font", fontName, fontSize, bold, italic));
+                AddRow("Font:", fontName, fontSize);
+                AddRow("", bold, italic);
             }
             if ((flags & RangeExplorerCategoryFlags.Alignment) != 0)
             {
@@ -142,31 +140,37 @@ namespace SpreadsheetGear.Windows.Forms
                 horizontal.SelectedItem = initialHorizontal;
                 vertical.SelectedItem = initialVertical;
                 wrap.Checked = initialWrap;
-                layout.Controls.Add(Group("Alignment", horizontal, vertical, wrap));
+                AddRow("Horizontal:", horizontal);
+                AddRow("Vertical:", vertical);
+                AddRow("", wrap);
             }
             if ((flags & ~(RangeExplorerCategoryFlags.Font | RangeExplorerCategoryFlags.Alignment)) != 0)
             {
                 numberFormat.Items.AddRange(NumberFormats);
                 numberFormat.Text = initialNumberFormat;
-                layout.Controls.Add(Group("Number format", numberFormat));
+                AddRow("Number format:", numberFormat);
             }
             var ok = new Button { Text = "OK", DialogResult = DialogResult.OK };
             var cancel = new Button { Text = "Cancel", DialogResult = DialogResult.Cancel };
-            var buttons = new FlowLayoutPanel { AutoSize = true };
-            buttons.Controls.Add(ok);
-            buttons.Controls.Add(cancel);
-            layout.Controls.Add(buttons);
+            AddRow("", ok, cancel);
             AcceptButton = ok;
             CancelButton = cancel;
+            ClientSize = new Size(360, nextTop + 4);
         }
 
-        static GroupBox Group(string title, params Control[] controls)
+        /// <summary>Lays out a label and its controls as the next line of the dialog.</summary>
+        void AddRow(string label, params Control[] controls)
         {
-            var group = new GroupBox { Text = title, AutoSize = true, AutoSizeMode = AutoSizeMode.GrowAndShrink };
-            var flow = new FlowLayoutPanel { AutoSize = true, Dock = DockStyle.Fill, WrapContents = false };
-            flow.Controls.AddRange(controls);
-            group.Controls.Add(flow);
-            return group;
+            Controls.Add(new Label { Text = label, Left = 12, Top = nextTop + 4, Width = 96 });
+            int left = 112;
+            foreach (var control in controls)
+            {
+                control.Left = left;
+                control.Top = nextTop;
+                Controls.Add(control);
+                left += control.Width + 8;
+            }
+            nextTop += 32;
         }
 
         protected override void OnFormClosed(FormClosedEventArgs e)

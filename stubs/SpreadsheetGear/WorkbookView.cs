@@ -93,7 +93,7 @@ namespace SpreadsheetGear.Windows.Forms
         }
     }
 
-    /// <summary>A row or column as laid out: its index, start and size (pixels on screen, points on paper).</summary>
+    /// <summary>A row or column as laid out: its index, start and size (pixels on screen, hundredths of an inch on paper).</summary>
     internal struct Band
     {
         public int Index;
@@ -396,6 +396,7 @@ namespace SpreadsheetGear.Windows.Forms
             return Color.FromArgb(rgb[rgb.Length - 3], rgb[rgb.Length - 2], rgb[rgb.Length - 1]);
         }
 
+        /// <summary>The font's colour; black for automatic (0x7FFF in .xls files) or unknown colours.</summary>
         static Color FontColor(Workbook workbook, NPOI.SS.UserModel.IFont font)
         {
             Color? color = null;
@@ -421,7 +422,8 @@ namespace SpreadsheetGear.Windows.Forms
             int firstRow = rows[0].Index, lastRow = rows[rows.Count - 1].Index, firstColumn = columns[0].Index, lastColumn = columns[columns.Count - 1].Index;
             foreach (var region in sheet.MergedRegions)
             {
-                if (region.LastRow < firstRow || region.FirstRow > lastRow || region.LastColumn < firstColumn || region.FirstColumn > lastColumn) continue;
+                if (region.LastRow < firstRow || region.FirstRow > lastRow || region.LastColumn < firstColumn || region.FirstColumn > lastColumn
+                    || !Contains(area, region.FirstRow, region.FirstColumn)) continue;
                 float left = float.MaxValue, top = float.MaxValue, right = 0, bottom = 0;
                 foreach (var row in rows)
                     if (row.Index >= region.FirstRow && row.Index <= region.LastRow) { top = Math.Min(top, row.Start); bottom = row.Start + row.Size; }
@@ -963,13 +965,12 @@ namespace SpreadsheetGear.Windows.Forms
             document.BeginPrint += (sender, e) => { pages.Clear(); printed = 0; };
             document.PrintPage += (sender, e) =>
             {
-                float left = e.MarginBounds.Left * 0.72f, top = e.MarginBounds.Top * 0.72f;
-                float width = e.MarginBounds.Width * 0.72f, height = e.MarginBounds.Height * 0.72f;
+                var bounds = e.MarginBounds;
                 if (pages.Count == 0)
-                    foreach (var columns in Pages(area.FirstColumn, area.LastColumn, left, width, column => ColumnPoints(sheet, column)))
-                        foreach (var rows in Pages(area.FirstRow, area.LastRow, top, height, row => RowPoints(sheet, row)))
+                    foreach (var columns in Pages(area.FirstColumn, area.LastColumn, bounds.Left, bounds.Width, column => ColumnPoints(sheet, column) * 100 / 72))
+                        foreach (var rows in Pages(area.FirstRow, area.LastRow, bounds.Top, bounds.Height, row => RowPoints(sheet, row) * 100 / 72))
                             pages.Add(new KeyValuePair<List<Band>, List<Band>>(rows, columns));
-                e.Graphics.PageUnit = GraphicsUnit.Point;
+                e.Graphics.PageUnit = GraphicsUnit.Display;
                 if (pages.Count > 0) PaintCells(e.Graphics, worksheet, pages[printed].Key, pages[printed].Value, sheet.IsPrintGridlines, null, Color.White);
                 printed++;
                 e.HasMorePages = printed < pages.Count;
@@ -977,7 +978,7 @@ namespace SpreadsheetGear.Windows.Forms
             return document;
         }
 
-        /// <summary>Splits rows or columns first..last into pages of at most length points each.</summary>
+        /// <summary>Splits rows or columns first..last into pages of at most length each.</summary>
         static List<List<Band>> Pages(int first, int last, float start, float length, Func<int, float> size)
         {
             var pages = new List<List<Band>>();
