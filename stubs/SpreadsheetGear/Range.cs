@@ -66,9 +66,9 @@ namespace SpreadsheetGear
             if (!pair) { column2 = column1; row2 = row1; }
             return new Range(worksheet,
                 row1.Success ? int.Parse(row1.Value) - 1 : 0,
-                column1.Success ? CellReference.ConvertColStringToIndex(column1.Value) : 0,
+                column1.Success ? CellReference.ConvertColStringToIndex(column1.Value.ToUpperInvariant()) : 0,
                 row2.Success ? int.Parse(row2.Value) - 1 : worksheet.MaxRow,
-                column2.Success ? CellReference.ConvertColStringToIndex(column2.Value) : worksheet.MaxColumn,
+                column2.Success ? CellReference.ConvertColStringToIndex(column2.Value.ToUpperInvariant()) : worksheet.MaxColumn,
                 !row1.Success);
         }
 
