@@ -114,6 +114,7 @@ namespace SpreadsheetGear.Windows.Forms
         readonly object lockObject = new object();
         readonly List<KeyValuePair<Rectangle, Worksheet>> tabs = new List<KeyValuePair<Rectangle, Worksheet>>();
         Workbook workbook;
+        Range shownSelection;
         List<Band> rowsShown = new List<Band>(), columnsShown = new List<Band>();
         bool editing, dragging, scrollBarsStale = true;
         int editRow, editColumn, farRow, farColumn;
@@ -205,10 +206,17 @@ namespace SpreadsheetGear.Windows.Forms
 
         public void ReleaseLock() { Monitor.Exit(lockObject); }
 
+        /// <summary>Repaints, and raises RangeSelectionChanged when the selection or the shown sheet changed, by code or by the user.</summary>
         void WorkbookChanged(object sender, EventArgs e)
         {
             scrollBarsStale = true;
             Invalidate();
+            var selection = Sheet == null ? null : Sheet.Window.Selection;
+            if (selection != shownSelection)
+            {
+                shownSelection = selection;
+                if (RangeSelectionChanged != null && selection != null) RangeSelectionChanged(this, new RangeSelectionChangedEventArgs());
+            }
             if (DisplayChanged != null) DisplayChanged(this, EventArgs.Empty);
         }
 
@@ -592,11 +600,7 @@ namespace SpreadsheetGear.Windows.Forms
 
         // ----- selection -----
 
-        void SelectArea(Range selection, int activeRow, int activeColumn)
-        {
-            Sheet.Window.Select(selection, activeRow, activeColumn);
-            if (RangeSelectionChanged != null) RangeSelectionChanged(this, new RangeSelectionChangedEventArgs());
-        }
+        void SelectArea(Range selection, int activeRow, int activeColumn) { Sheet.Window.Select(selection, activeRow, activeColumn); }
 
         /// <summary>Makes a cell active, or with extend stretches the selection from the active cell to it.</summary>
         void SelectCell(int row, int column, bool extend)
