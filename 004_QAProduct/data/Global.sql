@@ -1,0 +1,4 @@
+-- Global.ini: the program's own settings database (a Jet database despite its name), opened by
+-- clsGlobalINI from the folder of QA.exe; the program ends at start when it is missing.
+-- It is shipped empty: the program creates QuickStartGuide, TipofTheDay, ConsultantDetails and
+-- CompanyDetails itself the first time it needs them.
