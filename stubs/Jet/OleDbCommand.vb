@@ -11,28 +11,18 @@ Namespace Global.System.Data.OleDb
     Public Class OleDbCommand
         Inherits DbCommand
 
-        Private m_CommandText As String = String.Empty
         Private m_Connection As OleDbConnection
         Private ReadOnly m_Parameters As New OleDbParameterCollection()
-        Private m_CommandTimeout As Integer = 30
-        Private m_UpdatedRowSource As UpdateRowSource = UpdateRowSource.None
 
         Public Sub New()
         End Sub
 
         Public Sub New(ByVal commandText As String, ByVal connection As OleDbConnection)
-            m_CommandText = commandText
+            Me.CommandText = commandText
             m_Connection = connection
         End Sub
 
-        Public Overrides Property CommandText() As String
-            Get
-                Return m_CommandText
-            End Get
-            Set(ByVal value As String)
-                m_CommandText = value
-            End Set
-        End Property
+        Public Overrides Property CommandText() As String = String.Empty
 
         Public Shadows Property Connection() As OleDbConnection
             Get
@@ -65,42 +55,10 @@ Namespace Global.System.Data.OleDb
         End Property
 
         Protected Overrides Property DbTransaction() As DbTransaction
-            Get
-                Return Nothing
-            End Get
-            Set(ByVal value As DbTransaction)
-                If value IsNot Nothing Then Throw New NotSupportedException("The program uses no transactions.")
-            End Set
-        End Property
-
-        Public Overrides Property CommandTimeout() As Integer
-            Get
-                Return m_CommandTimeout
-            End Get
-            Set(ByVal value As Integer)
-                m_CommandTimeout = value
-            End Set
-        End Property
-
-        Public Overrides Property CommandType() As CommandType
-            Get
-                Return CommandType.Text
-            End Get
-            Set(ByVal value As CommandType)
-                If value <> CommandType.Text Then Throw New NotSupportedException("Only text commands are supported.")
-            End Set
-        End Property
-
+        Public Overrides Property CommandTimeout() As Integer = 30
+        Public Overrides Property CommandType() As CommandType = CommandType.Text
         Public Overrides Property DesignTimeVisible() As Boolean
-
-        Public Overrides Property UpdatedRowSource() As UpdateRowSource
-            Get
-                Return m_UpdatedRowSource
-            End Get
-            Set(ByVal value As UpdateRowSource)
-                m_UpdatedRowSource = value
-            End Set
-        End Property
+        Public Overrides Property UpdatedRowSource() As UpdateRowSource = UpdateRowSource.None
 
         Public Shadows Function ExecuteReader() As OleDbDataReader
             Return ExecuteReader(CommandBehavior.Default)
@@ -147,8 +105,8 @@ Namespace Global.System.Data.OleDb
             Dim placeholderCount As Integer
             Dim index As Integer
 
-            command.CommandText = JetSql.Translate(m_CommandText, placeholderCount)
-            command.CommandTimeout = m_CommandTimeout
+            command.CommandText = JetSql.Translate(CommandText, placeholderCount)
+            command.CommandTimeout = CommandTimeout
             For index = 0 To Math.Min(placeholderCount, m_Parameters.Count) - 1
                 command.Parameters.Add(New SqliteParameter() With {.Value = If(m_Parameters(index).Value, DBNull.Value)})
             Next

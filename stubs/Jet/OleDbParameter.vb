@@ -10,7 +10,6 @@ Namespace Global.System.Data.OleDb
 
         Private m_ParameterName As String = String.Empty
         Private m_SourceColumn As String = String.Empty
-        Private m_DbType As DbType = DbType.Object
 
         Public Sub New()
             SourceVersion = DataRowVersion.Current
@@ -35,17 +34,10 @@ Namespace Global.System.Data.OleDb
 
         Public Property OleDbType() As OleDbType
 
-        Public Overrides Property DbType() As DbType
-            Get
-                Return m_DbType
-            End Get
-            Set(ByVal value As DbType)
-                m_DbType = value
-            End Set
-        End Property
+        Public Overrides Property DbType() As DbType = DbType.Object
 
         Public Overrides Sub ResetDbType()
-            m_DbType = DbType.Object
+            DbType = DbType.Object
         End Sub
 
         Public Overrides Property ParameterName() As String
