@@ -786,9 +786,9 @@ Public Class FrontNavigator
         Dim rows() As DataRow
         If gbShowButton Or Not _isSubscriptionBased Then
             RaiseEvent DoubleClickProfile(pi.profileId, pi.profileName)
-        ElseIf _mdiForm.ActivationInst.MyProdInfo.CNType = MAUS_Product_Activation.clsActivation.CNAppType.EnterpriseNetworked Then
+        ElseIf _mdiForm.ActivationInst.MyProdInfo.CNType = BRADANOR_Product_Activation.clsActivation.CNAppType.EnterpriseNetworked Then
             RaiseEvent DoubleClickProfile(pi.profileId, pi.profileName)
-        ElseIf _mdiForm.ActivationInst.MyProdInfo.CNType = MAUS_Product_Activation.clsActivation.CNAppType.Subscription AndAlso _mdiForm.ActivationInst.CurActivationStatus = MAUS_Product_Activation.clsActivation.ActivationResultStatus.Activated Then
+        ElseIf _mdiForm.ActivationInst.MyProdInfo.CNType = BRADANOR_Product_Activation.clsActivation.CNAppType.Subscription AndAlso _mdiForm.ActivationInst.CurActivationStatus = BRADANOR_Product_Activation.clsActivation.ActivationResultStatus.Activated Then
             RaiseEvent DoubleClickProfile(pi.profileId, pi.profileName)
         Else
             ' The cached table is checked, so an activation done elsewhere is seen only after the
@@ -844,9 +844,9 @@ Public Class FrontNavigator
         Dim rows() As DataRow
         If gbShowButton Or Not _isSubscriptionBased Then
             RaiseEvent DoubleClickProfile(pi.profileId, pi.profileName)
-        ElseIf _mdiForm.ActivationInst.MyProdInfo.CNType = MAUS_Product_Activation.clsActivation.CNAppType.EnterpriseNetworked Then
+        ElseIf _mdiForm.ActivationInst.MyProdInfo.CNType = BRADANOR_Product_Activation.clsActivation.CNAppType.EnterpriseNetworked Then
             RaiseEvent DoubleClickProfile(pi.profileId, pi.profileName)
-        ElseIf _mdiForm.ActivationInst.MyProdInfo.CNType = MAUS_Product_Activation.clsActivation.CNAppType.Subscription AndAlso _mdiForm.ActivationInst.CurActivationStatus = MAUS_Product_Activation.clsActivation.ActivationResultStatus.Activated Then
+        ElseIf _mdiForm.ActivationInst.MyProdInfo.CNType = BRADANOR_Product_Activation.clsActivation.CNAppType.Subscription AndAlso _mdiForm.ActivationInst.CurActivationStatus = BRADANOR_Product_Activation.clsActivation.ActivationResultStatus.Activated Then
             RaiseEvent DoubleClickProfile(pi.profileId, pi.profileName)
         Else
             rows = _subsInfoDataTable.Select("UniqueID = '" & pi.uniqueId & "'")
@@ -891,9 +891,9 @@ Public Class FrontNavigator
         Dim rows() As DataRow
         If gbShowButton Or Not _isSubscriptionBased Then
             RaiseEvent DoubleClickProfile(pi.profileId, pi.profileName)
-        ElseIf _mdiForm.ActivationInst.MyProdInfo.CNType = MAUS_Product_Activation.clsActivation.CNAppType.EnterpriseNetworked Then
+        ElseIf _mdiForm.ActivationInst.MyProdInfo.CNType = BRADANOR_Product_Activation.clsActivation.CNAppType.EnterpriseNetworked Then
             RaiseEvent DoubleClickProfile(pi.profileId, pi.profileName)
-        ElseIf _mdiForm.ActivationInst.MyProdInfo.CNType = MAUS_Product_Activation.clsActivation.CNAppType.Subscription AndAlso _mdiForm.ActivationInst.CurActivationStatus = MAUS_Product_Activation.clsActivation.ActivationResultStatus.Activated Then
+        ElseIf _mdiForm.ActivationInst.MyProdInfo.CNType = BRADANOR_Product_Activation.clsActivation.CNAppType.Subscription AndAlso _mdiForm.ActivationInst.CurActivationStatus = BRADANOR_Product_Activation.clsActivation.ActivationResultStatus.Activated Then
             RaiseEvent DoubleClickProfile(pi.profileId, pi.profileName)
         Else
             rows = _subsInfoDataTable.Select("UniqueID = '" & pi.uniqueId & "'")

@@ -15,7 +15,7 @@ Partial Public Class MDIParent1
     Private WithEvents m_ConsultantDetailsForm As frmConsultantDetails
     Private WithEvents m_MPWizardForm As frmMPWizard
     Private WithEvents m_UpdateClient As clsOnlineUpdateClient
-    Private WithEvents m_ActivationInst As MAUS_Product_Activation.clsActivation
+    Private WithEvents m_ActivationInst As BRADANOR_Product_Activation.clsActivation
 
     Public ReadOnly Property IsFirstEntryEver() As Boolean
         Get
@@ -62,7 +62,7 @@ Partial Public Class MDIParent1
         End Set
     End Property
 
-    Public ReadOnly Property ActivationInst() As MAUS_Product_Activation.clsActivation
+    Public ReadOnly Property ActivationInst() As BRADANOR_Product_Activation.clsActivation
         Get
             ActivationInst = m_ActivationInst
         End Get
@@ -275,7 +275,7 @@ Partial Public Class MDIParent1
                 ConsultantDetailsToolStripMenuItem.Visible = False
             End If
         Else
-            If m_ActivationInst.MyProdInfo.CurProdEdition = MAUS_Product_Activation.clsActivation.ProductEdition.Consultant Or m_ActivationInst.MyProdInfo.CurProdEdition = MAUS_Product_Activation.clsActivation.ProductEdition.ConsultantAuthor Then
+            If m_ActivationInst.MyProdInfo.CurProdEdition = BRADANOR_Product_Activation.clsActivation.ProductEdition.Consultant Or m_ActivationInst.MyProdInfo.CurProdEdition = BRADANOR_Product_Activation.clsActivation.ProductEdition.ConsultantAuthor Then
                 CompanyDetailsToolStripMenuItem.Visible = False
                 ConsultantDetailsToolStripMenuItem.Visible = True
             Else

@@ -46,7 +46,7 @@ Partial Public Class MDIParent1
             ' to allow for that. It gets the application startup folder together with the settings
             ' INI file name passed in. InitializeComponent has already run above, so the designer
             ' controls exist before activation setup starts.
-            m_ActivationInst = New MAUS_Product_Activation.clsActivation(Application.StartupPath, PSettingsINIFileName)
+            m_ActivationInst = New BRADANOR_Product_Activation.clsActivation(Application.StartupPath, PSettingsINIFileName)
 
             ' Only ProductType.CN sets GbProdType here; for any other gbProdType value the
             ' activation object keeps whatever GbProdType it had when it was constructed.

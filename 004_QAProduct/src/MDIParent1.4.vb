@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Imports MAUS_Product_Activation
+Imports BRADANOR_Product_Activation
 Imports System.Drawing
 Imports System.IO
 Imports SpreadsheetGear

@@ -2,7 +2,7 @@ Imports System.Drawing
 Imports System.ComponentModel
 Imports Crownwood.DotNetMagic.Common
 Imports System.Timers
-Imports MAUS_Product_Activation
+Imports BRADANOR_Product_Activation
 Imports System.Net.Dns
 Imports System.Windows.Forms
 

@@ -1,7 +1,7 @@
 Option Explicit On
 Option Strict On
 Imports System.Data
-Imports MAUS_Product_Activation
+Imports BRADANOR_Product_Activation
 
 Public Class Subscription
 #Region "Variables"

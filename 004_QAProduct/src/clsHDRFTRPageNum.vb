@@ -1,4 +1,4 @@
-Imports MAUS_Product_Activation
+Imports BRADANOR_Product_Activation
 
 ''' <summary>
 ''' Moves the header, footer and page-number settings between the database and either the report

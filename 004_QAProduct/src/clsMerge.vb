@@ -767,7 +767,7 @@ Public Class clsMerge
                     ' activation data when True and MyAppInfo otherwise; the table choice is the
                     ' same in both branches.
                     If IsNewPiracy = True Then  'Fix for 3324. See clsGINI.SaveToIMDFile()
-                        If m_MDIParent1Form.ActivationInst.MyProdInfo.CurProdEdition = MAUS_Product_Activation.clsActivation.ProductEdition.Consultant Or m_MDIParent1Form.ActivationInst.MyProdInfo.CurProdEdition = MAUS_Product_Activation.clsActivation.ProductEdition.ConsultantAuthor Then
+                        If m_MDIParent1Form.ActivationInst.MyProdInfo.CurProdEdition = BRADANOR_Product_Activation.clsActivation.ProductEdition.Consultant Or m_MDIParent1Form.ActivationInst.MyProdInfo.CurProdEdition = BRADANOR_Product_Activation.clsActivation.ProductEdition.ConsultantAuthor Then
                             If SheetName.ToUpper = "CLIENTDETAILS" Or SheetName.ToUpper = "COMPANYDETAILS" Then
                                 DataRow = IMDClientDetailsDtTable.Rows(0)
                                 Return DataRow.Item(Range)

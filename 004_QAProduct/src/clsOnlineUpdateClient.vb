@@ -1,4 +1,4 @@
-Imports MAUS_Product_Activation
+Imports BRADANOR_Product_Activation
 Imports System.Web.Services
 ''' <summary>
 ''' class of interaction with the online Update Server wrapper

@@ -6,7 +6,7 @@ Imports BldrInfo
 Imports System.IO
 Imports System.IO.IsolatedStorage
 Imports System.Security.Cryptography
-Imports MAUS_Product_Activation
+Imports BRADANOR_Product_Activation
 Imports Crownwood.DotNetMagic.Controls
 
 ''' <summary>

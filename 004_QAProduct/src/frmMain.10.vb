@@ -336,7 +336,7 @@ Partial Public Class frmMain
         Dim ConsultantAuthorEdition As Boolean = False
         Dim prodInfo As clsActivation.ProdInfo
         If IsNewPiracy Then
-            prodInfo = BRADANOR_Product_Activation.MDIParentForm.ActivationInst.MyProdInfo
+            prodInfo = MDIParentForm.ActivationInst.MyProdInfo
             If prodInfo.CurProdEdition = BRADANOR_Product_Activation.clsActivation.ProductEdition.ConsultantAuthor Then
                 ConsultantAuthorEdition = True
             End If
