@@ -422,7 +422,7 @@ Partial Public Class MDIParent1
                 RndNumFName = Guid.NewGuid.ToString
                 ' If decryption reports failure, the thrown exception goes to the Catch message
                 ' box, and Finally still removes any partial temporary file.
-                If DecryptFile(Application.StartupPath & "\" & SettingsINIFileName, Decrypted_FileDir & "\" & RndNumFName & ".ini") = False Then
+                If clsCommonMod.DecryptFile(Application.StartupPath & "\" & SettingsINIFileName, Decrypted_FileDir & "\" & RndNumFName & ".ini") = False Then
                     Throw New Exception("File Decryption failed!")
                 End If
 
@@ -527,7 +527,7 @@ Partial Public Class MDIParent1
 
                 ' The temporary ini is always re-encrypted over the original, so defaults seeded
                 ' above are saved for the next run.
-                If EncryptFile(Decrypted_FileDir & "\" & RndNumFName & ".ini", Application.StartupPath & "\" & SettingsINIFileName) = False Then
+                If clsCommonMod.EncryptFile(Decrypted_FileDir & "\" & RndNumFName & ".ini", Application.StartupPath & "\" & SettingsINIFileName) = False Then
                     Throw New Exception("File Encryption failed!")
                 End If
 

@@ -62,7 +62,7 @@ Partial Public Class frmMain
                     ' Answering No leaves m_IsWorkbookModified True, so the same question comes
                     ' back the next time one of these handlers runs. Only a save clears the flag.
                     If m_IsWorkbookModified = True Then
-                        Dim Res As DialogResult = MessageBox.Show("Would you like to save the changes in Spread Sheets?", ProdTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
+                        Dim Res As DialogResult = MessageBox.Show("Would you like to save the changes in Spread Sheets?", MDIParentForm.ProdTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                         If Res = Windows.Forms.DialogResult.Yes Then
                             m_IMDFileInst.WorkSheetInst.SaveSpreadSheetFile()
                             m_IsWorkbookModified = False
@@ -76,7 +76,7 @@ Partial Public Class frmMain
                     If APanel.Controls.Count > 0 Then
                         If CType(m_MTern, Control).Tag = "RTF" Then
                             If m_MTern.TerIsModified() = True Or m_QTern.TerIsModified() = True Then
-                                Dim Res As DialogResult = MessageBox.Show("Would you like to save the changes?", ProdTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
+                                Dim Res As DialogResult = MessageBox.Show("Would you like to save the changes?", MDIParentForm.ProdTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                                 If Res = Windows.Forms.DialogResult.Yes Then
                                     m_TempTern.Data = String.Empty
                                     rtf = New clsRTF(m_IMDFileInst)
@@ -121,7 +121,7 @@ Partial Public Class frmMain
             If m_TreeNodeInfo.NodeID <> 0 Then
                 If m_TreeNodeInfo.NodeType.ToUpper = "WS" Then
                     If m_IsWorkbookModified = True Then
-                        Dim Res As DialogResult = MessageBox.Show("Would you like to save the changes in Spread Sheets before manual generation?", ProdTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
+                        Dim Res As DialogResult = MessageBox.Show("Would you like to save the changes in Spread Sheets before manual generation?", MDIParentForm.ProdTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                         If Res = Windows.Forms.DialogResult.Yes Then
                             m_IMDFileInst.WorkSheetInst.SaveSpreadSheetFile()
                             m_IsWorkbookModified = False
@@ -131,7 +131,7 @@ Partial Public Class frmMain
                     If APanel.Controls.Count > 0 Then
                         If CType(m_MTern, Control).Tag = "RTF" Then
                             If m_MTern.TerIsModified() = True Or m_QTern.TerIsModified() = True Then
-                                Dim Res As DialogResult = MessageBox.Show("Would you like to save the changes?", ProdTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
+                                Dim Res As DialogResult = MessageBox.Show("Would you like to save the changes?", MDIParentForm.ProdTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                                 If Res = Windows.Forms.DialogResult.Yes Then
                                     m_TempTern.Data = String.Empty
                                     rtf = New clsRTF(m_IMDFileInst)
@@ -190,7 +190,7 @@ Partial Public Class frmMain
         If m_TreeNodeInfo.NodeID <> 0 Then
             If m_TreeNodeInfo.NodeType.ToUpper = "WS" Then
                 If m_IsWorkbookModified = True Then
-                    Dim Res As DialogResult = MessageBox.Show("Would you like to save the changes in Spread Sheets before manual generation?", ProdTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
+                    Dim Res As DialogResult = MessageBox.Show("Would you like to save the changes in Spread Sheets before manual generation?", MDIParentForm.ProdTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                     If Res = Windows.Forms.DialogResult.Yes Then
                         m_IMDFileInst.WorkSheetInst.SaveSpreadSheetFile()
                         m_IsWorkbookModified = False
@@ -200,7 +200,7 @@ Partial Public Class frmMain
                 If APanel.Controls.Count > 0 Then
                     If CType(m_MTern, Control).Tag = "RTF" Then
                         If m_MTern.TerIsModified() = True Or m_QTern.TerIsModified() = True Then
-                            Dim Res As DialogResult = MessageBox.Show("Would you like to save the changes?", ProdTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
+                            Dim Res As DialogResult = MessageBox.Show("Would you like to save the changes?", MDIParentForm.ProdTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                             If Res = Windows.Forms.DialogResult.Yes Then
                                 m_TempTern.Data = String.Empty
                                 rtf = New clsRTF(m_IMDFileInst)
@@ -303,10 +303,10 @@ Partial Public Class frmMain
         Try
             If m_TreeNodeInfo.NodeID <> 0 Then
                 If m_TreeNodeInfo.NodeType.ToUpper = "RTF" Then
-                    ' Module1.excelVersion must not be NoExcel. Without an installed Excel the
+                    ' Module1.excelVersion must not be 0 (no Excel). Without an installed Excel the
                     ' user is told so, and the handler leaves before anything changes.
-                    If Module1.excelVersion = ExcelVersion.NoExcel Then
-                        MessageBox.Show("There is no Microsoft Excel application installed on the computer." + vbCrLf + "Please, install Microsoft Excel 2000 or later first in order to use this feature.", ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
+                    If Module1.excelVersion = 0 Then
+                        MessageBox.Show("There is no Microsoft Excel application installed on the computer." + vbCrLf + "Please, install Microsoft Excel 2000 or later first in order to use this feature.", MDIParentForm.ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                         Exit Sub
                     End If
                     m_TempTern.Data = String.Empty
@@ -336,7 +336,7 @@ Partial Public Class frmMain
         Dim ConsultantAuthorEdition As Boolean = False
         Dim prodInfo As clsActivation.ProdInfo
         If IsNewPiracy Then
-            prodInfo = BRADANOR_Product_Activation.MDIParentForm.ActivationInst.MyProdInfo
+            prodInfo = MDIParentForm.ActivationInst.MyProdInfo
             If prodInfo.CurProdEdition = BRADANOR_Product_Activation.clsActivation.ProductEdition.ConsultantAuthor Then
                 ConsultantAuthorEdition = True
             End If
@@ -532,7 +532,7 @@ Partial Public Class frmMain
         Else
             ' Without that row the user is told so, and the template administration handler is
             ' then run directly.
-            MessageBox.Show("No Title.rtf exists." + vbCrLf + "Please, add it first before editing.", ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
+            MessageBox.Show("No Title.rtf exists." + vbCrLf + "Please, add it first before editing.", MDIParentForm.ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
             Me.MasterReportTemplatertfAdminToolStripMenuItem_Click(Me, EventArgs.Empty)
         End If
         dTable = Nothing

@@ -674,8 +674,8 @@ Partial Public Class frmMain
 
         ' While the find and replace window is open, its StartPos follows the caret as an absolute
         ' position that TerRowColToAbs computes from the cursor row and column.
-        If frmFindRepGoTo.Visible Then
-            frmFindRepGoTo.StartPos = m_MTern.TerRowColToAbs(Irow, Flags)
+        If m_FindRepGoToForm IsNot Nothing AndAlso m_FindRepGoToForm.Visible Then
+            m_FindRepGoToForm.StartPos = m_MTern.TerRowColToAbs(Irow, Flags)
         End If
 
         ' GetFontInfo writes typeface, size and style directly into m_TernInst fields, and

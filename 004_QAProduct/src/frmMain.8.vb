@@ -449,8 +449,8 @@ Partial Public Class frmMain
         m_QTern.TerTextPosToPix(2, iLine, iCol, iXCur, iYCur)
 
         '12-23-2011
-        If frmFindRepGoTo.Visible Then
-            frmFindRepGoTo.StartPos = m_QTern.TerRowColToAbs(iLine, iCol)
+        If m_FindRepGoToForm IsNot Nothing AndAlso m_FindRepGoToForm.Visible Then
+            m_FindRepGoToForm.StartPos = m_QTern.TerRowColToAbs(iLine, iCol)
         End If
         '12-23-2011
 

@@ -507,7 +507,7 @@ Public Class frmModule
                     ' anything.
                     Select Case FileExtension.ToLower
                         Case ".doc", ".docx", ".rtf"
-                            If wordVersion = eWordVersion.Unknown Then
+                            If wordVersion = 0 Then
                                 MessageBox.Show("There is no Microsoft Word application installed on the computer." & vbNewLine & _
                                                 "Please, install Microsoft Word first.", MyAppInfo.AppTitle, _
                                                 MessageBoxButtons.OK, MessageBoxIcon.Information, Windows.Forms.MessageBoxDefaultButton.Button1)
@@ -515,7 +515,7 @@ Public Class frmModule
                                 Exit Sub
                             End If
                         Case ".xls", ".xlsx"
-                            If excelVersion = eExcelVersion.Unknown Then
+                            If excelVersion = 0 Then
                                 MessageBox.Show("There is no Microsoft Excel application installed on the computer." & vbNewLine & _
                                                 "Please, install Microsoft Excel first.", MyAppInfo.AppTitle, _
                                                 MessageBoxButtons.OK, MessageBoxIcon.Information, Windows.Forms.MessageBoxDefaultButton.Button1)
@@ -523,7 +523,7 @@ Public Class frmModule
                                 Exit Sub
                             End If
                         Case ".ppt", ".pptx"
-                            If pptVersion = ePowerPointVersion.Unknown Then
+                            If pptVersion = 0 Then
                                 MessageBox.Show("There is no Microsoft PowerPoint application installed on the computer." & vbNewLine & _
                                                 "Please, install Microsoft PowerPoint first.", MyAppInfo.AppTitle, _
                                                 MessageBoxButtons.OK, MessageBoxIcon.Information, Windows.Forms.MessageBoxDefaultButton.Button1)

@@ -122,6 +122,9 @@ Namespace wsSubDat
         End Function
     End Class
 
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.3053")> _
+    Public Delegate Sub GetSubcriptionsCompletedEventHandler(ByVal sender As Object, ByVal e As GetSubcriptionsCompletedEventArgs)
+
     ''' <summary>
     ''' Hands the asynchronous results to GetSubcriptionsCompleted handlers with the same layout as
     ''' the synchronous array.

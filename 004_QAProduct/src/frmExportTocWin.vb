@@ -1,0 +1,38 @@
+''' <summary>
+''' Asks for the format of an export of the generated report. The caller sets pForm, shows the
+''' dialog and, after OK, reads ExpFileType: 1 = RTF, 2 = HTML, 3 = PDF.
+''' </summary>
+Public Class frmExportTocWin
+
+    Private m_pForm As frmMain
+    Private m_ExpFileType As Integer = 1
+
+    Public WriteOnly Property pForm() As frmMain
+        Set(ByVal value As frmMain)
+            m_pForm = value
+        End Set
+    End Property
+
+    Public ReadOnly Property ExpFileType() As Integer
+        Get
+            Return m_ExpFileType
+        End Get
+    End Property
+
+    Private Sub frmExportTocWin_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.Text = "Export " & TerminologyDtTable.Select("Term = 'Report'")(0)("Singular").ToString
+    End Sub
+
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+        If RTFRadioButton.Checked Then
+            m_ExpFileType = 1
+        ElseIf HTMLRadioButton.Checked Then
+            m_ExpFileType = 2
+        Else
+            m_ExpFileType = 3
+        End If
+        Me.DialogResult = Windows.Forms.DialogResult.OK
+        Me.Close()
+    End Sub
+
+End Class
