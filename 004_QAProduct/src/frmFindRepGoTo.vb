@@ -102,12 +102,6 @@ Public Class frmFindRepGoTo
         FillHistory(HistComboBox, History)
     End Sub
 
-    Private ReadOnly Property ProdTitle() As String
-        Get
-            Return CType(m_MainForm.MdiParent, MDIParent1).ProdTitle
-        End Get
-    End Property
-
     ''' <summary>
     ''' Selects the next match at or after StartPos. When none is left it starts once more from the
     ''' top, and reports the text as not found only when the whole document has none.
@@ -123,7 +117,7 @@ Public Class frmFindRepGoTo
         End If
         If m_FoundPos < 0 Then
             m_StartPos = 0
-            MessageBox.Show("Cannot find """ & FindText & """.", ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
+            MessageBox.Show("Cannot find """ & FindText & """.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
             Return False
         End If
         m_StartPos = m_FoundPos + FindText.Length
@@ -173,7 +167,7 @@ Public Class frmFindRepGoTo
         Loop
         m_FoundPos = -1
         m_StartPos = 0
-        MessageBox.Show(RepCount & " replacement(s) made.", ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
+        MessageBox.Show(RepCount & " replacement(s) made.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
     End Sub
 
     Private Sub GoToButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GoToButton.Click
@@ -187,7 +181,7 @@ Public Class frmFindRepGoTo
     Private Sub InsertFieldButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InsertFieldButton.Click
         Dim FieldName As String = Trim(FieldNameTextBox.Text)
         If InStr(FieldName, "!") < 2 Then
-            MessageBox.Show("Please type the field as Sheet!Cell, for example Assumptions!B5.", ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
+            MessageBox.Show("Please type the field as Sheet!Cell, for example Assumptions!B5.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
             Exit Sub
         End If
         FieldName = FieldName.Replace("\", "\\").Replace("{", "\{").Replace("}", "\}")

@@ -31,6 +31,7 @@ Public Class frmTerminology
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Try
             TermDataGridView.EndEdit()
+            Me.BindingContext(m_TermTable).EndCurrentEdit()
             For Each TermRow As DataRow In m_TermTable.Rows
                 If String.IsNullOrEmpty(Trim(TermRow("Singular").ToString)) Then
                     MessageBox.Show("Please type a word for " & TermRow("Term").ToString & ".", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
