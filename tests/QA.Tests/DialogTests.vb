@@ -13,17 +13,14 @@ Public Class DialogTests
     Implements IDisposable
 
     Private ReadOnly m_Folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
-    Private ReadOnly m_Parent As New MDIParent1("NPSettings_QA.ini")
     Private ReadOnly m_Main As New frmMain
 
     Public Sub New()
         Directory.CreateDirectory(m_Folder)
-        m_Main.MdiParent = m_Parent
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         m_Main.Dispose()
-        m_Parent.Dispose()
         Directory.Delete(m_Folder, True)
     End Sub
 
@@ -68,6 +65,20 @@ Public Class DialogTests
         Assert.Empty(driver.Errors)
         Assert.Equal(0, driver.StepsLeft)
     End Sub
+
+    ''' <summary>Module1.TerminologyDtTable, the table every window takes the word for "Report" from.</summary>
+    Private Shared Property TerminologyDtTable As DataTable
+        Get
+            Return CType(Module1Field("TerminologyDtTable").GetValue(Nothing), DataTable)
+        End Get
+        Set(value As DataTable)
+            Module1Field("TerminologyDtTable").SetValue(Nothing, value)
+        End Set
+    End Property
+
+    Private Shared Function Module1Field(name As String) As FieldInfo
+        Return GetType(frmMain).Assembly.GetType("QAProduct.Module1").GetField(name)
+    End Function
 
     Private Shared Function Grid(f As Form) As DataGridView
         Return DialogDriver.Find(Of DataGridView)(f, "DataGridView1")
@@ -129,6 +140,8 @@ Public Class DialogTests
         Dim editor As Tern = EditorWith("Teh cat saw teh dog and a zorb and a zorb")
         m_Main.st = New SubSystems.ST.SpellTime(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DICT35.d"), 0)
         Dim shown As New List(Of String)
+        Dim parent As New MDIParent1("NPSettings_QA.ini")
+        m_Main.MdiParent = parent
         Dim checker As New clsSpellChecker
         checker.MainForm = m_Main
         Using driver As New DialogDriver(
@@ -142,6 +155,7 @@ Public Class DialogTests
             Sub(summary) summary.Close())
             RunUntilAnswered(driver, AddressOf checker.SpellCheck)
         End Using
+        parent.Dispose()
         Assert.Equal({"Teh", "zorb"}, shown)
         Assert.Equal("The cat saw The dog and a zorb and a zorb", LineText(editor))
     End Sub
