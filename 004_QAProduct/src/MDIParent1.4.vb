@@ -1,9 +1,10 @@
 Option Strict Off
 Option Explicit On
 
-Imports MAUS_Product_Activation
+Imports BRADANOR_Product_Activation
 Imports System.Drawing
 Imports System.IO
+Imports System
 Imports SpreadsheetGear
 Imports System.Data.OleDb
 Imports Microsoft.Office.Interop
