@@ -405,6 +405,8 @@ namespace SubSystems.TE
             return LineStart(line + added.Count) + endOffset;
         }
 
+        public TerDocument Clone() { return CloneForInsert(); }
+
         TerDocument CloneForInsert()
         {
             var d = new TerDocument { Styles = Styles.Select(s => s.Clone()).ToList(), DefaultChar = DefaultChar.Clone() };
