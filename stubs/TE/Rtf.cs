@@ -58,7 +58,7 @@ namespace SubSystems.TE
         Para current;
         bool listIsNumbered, starPending, colorSet;
         int[] colorRgb = new int[3];
-        int listKind, listStart = 1, listLevel = 1;   // list of the paragraph being read: 1 bullet, 2 numbered, 3 list (kind from its text)
+        int listKind, listStart = 1, listLevel = 1;   // list of the paragraphs being read (until \pard): 1 bullet, 2 numbered, 3 list (kind from its text)
         State st;
         readonly Stack<State> stack = new Stack<State>();
 
@@ -315,7 +315,7 @@ namespace SubSystems.TE
                 // paragraph formatting
                 case "pard":
                     st.Para = new ParaFmt();
-                    listKind = 0; listStart = 1; listLevel = 1;
+                    if (st.Dest != Dest.ListText) { listKind = 0; listStart = 1; listLevel = 1; }
                     break;
                 case "s": pf.Style = n; break;
                 case "ql": pf.Align = ParaFmt.AlignLeft; break;
@@ -496,7 +496,6 @@ namespace SubSystems.TE
             target.Add(current);
             current = null;
             listIsNumbered = false;
-            listKind = 0;
         }
 
         void FlushPara()

@@ -504,6 +504,41 @@ namespace SubSystems.TE
             for (int i = l1; i <= l2; i++) yield return i;
         }
 
+        // after a style was edited: the settings that changed reach the paragraphs using it, the rest of
+        // their formatting stays
+        public void ReapplyStyle(int id, Style before)
+        {
+            var after = Styles[id];
+            CharFmt b = before.Char, a = after.Char;
+            ParaFmt bp = before.Para, ap = after.Para;
+            foreach (var p in Paras)
+            {
+                if (p.Fmt.Style != id || p.IsPageBreak || p.IsSectionBreak) continue;
+                foreach (var r in p.Runs)
+                {
+                    var f = r.Fmt;
+                    if (b.Font != a.Font) f.Font = a.Font;
+                    if (b.Size != a.Size) f.Size = a.Size;
+                    if (b.Bold != a.Bold) f.Bold = a.Bold;
+                    if (b.Italic != a.Italic) f.Italic = a.Italic;
+                    if (b.Underline != a.Underline) f.Underline = a.Underline;
+                    if (b.Strike != a.Strike) f.Strike = a.Strike;
+                    if (b.Color != a.Color) f.Color = a.Color;
+                    if (b.Back != a.Back) f.Back = a.Back;
+                }
+                var q = p.Fmt;
+                if (bp.Align != ap.Align) q.Align = ap.Align;
+                if (bp.Left != ap.Left) q.Left = ap.Left;
+                if (bp.Right != ap.Right) q.Right = ap.Right;
+                if (bp.First != ap.First) q.First = ap.First;
+                if (bp.Before != ap.Before) q.Before = ap.Before;
+                if (bp.After != ap.After) q.After = ap.After;
+                if (bp.LineSpacing != ap.LineSpacing) q.LineSpacing = ap.LineSpacing;
+                if (bp.Bullet != ap.Bullet) q.Bullet = ap.Bullet;
+                p.Normalize();
+            }
+        }
+
         // puts a style's formatting on a paragraph: paragraph settings and the character format of all its text
         public void ApplyStyle(int line, int styleId)
         {
