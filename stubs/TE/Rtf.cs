@@ -554,13 +554,15 @@ namespace SubSystems.TE
         readonly List<string> fonts = new List<string>();
         readonly List<Color> colors = new List<Color>();
         readonly bool forDisplay;
+        readonly float scale;
 
-        RtfWriter(TerDocument d, bool display) { doc = d; forDisplay = display; }
+        RtfWriter(TerDocument d, bool display, float zoom) { doc = d; forDisplay = display; scale = zoom; }
 
-        public static string Write(TerDocument d) { return new RtfWriter(d, false).Build(); }
+        public static string Write(TerDocument d) { return new RtfWriter(d, false, 1).Build(); }
 
-        // the simple RTF handed to the on-screen RichTextBox: characters and their formatting only
-        public static string WriteForDisplay(TerDocument d) { return new RtfWriter(d, true).Build(); }
+        // the simple RTF handed to the on-screen RichTextBox: characters and their formatting only,
+        // the font sizes scaled by the zoom
+        public static string WriteForDisplay(TerDocument d, float zoom) { return new RtfWriter(d, true, zoom).Build(); }
 
         string Build()
         {
@@ -718,7 +720,7 @@ namespace SubSystems.TE
         string CharWords(CharFmt f)
         {
             var sb = new StringBuilder();
-            sb.Append("\\f").Append(FontIndex(f.Font)).Append("\\fs").Append((int)Math.Round(f.Size * 2));
+            sb.Append("\\f").Append(FontIndex(f.Font)).Append("\\fs").Append((int)Math.Round(f.Size * scale * 2));
             if (f.Bold) sb.Append("\\b");
             if (f.Italic) sb.Append("\\i");
             if (f.Underline) sb.Append("\\ul");
