@@ -459,6 +459,7 @@ Partial Public Class frmMain
             m_QTern = m_TernQInst.CreateQTern()
             m_MTern = m_TernInst.CreateTern()
             m_TempTern = m_TernInst.CreateTern()
+            m_HtmlTern = m_TernInst.CreateTern()
 
             QPanel.Controls.Add(m_QTern)
             ' m_MTern is added to APanel before the progress label, so it is APanel.Controls(0),
