@@ -437,7 +437,7 @@ Partial Class frmMain
         Me.RowColHeaderTSButton.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.RowColHeaderTSButton.Name = "RowColHeaderTSButton"
         Me.RowColHeaderTSButton.Size = New System.Drawing.Size(118, 19)
-        Me.RowColHeaderTSButton.Text = "Row/Column Headings"
+        Me.RowColHeaderTSButton.Text = "Row/Col Headers"
         '
         'ToolStripSeparator35
         '
@@ -485,7 +485,7 @@ Partial Class frmMain
         Me.EvalVerTSButton.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.EvalVerTSButton.Name = "EvalVerTSButton"
         Me.EvalVerTSButton.Size = New System.Drawing.Size(118, 19)
-        Me.EvalVerTSButton.Text = "Evaluation Version"
+        Me.EvalVerTSButton.Text = "Eval Version"
         '
         'ToolStripSeparator39
         '
