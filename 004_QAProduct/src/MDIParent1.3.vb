@@ -81,7 +81,11 @@ Partial Public Class MDIParent1
         Dim frmEasyInterface As frmEasyInterface
 
         'this keeps the menu and toolbar details the same for both screens
-        ToolStripManager.RevertMerge(ToolStrip)
+        Try
+            ToolStripManager.RevertMerge(ToolStrip)
+        Catch ex As ArgumentNullException
+            ' Mono throws this while no child's toolbar is merged (the first activation); .NET returns False.
+        End Try
 
         ' RevertMerge has just removed the items merged from the previous child, so each branch
         ' below starts from the base toolbar and adds only the new child's ToolStrip1; without
