@@ -1,0 +1,34 @@
+Imports System.Diagnostics
+
+''' <summary>
+''' Starting the program: QA.exe's own Main in a fresh copy of its folder, through the splash, the
+''' activation check of a fresh evaluation, the company details asked on the first start, up to
+''' the New/Open dialog (StartLauncher answers the screens).
+''' </summary>
+<Collection("UI")>
+Public Class StartChainTests
+
+    <Fact>
+    Public Sub FirstStartAsksForTheCompanyThenOffersNewOrOpen()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "QA-start-" & Guid.NewGuid().ToString())
+        For Each f As String In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*", SearchOption.AllDirectories)
+            Dim target As String = Path.Combine(dir, f.Substring(AppDomain.CurrentDomain.BaseDirectory.Length))
+            Directory.CreateDirectory(Path.GetDirectoryName(target))
+            File.Copy(f, target)
+        Next
+        Dim start As New ProcessStartInfo("mono", "StartLauncher.exe") With {
+            .WorkingDirectory = dir, .UseShellExecute = False, .RedirectStandardOutput = True}
+        start.EnvironmentVariables("MONO_IOMAP") = "all"
+        Using launcher As Process = Process.Start(start)
+            Dim output As String = launcher.StandardOutput.ReadToEnd()
+            If Not launcher.WaitForExit(180000) Then launcher.Kill()
+            Assert.True(launcher.ExitCode = 0, output)
+            Assert.Contains("product: QA", output)
+            Assert.Contains("reached: company details", output)
+            Assert.Contains("reached: new or open", output)
+        End Using
+        Dim company As New QAProduct.clsDatabase(Path.Combine(dir, "Global.ini"), "", "")
+        Assert.Equal("Test ClientCompName", company.ExecuteReader("SELECT * FROM CompanyDetails").Rows(0)("BusiEntityName").ToString())
+    End Sub
+
+End Class
