@@ -57,7 +57,7 @@ Public NotInheritable Class SplashScreen
     Private Sub SplashScreen_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Image.FromFile throws if the file is missing, and nothing in Load catches it, so the
         ' splash image file must exist in that folder.
-        Me.PictureBox1.Image = Image.FromFile(Application.StartupPath & "\Splash Screen\" & ProdSplashFName)
+        Me.PictureBox1.Image = Image.FromFile(IO.Path.Combine(Application.StartupPath, "Splash Screen", ProdSplashFName))
         Me.Copyright.Text = My.Application.Info.Copyright & vbCrLf & _
                             "Unauthorized use of the software may result in prosecution." & vbCrLf & vbCrLf & _
                             "Developed by BRADANOR Business Systems"
