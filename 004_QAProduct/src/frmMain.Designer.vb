@@ -437,7 +437,7 @@ Partial Class frmMain
         Me.RowColHeaderTSButton.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.RowColHeaderTSButton.Name = "RowColHeaderTSButton"
         Me.RowColHeaderTSButton.Size = New System.Drawing.Size(118, 19)
-        Me.RowColHeaderTSButton.Text = "Row/Col Headers"
+        Me.RowColHeaderTSButton.Text = "Headings"
         '
         'ToolStripSeparator35
         '
