@@ -11,8 +11,9 @@ Public Class StartChainTests
     <Fact>
     Public Sub FirstStartAsksForTheCompanyThenOffersNewOrOpen()
         Dim dir As String = Path.Combine(Path.GetTempPath(), "QA-start-" & Guid.NewGuid().ToString())
-        For Each f As String In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*", SearchOption.AllDirectories)
-            Dim target As String = Path.Combine(dir, f.Substring(AppDomain.CurrentDomain.BaseDirectory.Length))
+        Dim programDir As String = Path.GetDirectoryName(GetType(StartChainTests).Assembly.Location)
+        For Each f As String In Directory.GetFiles(programDir, "*", SearchOption.AllDirectories)
+            Dim target As String = Path.Combine(dir, f.Substring(programDir.Length + 1))
             Directory.CreateDirectory(Path.GetDirectoryName(target))
             File.Copy(f, target)
         Next
@@ -20,9 +21,10 @@ Public Class StartChainTests
             .WorkingDirectory = dir, .UseShellExecute = False, .RedirectStandardOutput = True}
         start.EnvironmentVariables("MONO_IOMAP") = "all"
         Using launcher As Process = Process.Start(start)
-            Dim output As String = launcher.StandardOutput.ReadToEnd()
+            Dim reading As Task(Of String) = launcher.StandardOutput.ReadToEndAsync()
             If Not launcher.WaitForExit(180000) Then launcher.Kill()
-            Assert.True(launcher.ExitCode = 0, output)
+            Dim output As String = reading.Result
+            Assert.DoesNotContain("failed", output)
             Assert.Contains("product: QA", output)
             Assert.Contains("reached: company details", output)
             Assert.Contains("reached: new or open", output)

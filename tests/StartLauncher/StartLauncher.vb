@@ -1,3 +1,4 @@
+Imports System.Diagnostics
 Imports System.Threading
 
 ''' <summary>
@@ -5,12 +6,13 @@ Imports System.Threading
 ''' user: QA.exe runs in an application domain of its own (so it is the entry assembly that picks
 ''' the product) inside this process (so this folder, a copy of the program's folder, is its
 ''' StartupPath). A Probe in that domain finds the program's forms and clicks and types on their UI
-''' thread. Each step prints a line for the test to read; the exit code is 0 when every step was met.
+''' thread. Each step prints a line for the test to read. The launcher then ends its process at once:
+''' an orderly exit would abort the program's thread, which Main answers with a message box.
 ''' Usage: StartLauncher.exe (run from the copy of the program's folder).
 ''' </summary>
 Module StartLauncher
 
-    Function Main() As Integer
+    Sub Main()
         Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
         Dim setup As New AppDomainSetup With {.ApplicationBase = dir, .ConfigurationFile = Path.Combine(dir, "QA.exe.config")}
         Dim domain As AppDomain = AppDomain.CreateDomain("QA", Nothing, setup)
@@ -36,15 +38,13 @@ Module StartLauncher
             probe.Click("frmClientDetails", "btnOK")
             Reached("new or open", probe.WaitForEnabled("frmNewOpen", Nothing))
             Console.WriteLine("main window: " & probe.Text("MDIParent1", Nothing))
-            probe.ExitApplication()
-            program.Join(30000)
-            Return 0
         Catch ex As Exception
             Console.WriteLine("failed: " & ex.Message)
             Console.WriteLine("open forms: " & probe.OpenForms())
-            Return 1
         End Try
-    End Function
+        Console.Out.Flush()
+        Process.GetCurrentProcess().Kill()
+    End Sub
 
     Private Sub Reached(ByVal name As String, ByVal met As Boolean)
         If Not met Then Throw New Exception(name & " was not reached")
@@ -107,10 +107,5 @@ Public Class Probe
     Public Function OpenForms() As String
         Return String.Join(", ", Application.OpenForms.Cast(Of Form)().Select(Function(f) f.Name))
     End Function
-
-    Public Sub ExitApplication()
-        Dim f As Form = Application.OpenForms.Cast(Of Form)().First()
-        f.BeginInvoke(New MethodInvoker(AddressOf Application.Exit))
-    End Sub
 
 End Class
