@@ -939,7 +939,13 @@ End Class
         ''' </summary>
         Public Sub LaunchHelpPDF()
             If File.Exists(Application.StartupPath & "\" & Module1.ProdHelpFile) Then
-                Process.Start(Application.StartupPath & "\" & Module1.ProdHelpFile)
+                ' Mono starts no document through the shell (it throws "Access denied"): on Unix the
+                ' desktop's opener, xdg-open, is given the file.
+                If Environment.OSVersion.Platform = PlatformID.Unix Then
+                    Process.Start("xdg-open", """" & Path.Combine(Application.StartupPath, Module1.ProdHelpFile) & """")
+                Else
+                    Process.Start(Application.StartupPath & "\" & Module1.ProdHelpFile)
+                End If
             End If
         End Sub
 
