@@ -1,0 +1,329 @@
+Imports System.Windows.Forms
+Imports PiracyDotNET
+Imports QAProduct
+Imports SubSystems.TE
+
+''' <summary>
+''' The plan-file, help and company-details jobs, run from the main window's menus as a user runs
+''' them: MDIParent1 is shown the way the splash screen shows it (Module1's globals as Main sets them
+''' for QA, the product information read from NPSettings_QA.ini), on a temp copy of Global.ini. Its
+''' own startup timer is stopped, so the tests pick the menu items themselves; the New/Open, file and
+''' message dialogs are answered by a DialogDriver. The program finds its files in
+''' Application.StartupPath, which in the test process is the test host's folder: the files the jobs
+''' read there are copied in from the build for the test and removed (or put back) afterwards.
+''' </summary>
+<Collection("UI")>
+Public Class PlanFileJobTests
+    Implements IDisposable
+
+    Private ReadOnly m_Folder As String = Path.Combine(Path.GetTempPath(), "QA-planfiles-" & Guid.NewGuid().ToString())
+    Private ReadOnly m_Kept As New Dictionary(Of String, Byte())
+    Private ReadOnly m_Placed As New List(Of String)
+    Private ReadOnly m_Parent As MDIParent1
+
+    Public Sub New()
+        Directory.CreateDirectory(m_Folder)
+        Try
+            PlaceProgramFiles()
+            m_Parent = StartMainWindow()
+        Catch
+            Dispose()
+            Throw
+        End Try
+    End Sub
+
+    Private Sub PlaceProgramFiles()
+        For Each name As String In {"Icons", "IMD Template", "TraRes", Path.Combine("TraRes", "Module1"), Path.Combine("TraRes", "Module2"), Path.Combine("TraRes", "Module3")}
+            If Not Directory.Exists(Path.Combine(Application.StartupPath, name)) Then
+                Directory.CreateDirectory(Path.Combine(Application.StartupPath, name))
+                m_Placed.Add(Path.Combine(Application.StartupPath, name))
+            End If
+        Next
+        For Each name As String In {"Settings_QA.ini", "NPSettings_QA.ini", "Help_QA.pdf", "Quickstart_QA.pdf", "ModifLog.rtf", Path.Combine("Icons", "14.ico"), Path.Combine("IMD Template", "Sample Plan.qaf")}
+            Dim placed As String = Path.Combine(Application.StartupPath, name)
+            If File.Exists(placed) Then
+                m_Kept(placed) = File.ReadAllBytes(placed)
+            Else
+                m_Placed.Add(placed)
+            End If
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, name), placed, True)
+        Next
+    End Sub
+
+    Private Function StartMainWindow() As MDIParent1
+        gbProdType = ProductType.QA
+        IsNewPiracy = True
+        IsDemoVersion = False
+        PSettingsINIFileName = "NPSettings_QA.ini"
+        SettingsINIFileName = "Settings_QA.ini"
+        ProdFileExt = ".qaf"
+        ProdHelpFile = "Help_QA.pdf"
+        ProdQGuide = "Quickstart_QA.pdf"
+        ProdMainIconFName = "14.ico"
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Global.ini"), Path.Combine(m_Folder, "Global.ini"))
+        GlobalINIInst = New clsGlobalINI(Path.Combine(m_Folder, "Global.ini"))
+        GlobalINIInst.GetSetAppInfoInINI()
+
+        Dim parent As New MDIParent1(PSettingsINIFileName)
+        Assert.True(parent.ActivationInst.InitializeProductInfo(New Label))
+        parent.Show()
+        parent.Timer1.Enabled = False
+        Return parent
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If m_Parent IsNot Nothing Then
+            For Each child As Form In m_Parent.MdiChildren
+                child.Dispose()
+            Next
+            m_Parent.Dispose()
+        End If
+        For Each kept In m_Kept
+            File.WriteAllBytes(kept.Key, kept.Value)
+        Next
+        For Each placed As String In Enumerable.Reverse(m_Placed)
+            If File.Exists(placed) Then File.Delete(placed) Else Directory.Delete(placed, True)
+        Next
+        Directory.Delete(m_Folder, True)
+    End Sub
+
+    ''' <summary>
+    ''' Runs the call and pumps messages while each modal dialog it opens gets the next step, in
+    ''' order, as DialogDriver gives them; the main window and its MDI children, which Mono can report
+    ''' as modal while a dialog is shown over them, are never taken for a dialog.
+    ''' </summary>
+    Private Sub RunAnswering(start As Action, ParamArray steps() As Action(Of Form))
+        Dim waiting As New Queue(Of Action(Of Form))(steps)
+        Dim answered As New HashSet(Of Form)
+        Dim errors As New List(Of Exception)
+        Using tmr As New Timer With {.Interval = 100}
+            AddHandler tmr.Tick, Sub()
+                                     Dim dialog As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(
+                                         Function(f) f IsNot m_Parent AndAlso Not f.IsMdiChild AndAlso f.Visible AndAlso f.Modal AndAlso Not answered.Contains(f))
+                                     If dialog Is Nothing OrElse waiting.Count = 0 Then Return
+                                     answered.Add(dialog)
+                                     Try
+                                         waiting.Dequeue()(dialog)
+                                     Catch ex As Exception
+                                         errors.Add(ex)
+                                         dialog.Dispose()
+                                     End Try
+                                 End Sub
+            tmr.Start()
+            start()
+            Dim deadline As Date = Now.AddSeconds(60)
+            Do While waiting.Count > 0 AndAlso Now < deadline
+                Application.DoEvents()
+                Threading.Thread.Sleep(10)
+            Loop
+        End Using
+        Assert.Empty(errors)
+        Assert.Empty(waiting)
+    End Sub
+
+    ''' <summary>A step that clicks the named button once the step has returned (the click opens a dialog of its own).</summary>
+    Private Shared Function ClickLater(name As String) As Action(Of Form)
+        Return Sub(f)
+                   Dim button As Button = DialogDriver.Find(Of Button)(f, name)
+                   f.BeginInvoke(New MethodInvoker(AddressOf button.PerformClick))
+               End Sub
+    End Function
+
+    ''' <summary>A step that types the path into the file dialog's name box and clicks its Save or Open button.</summary>
+    Private Shared Function ChooseFile(fileName As String) As Action(Of Form)
+        Return Sub(f)
+                   Dim controls As List(Of Control) = AllControls(f)
+                   controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = fileName
+                   controls.OfType(Of Button)().First(Function(b) {"Save", "Open"}.Contains(b.Text.Replace("&", ""))).PerformClick()
+               End Sub
+    End Function
+
+    Private Shared Function AllControls(parent As Control) As List(Of Control)
+        Dim found As New List(Of Control)
+        For Each c As Control In parent.Controls
+            found.Add(c)
+            found.AddRange(AllControls(c))
+        Next
+        Return found
+    End Function
+
+    Private Function Child(Of T As Form)() As T
+        Return m_Parent.MdiChildren.OfType(Of T)().Single(Function(f) Not f.IsDisposed)
+    End Function
+
+    ''' <summary>The [Recent Files] list of the program's Settings_QA.ini; given files, it is written first.</summary>
+    Private Shared Function RecentFiles(ParamArray written() As String) As List(Of String)
+        Dim settings As String = Path.Combine(Application.StartupPath, "Settings_QA.ini")
+        Dim plain As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".ini")
+        Assert.True(clsCommonMod.DecryptFile(settings, plain))
+        Dim files As New List(Of String)
+        Dim ini As New INIAccess
+        For i As Integer = 1 To 5
+            If written.Length > 0 Then ini.INIWrite(plain, "Recent Files", "File " & i, If(i <= written.Length, written(i - 1), ""))
+            Dim recent As String = ini.INIRead(plain, "Recent Files", "File " & i, "")
+            If recent <> "" Then files.Add(recent)
+        Next
+        If written.Length > 0 Then Assert.True(clsCommonMod.EncryptFile(plain, settings))
+        File.Delete(plain)
+        Return files
+    End Function
+
+    ''' <summary>A copy of the shipped template, as a plan saved earlier.</summary>
+    Private Function PlanCopy(fileName As String) As String
+        Dim plan As String = Path.Combine(m_Folder, fileName)
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "IMD Template", "Sample Plan.qaf"), plan)
+        Return plan
+    End Function
+
+    <Fact>
+    Public Sub NewCopiesTheTemplateOpensItAndPutsItFirstInTheRecentFiles()
+        Dim plan As String = Path.Combine(m_Folder, "My Plan.qaf")
+        RunAnswering(AddressOf m_Parent.NewToolStripMenuItem.PerformClick, ClickLater("btnOK"), ChooseFile(plan), Sub(box) box.Close())
+
+        Assert.True(File.Exists(plan))
+        Dim opened As clsIMDFile = Child(Of frmEasyInterface)().IMDFileInst
+        Assert.Equal(plan, opened.IMDFilePath)
+        Assert.Equal(9, opened.DatabaseInst.ExecuteReader("SELECT * FROM TreeNodes").Rows.Count)
+        Assert.Equal(plan, RecentFiles()(0))
+    End Sub
+
+    <Fact>
+    Public Sub OpenFromTheRecentListOpensThePlanAndMovesItToTheTop()
+        Dim first As String = PlanCopy("First.qaf")
+        Dim second As String = PlanCopy("Second.qaf")
+        RecentFiles(second, first)
+
+        RunAnswering(AddressOf m_Parent.OpenToolStripMenuItem.PerformClick,
+                     Sub(f)
+                         Dim list As ListView = DialogDriver.Find(Of ListView)(f, "RecentListView")
+                         Assert.Equal({"Other Files...", "Second.qaf", "First.qaf"}, list.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
+                         list.Items(2).Selected = True
+                         ClickLater("btnOK")(f)
+                     End Sub,
+                     Sub(box) box.Close())
+
+        Assert.Equal(first, Child(Of frmEasyInterface)().IMDFileInst.IMDFilePath)
+        Assert.Equal({first, second}, RecentFiles())
+    End Sub
+
+    ''' <summary>File > Open, from the recent list, on a copy of the template that was opened before (its sample-text question answered).</summary>
+    Private Function OpenedPlan(fileName As String) As String
+        Dim plan As String = PlanCopy(fileName)
+        Dim planDatabase As New clsDatabase(plan, "", "")
+        planDatabase.ExecuteNonQuery("CREATE TABLE [AllSampleText] ([sOption] INT)")
+        planDatabase.ExecuteNonQuery("INSERT INTO AllSampleText VALUES (-1)")
+        RecentFiles(plan)
+        RunAnswering(AddressOf m_Parent.OpenToolStripMenuItem.PerformClick,
+                     Sub(f)
+                         DialogDriver.Find(Of ListView)(f, "RecentListView").Items(1).Selected = True
+                         ClickLater("btnOK")(f)
+                     End Sub)
+        Return plan
+    End Function
+
+    ''' <summary>Write the Plan on the opened plan, the named section selected and a line typed into its answer.</summary>
+    Private Function WritingIn(section As String, text As String) As frmMain
+        m_Parent.AssumptionToolStripButton.PerformClick()
+        Dim main As frmMain = Child(Of frmMain)()
+        main.TreeControl1.SelectedNode = AllNodes(main.TreeControl1.Nodes).First(Function(n) n.Text = section)
+        Application.DoEvents()
+        main.MTern.InsertTerText(text, True)
+        Return main
+    End Function
+
+    Private Shared Function AllNodes(nodes As Crownwood.DotNetMagic.Controls.NodeCollection) As List(Of Crownwood.DotNetMagic.Controls.Node)
+        Dim found As New List(Of Crownwood.DotNetMagic.Controls.Node)
+        For Each n As Crownwood.DotNetMagic.Controls.Node In nodes
+            found.Add(n)
+            found.AddRange(AllNodes(n.Nodes))
+        Next
+        Return found
+    End Function
+
+    Private Shared Function Answer(plan As String, nodeID As Integer) As String
+        Return New clsDatabase(plan, "", "").ExecuteReader("SELECT Answer FROM UserText WHERE NodeID = " & nodeID).Rows(0)(0).ToString()
+    End Function
+
+    <Fact>
+    Public Sub SaveStoresTheTypedAnswerOfTheSection()
+        Dim plan As String = OpenedPlan("Plan.qaf")
+        Dim main As frmMain = WritingIn("Background", "Founded in 1990.")
+
+        main.SaveToolStripMenuItem.PerformClick()
+
+        Assert.Contains("Founded in 1990.", Answer(plan, 3))
+        Assert.DoesNotContain("Founded in 1990.", Answer(plan, 4))
+    End Sub
+
+    <Fact>
+    Public Sub CompanyDetailsAreShownAgainAndReplacedByTheNewOnes()
+        Dim fill = Function(name As String) As Action(Of Form)
+                       Return Sub(f)
+                                  For Each box In {"ClientCompNameTextBox", "ClientCompNameShortTextBox", "SalutationTextBox", "FirstNameTextBox", "LastNameTextBox"}
+                                      DialogDriver.Find(Of TextBox)(f, box).Text = name
+                                  Next
+                                  DialogDriver.Click("btnOK")(f)
+                              End Sub
+                   End Function
+        Dim shownAgain As String = Nothing
+
+        RunAnswering(AddressOf m_Parent.CompanyDetailsToolStripMenuItem.PerformClick, fill("Abco"))
+        RunAnswering(AddressOf m_Parent.CompanyDetailsToolStripMenuItem.PerformClick,
+                     Sub(f)
+                         shownAgain = DialogDriver.Find(Of TextBox)(f, "ClientCompNameTextBox").Text
+                         fill("Bexo")(f)
+                     End Sub)
+
+        Assert.Equal("Abco", shownAgain)
+        Dim stored As DataTable = GlobalINIInst.GlobalINIDBInst.ExecuteReader("SELECT * FROM CompanyDetails")
+        Assert.Equal(1, stored.Rows.Count)
+        Assert.Equal("Bexo", stored.Rows(0)("BusiEntityName").ToString())
+    End Sub
+
+    <Fact>
+    Public Sub HelpHandsTheHelpPdfToTheDesktopWithoutFailing()
+        m_Parent.HelpToolStripMenuItem.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub UserGuideRemembersNotToShowAgainAndThenOffersNewOrOpen()
+        m_Parent.UserGuideToolStripMenuItem.PerformClick()
+        Dim guide As frmUserGuide = Application.OpenForms.OfType(Of frmUserGuide)().Single()
+        Dim page As String = Directory.GetFiles(Path.GetTempPath(), "*.htm").Single(Function(f) File.ReadAllText(f).Contains("Quickstart_QA.pdf"))
+        Assert.Equal("QA QuickStart Guide", guide.Text)
+        guide.DontDispCheckBox.Checked = True
+        Dim offered As String = Nothing
+
+        RunAnswering(AddressOf guide.OKButton.PerformClick,
+                     Sub(f)
+                         offered = f.Name
+                         DialogDriver.Click("btnClose")(f)
+                     End Sub)
+
+        Assert.Equal("frmNewOpen", offered)
+        Assert.False(File.Exists(page))
+        Assert.Equal("Hide", GlobalINIInst.GlobalINIDBInst.ExecuteReader("SELECT * FROM QuickStartGuide").Rows(0)("Display"))
+    End Sub
+
+    <Fact>
+    Public Sub AboutNamesTheProductAndADemoGetsTheEvaluationNoticeForSaveAs()
+        Dim about As String = Nothing
+        Dim notice As String = Nothing
+
+        RunAnswering(AddressOf m_Parent.AboutToolStripMenuItem.PerformClick,
+                     Sub(f)
+                         about = DialogDriver.Find(Of Label)(f, "ProductNameLabel").Text
+                         f.Close()
+                     End Sub)
+        IsDemoVersion = True
+        RunAnswering(AddressOf m_Parent.SaveAsToolStripMenuItem.PerformClick,
+                     Sub(f)
+                         notice = DialogDriver.Find(Of RichTextBox)(f, "MsgRichTextBox").Text
+                         f.Close()
+                     End Sub)
+
+        Assert.Equal("QA", about)
+        Assert.Contains("not available in the evaluation version of QA", notice)
+    End Sub
+
+End Class
