@@ -137,6 +137,7 @@ namespace SpreadsheetGear
             {
                 foreach (var cell in StyledCells()) Workbook.SetValue(cell, value);
                 Workbook.CellsChanged();
+                Workbook.OnValuesSet();
             }
         }
 

@@ -155,9 +155,9 @@ namespace SpreadsheetGear.Windows.Forms
             set
             {
                 EndEdit(false);
-                if (workbook != null) workbook.Changed -= WorkbookChanged;
+                if (workbook != null) { workbook.Changed -= WorkbookChanged; workbook.ValuesSet -= ValuesSet; }
                 workbook = (Workbook)value;
-                if (workbook != null) workbook.Changed += WorkbookChanged;
+                if (workbook != null) { workbook.Changed += WorkbookChanged; workbook.ValuesSet += ValuesSet; }
                 commands.Clear();
                 WorkbookChanged(this, EventArgs.Empty);
             }
@@ -205,6 +205,8 @@ namespace SpreadsheetGear.Windows.Forms
         public void GetLock() { Monitor.Enter(lockObject); }
 
         public void ReleaseLock() { Monitor.Exit(lockObject); }
+
+        void ValuesSet(object sender, EventArgs e) { if (RangeChanged != null) RangeChanged(this, new RangeChangedEventArgs()); }
 
         /// <summary>Repaints, and raises RangeSelectionChanged when the selection or the shown sheet changed, by code or by the user.</summary>
         void WorkbookChanged(object sender, EventArgs e)
