@@ -1,0 +1,301 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Crownwood.DotNetMagic.Controls
+Imports QAProduct
+Imports SubSystems.TE
+
+''' <summary>
+''' Moving around a plan and working in its worksheet: the Easy Interface, the plan writer
+''' (frmMain) with its tree, navigation combo and back/forward buttons, cell entry and formatting,
+''' the module viewer and the shell's view and window menus. Each job starts from the shell's own
+''' view handler (Module1ToolStripButton_Click) on what New/Open leaves behind: a temp copy of the
+''' shipped template with no profiles.
+''' </summary>
+<Collection("UI")>
+Public Class NavigationJobTests
+    Implements IDisposable
+
+    ''' <summary>The files the program reads beside QA.exe, put beside the test host for the run.</summary>
+    Private Shared ReadOnly ProgramFiles As String() = {"Icons", "NPSettings_QA.ini", "Settings_QA.ini", "sub.dat", "TraRes", "TrainingDocumentation.rtf"}
+    Private ReadOnly m_Placed As New List(Of String)
+    Private ReadOnly m_Folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
+    Private ReadOnly m_PlanPath As String = Path.Combine(m_Folder, "Plan.qaf")
+    Private ReadOnly m_Shell As MDIParent1
+    ''' <summary>Modal dialogs nobody asked for (error boxes), noted by caption and message, then closed.</summary>
+    Private ReadOnly m_Unexpected As New List(Of String)
+    Private m_Guard As DialogDriver
+
+    Public Sub New()
+        Directory.CreateDirectory(m_Folder)
+        For Each name As String In ProgramFiles
+            Dim source As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, name)
+            Dim target As String = Path.Combine(Application.StartupPath, name)
+            If File.Exists(target) OrElse Directory.Exists(target) Then Continue For
+            m_Placed.Add(target)
+            If File.Exists(source) Then
+                File.Copy(source, target)
+            Else
+                For Each f As String In Directory.GetFiles(source, "*", SearchOption.AllDirectories)
+                    Directory.CreateDirectory(Path.GetDirectoryName(target & f.Substring(source.Length)))
+                    File.Copy(f, target & f.Substring(source.Length))
+                Next
+            End If
+        Next
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "IMD Template", "Sample Plan.qaf"), m_PlanPath)
+
+        ' What Main and the splash set up for QA before the shell shows. The shell's Timer1 (the
+        ' licence check that goes on to the New/Open dialog) is stopped as soon as Load starts it.
+        Module1.IsNewPiracy = True
+        Module1.gbProdType = ProductType.QA
+        Module1.SettingsINIFileName = "Settings_QA.ini"
+        Module1.ProdFileExt = ".qaf"
+        Module1.ProdMainIconFName = "14.ico"
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Global.ini"), Path.Combine(m_Folder, "Global.ini"))
+        Module1.GlobalINIInst = New clsGlobalINI(Path.Combine(m_Folder, "Global.ini"))
+        Module1.GlobalINIInst.GetSetAppInfoInINI()
+        m_Shell = New MDIParent1("NPSettings_QA.ini")
+        Assert.True(m_Shell.ActivationInst.InitializeProductInfo(New Label))
+        m_Shell.Show()
+        m_Shell.Timer1.Enabled = False
+        ' What ShowNewOpenPlan leaves behind for a plan without profiles.
+        ShellField("NewOpenForm").SetValue(m_Shell, New frmNewOpen With {.IMDFilePath = m_PlanPath})
+        ShellField("m_SelProfileID").SetValue(m_Shell, -1)
+        StartGuard()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        m_Guard.Dispose()
+        ' Closing the shell ends the program (MDIParent1_FormClosed calls End), so it is only hidden.
+        m_Shell.Hide()
+        For Each placed As String In m_Placed
+            If File.Exists(placed) Then File.Delete(placed) Else Directory.Delete(placed, True)
+        Next
+        Directory.Delete(m_Folder, True)
+    End Sub
+
+    Private Sub StartGuard()
+        m_Guard = New DialogDriver(Enumerable.Repeat(Of Action(Of Form))(
+            Sub(f)
+                Dim message As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                m_Unexpected.Add(f.Text & If(message Is Nothing, "", ": " & CStr(message.GetValue(f))))
+                f.Close()
+            End Sub, 20).ToArray())
+    End Sub
+
+    Private Shared Function ShellField(name As String) As FieldInfo
+        Return GetType(MDIParent1).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance)
+    End Function
+
+    ''' <summary>A click on one of the shell's view buttons or menu items, as the view handler takes it.</summary>
+    Private Sub ClickView(item As ToolStripItem)
+        GetType(MDIParent1).GetMethod("Module1ToolStripButton_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m_Shell, {item, EventArgs.Empty})
+        Pump()
+    End Sub
+
+    Private Shared Sub Pump()
+        For i As Integer = 1 To 20
+            Application.DoEvents()
+            Threading.Thread.Sleep(5)
+        Next
+    End Sub
+
+    Private ReadOnly Property EasyInterface As frmEasyInterface
+        Get
+            Return CType(ShellField("_EasyInterfaceForm").GetValue(m_Shell), frmEasyInterface)
+        End Get
+    End Property
+
+    Private ReadOnly Property PlanWriter As frmMain
+        Get
+            Return CType(ShellField("_AssumptionForm").GetValue(m_Shell), frmMain)
+        End Get
+    End Property
+
+    ''' <summary>Easy Interface, then Write the Plan, as after opening a plan.</summary>
+    Private Function OpenPlanWriter() As frmMain
+        ClickView(m_Shell.EasyInterfaceToolStripButton)
+        m_Unexpected.Clear()
+        ClickView(m_Shell.AssumptionToolStripButton)
+        Return PlanWriter
+    End Function
+
+    Private Shared Sub GoToSection(writer As frmMain, section As String)
+        writer.navigationToolStripComboBox.SelectedIndex = writer.navigationToolStripComboBox.Items.Cast(Of String)().ToList().FindIndex(Function(item) item.Trim() = section)
+        Pump()
+    End Sub
+
+    Private Shared Function FirstLine(editor As Tern) As String
+        Dim text As String = String.Empty
+        Dim fmt() As Integer = Nothing
+        editor.TerGetLine(0, text, fmt)
+        Return text.TrimEnd(ChrW(13), ChrW(10))
+    End Function
+
+    ''' <summary>The worksheet the plan file holds now.</summary>
+    Private Function SavedBudgetSheet() As SpreadsheetGear.IWorksheet
+        Dim xlsPath As String = Nothing
+        Dim xlsName As String = Nothing
+        Assert.True(New clsDatabase(m_PlanPath, "", "").ReadXLSFromAccessAsBLOB(xlsPath, xlsName))
+        Return SpreadsheetGear.Factory.GetWorkbook(xlsPath).Worksheets("Budget")
+    End Function
+
+    <Fact>
+    Public Sub EasyInterfaceListsTheSectionsByGroupAndADoubleClickOpensThePlanWriterThere()
+        ClickView(m_Shell.EasyInterfaceToolStripButton)
+
+        Dim bars As List(Of SlidingTitleBar) = EasyInterface.Controls.Find("Panel1", True).First().Controls.OfType(Of SlidingTitleBar)().ToList()
+        Assert.Equal({"Company Overview", "Quality Policy", "Financials", "Module 1", "Module 2", "Module 3"}, bars.Select(Function(b) b.Text))
+        Dim financials As TreeControl = bars(2).Panel.Controls.OfType(Of TreeControl)().Single()
+        Assert.Equal({"Budget"}, financials.Nodes.Cast(Of Node)().Select(Function(n) n.Text))
+
+        financials.Nodes(0).Select()
+        GetType(frmEasyInterface).GetMethod("TreeControl_DoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(EasyInterface, {financials, EventArgs.Empty})
+        Pump()
+
+        Assert.Equal(9, PlanWriter.TreeNodeInfo.NodeID)
+        Assert.Equal("WorkSheet", PlanWriter.TabControl1.SelectedTab.Title)
+        Assert.Equal("QA: This software will help you create a plan by prompting you section by section." & vbCrLf & "When you navigate to each section you will be presented with a question and a blank area to enter details about your company." & vbCrLf & vbCrLf & "If you want some pre-developed text then you can click the INSERT SAMPLE TEXT button in each section or you can set SAMPLE TEXT inserted automatically." & vbCrLf & vbCrLf & "Do you wish to automate sample text in all sections NOW?", Assert.Single(m_Unexpected))
+    End Sub
+
+    <Fact>
+    Public Sub WriteThePlanShowsTheTreeOfGroupsAndOpensOnTheFirstSectionsQuestion()
+        Dim writer As frmMain = OpenPlanWriter()
+
+        Assert.Empty(m_Unexpected)
+        Assert.Equal({"Company Overview", "Quality Policy", "Financials"}, writer.TreeControl1.Nodes.Cast(Of Node)().Select(Function(n) n.Text))
+        Assert.Equal(3, writer.TreeNodeInfo.NodeID)
+        Assert.Equal("RTF", writer.TabControl1.SelectedTab.Title)
+        Assert.Equal("How did the business start, and where does it stand today?", FirstLine(writer.QTern))
+    End Sub
+
+    <Fact>
+    Public Sub NavigationComboBackButtonAndTreeClickMoveBetweenSectionsInStep()
+        Dim writer As frmMain = OpenPlanWriter()
+
+        GoToSection(writer, "Budget")
+        Assert.Equal(9, writer.TreeNodeInfo.NodeID)
+        Assert.Equal("WorkSheet", writer.TabControl1.SelectedTab.Title)
+
+        writer.goBackwardToolStripButton.PerformClick()
+        Pump()
+        Assert.Equal(8, writer.TreeNodeInfo.NodeID)
+        writer.goBackwardToolStripButton.PerformClick()
+        Pump()
+        Assert.Equal(7, writer.TreeNodeInfo.NodeID)
+        Assert.Equal("RTF", writer.TabControl1.SelectedTab.Title)
+
+        writer.TreeControl1.Nodes(1).Nodes(0).Select()
+        Pump()
+        Assert.Equal(6, writer.TreeNodeInfo.NodeID)
+        Assert.Equal("Quality Objectives", CStr(writer.navigationToolStripComboBox.SelectedItem).Trim())
+        Assert.Equal("Which quality objectives has the business set, and how are they measured?", FirstLine(writer.QTern))
+        Assert.Empty(m_Unexpected)
+    End Sub
+
+    <Fact>
+    Public Sub CellTextAcceptedIntoTheBudgetRecalculatesAndIsSavedIntoThePlanOnLeavingTheSection()
+        Dim writer As frmMain = OpenPlanWriter()
+        GoToSection(writer, "Budget")
+        Dim sheet As SpreadsheetGear.IWorksheet = writer.WorkbookView1.ActiveWorksheet
+
+        sheet.Cells("B2").Select()
+        Pump()
+        Assert.Equal("120000", writer.RichTextBox1.Text)
+        writer.RichTextBox1.Text = "150000"
+        writer.AcceptTextButton.PerformClick()
+        Assert.Equal(70000.0, CDbl(sheet.Cells("B4").Value))
+
+        sheet.Cells("B4").Select()
+        Pump()
+        Assert.False(writer.RichTextBox1.Enabled)
+
+        writer.goBackwardToolStripButton.PerformClick()
+        Pump()
+        Assert.Empty(m_Unexpected)
+        Assert.Equal(150000.0, CDbl(SavedBudgetSheet().Cells("B2").Value))
+    End Sub
+
+    <Fact>
+    Public Sub FormatFontOnTheWorksheetChangesTheCellKeepsTheSheetProtectedAndIsSaved()
+        Dim writer As frmMain = OpenPlanWriter()
+        GoToSection(writer, "Budget")
+        Dim sheet As SpreadsheetGear.IWorksheet = writer.WorkbookView1.ActiveWorksheet
+        sheet.Cells("A2").Select()
+        Pump()
+        Assert.True(writer.IsWorkSheetProtected)
+
+        m_Guard.Dispose()
+        Dim shown As New List(Of String)
+        Using driver As New DialogDriver(Sub(f)
+                                             shown.Add(f.Text)
+                                             f.Controls.OfType(Of CheckBox)().Single(Function(c) c.Text = "Italic").Checked = True
+                                             f.Controls.OfType(Of Button)().Single(Function(b) b.Text = "OK").PerformClick()
+                                         End Sub)
+            writer.FontToolStripMenuItem.PerformClick()
+            Pump()
+        End Using
+        StartGuard()
+
+        Assert.Equal({"Font"}, shown)
+        Assert.True(sheet.Cells("A2").Font.Italic)
+        Assert.True(sheet.ProtectContents)
+        writer.goBackwardToolStripButton.PerformClick()
+        Pump()
+        Assert.Empty(m_Unexpected)
+        Assert.True(SavedBudgetSheet().Cells("A2").Font.Italic)
+    End Sub
+
+    <Fact>
+    Public Sub ToolbarNavigationWindowAndTileMenusChangeTheLayout()
+        Dim writer As frmMain = OpenPlanWriter()
+
+        m_Shell.ToolBarToolStripMenuItem.PerformClick()
+        Assert.False(m_Shell.ToolStrip.Visible)
+        Assert.False(m_Shell.ToolStrip1.Visible)
+        m_Shell.ToolBarToolStripMenuItem.PerformClick()
+        Assert.True(m_Shell.ToolStrip.Visible)
+        Assert.True(m_Shell.ToolStrip1.Visible)
+
+        CType(GetType(frmMain).GetField("_m_dockingManager", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(writer), Crownwood.DotNetMagic.Docking.DockingManager).HideContent(writer.c1)
+        Pump()
+        Assert.False(writer.TreeControl1.Visible)
+        m_Shell.NavigationWindowToolStripMenuItem.PerformClick()
+        Pump()
+        Assert.True(writer.TreeControl1.Visible)
+
+        m_Shell.TileVerticalToolStripMenuItem.PerformClick()
+        Pump()
+        Assert.Equal(FormWindowState.Normal, writer.WindowState)
+        Assert.NotEqual(EasyInterface.Left, writer.Left)
+        Assert.Equal(EasyInterface.Top, writer.Top)
+        Assert.Empty(m_Unexpected)
+    End Sub
+
+    <Fact>
+    Public Sub ModuleViewerListsTheModulesResourcesAndOpensTheFirstPage()
+        Dim moduleDir As String = Path.Combine(Application.StartupPath, "TraRes", "Module1")
+        Dim added As String() = {Path.Combine(moduleDir, "Intro.htm"), Path.Combine(moduleDir, "readme.txt"), Path.Combine(moduleDir, "Lessons", "Lesson 1.wmv"), Path.Combine(moduleDir, "Intro_files", "style.htm")}
+        For Each f As String In added
+            Directory.CreateDirectory(Path.GetDirectoryName(f))
+            File.WriteAllText(f, "<html><body>Intro</body></html>")
+        Next
+        Try
+            ClickView(m_Shell.Module1ToolStripButton)
+
+            Dim viewer As frmModule = m_Shell.MdiChildren.OfType(Of frmModule)().Single()
+            Assert.Equal("Module 1", viewer.Text)
+            Assert.Equal({"Intro", "Lessons"}, viewer.TreeControl1.Nodes.Cast(Of Node)().Select(Function(n) n.Text))
+            Assert.Equal({"Lesson 1"}, viewer.TreeControl1.Nodes(1).Nodes.Cast(Of Node)().Select(Function(n) n.Text))
+            Assert.Equal("Intro", viewer.TreeControl1.SelectedNode.Text)
+            Assert.Equal("WebBrowser", viewer.TabControl1.SelectedTab.Title)
+            Assert.Empty(m_Unexpected)
+        Finally
+            For Each f As String In added
+                File.Delete(f)
+            Next
+            Directory.Delete(Path.Combine(moduleDir, "Lessons"))
+            Directory.Delete(Path.Combine(moduleDir, "Intro_files"))
+        End Try
+    End Sub
+
+End Class
