@@ -142,6 +142,7 @@ Public Class TextJobTests
     Public Sub CutPasteAndUndoFromTheEditMenuWorkOnTheAnswer()
         Dim editor As Tern = AnswerWith("alpha beta")
         Invoke("SelectAllToolStripMenuItem_Click")
+        Assert.True(m_Main.CutToolStripMenuItem.Enabled)
         Invoke("CutToolStripMenuItem_Click")
         Assert.Equal("", LineText(editor))
 
