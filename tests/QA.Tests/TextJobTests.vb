@@ -166,6 +166,29 @@ Public Class TextJobTests
     End Sub
 
     <Fact>
+    Public Sub TextFileFromTheInsertMenuGoesIntoTheAnswer()
+        Dim textFile As String = Path.Combine(m_Folder, "Notes.txt")
+        File.WriteAllText(textFile, "From a file")
+        Dim editor As Tern = AnswerWith("")
+        RunAnswered("FileToolStripMenuItem1_Click",
+                    Sub(dialog)
+                        Dim all As IEnumerable(Of Control) = Descendants(dialog)
+                        all.OfType(Of ComboBox)().First(Function(c) c.Text = "").Text = textFile
+                        all.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
+                    End Sub)
+        Assert.Equal("From a file", LineText(editor))
+    End Sub
+
+    Private Shared Iterator Function Descendants(parent As Control) As IEnumerable(Of Control)
+        For Each c As Control In parent.Controls
+            Yield c
+            For Each inner As Control In Descendants(c)
+                Yield inner
+            Next
+        Next
+    End Function
+
+    <Fact>
     Public Sub AutomatedSampleTextIsRefusedWithoutExcelAndTheAnswerStaysEmpty()
         Invoke("AutomateToolStripMenuItem_Click")
         Assert.Equal(1, m_Plan.DatabaseInst.ExecuteReader("SELECT sOption FROM AllSampleText").Rows(0)(0))
