@@ -114,7 +114,16 @@ Public Class TextJobTests
     End Function
 
     Private Function StoredAnswer(nodeID As Integer) As String
-        Return CStr(m_Plan.DatabaseInst.ExecuteReader("SELECT Answer FROM UserText WHERE NodeID = " & nodeID).Rows(0)(0))
+        Return CStr(m_Plan.DatabaseInst.ExecuteReader("SELECT NodeID, Answer FROM UserText").Select("NodeID = " & nodeID)(0)("Answer"))
+    End Function
+
+    Private Shared Iterator Function Descendants(parent As Control) As IEnumerable(Of Control)
+        For Each c As Control In parent.Controls
+            Yield c
+            For Each inner As Control In Descendants(c)
+                Yield inner
+            Next
+        Next
     End Function
 
     ''' <summary>Opens the modal dialog the handler shows and runs the answer on it.</summary>
@@ -178,15 +187,6 @@ Public Class TextJobTests
                     End Sub)
         Assert.Equal("From a file", LineText(editor))
     End Sub
-
-    Private Shared Iterator Function Descendants(parent As Control) As IEnumerable(Of Control)
-        For Each c As Control In parent.Controls
-            Yield c
-            For Each inner As Control In Descendants(c)
-                Yield inner
-            Next
-        Next
-    End Function
 
     <Fact>
     Public Sub AutomatedSampleTextIsRefusedWithoutExcelAndTheAnswerStaysEmpty()
