@@ -158,6 +158,33 @@ Public Class NavigationJobTests
     End Sub
 
     <Fact>
+    Public Sub ChoosingAProfileOpensTheEasyInterfaceOnThatProfilesSections()
+        ' Two profiles as the profile manager leaves them; the second hides Quality Policy.
+        Dim plan As New clsDatabase(m_PlanPath, "", "")
+        plan.ExecuteNonQuery("CREATE TABLE [Profile] (ProfileID INTEGER NOT NULL PRIMARY KEY, ProfileName TEXT(50), ProfileOrder INTEGER, DefaultProfile BIT, Hidden BIT)")
+        plan.ExecuteNonQuery("INSERT INTO Profile (ProfileID, ProfileName, ProfileOrder, DefaultProfile, Hidden) VALUES (1, 'Head Office', 1, False, False)")
+        plan.ExecuteNonQuery("INSERT INTO Profile (ProfileID, ProfileName, ProfileOrder, DefaultProfile, Hidden) VALUES (2, 'Branch', 2, False, False)")
+        plan.ExecuteNonQuery("CREATE TABLE [TreeNodesInst] (NodeID INTEGER NOT NULL, NodeOrder INTEGER, Hidden INTEGER, ProfileID INTEGER NOT NULL, PRIMARY KEY (NodeID, ProfileID))")
+        plan.ExecuteNonQuery("INSERT INTO TreeNodesInst (NodeID, NodeOrder, Hidden, ProfileID) SELECT NodeID, NodeOrder, 0, 1 FROM TreeNodes")
+        plan.ExecuteNonQuery("INSERT INTO TreeNodesInst (NodeID, NodeOrder, Hidden, ProfileID) SELECT NodeID, NodeOrder, 0, 2 FROM TreeNodes")
+        plan.ExecuteNonQuery("UPDATE TreeNodesInst SET Hidden = 1 WHERE NodeID = 5 AND ProfileID = 2")
+        ' What ShowNewOpenPlan leaves behind for profiles without a default: the profile list.
+        ShellField("m_SelProfileID").SetValue(m_Shell, 0)
+
+        ClickView(m_Shell.ProfileListToolStripButton)
+        Dim profiles As TreeControl = CType(EasyInterface.Controls.Find("TreeControl", True).Single(), TreeControl)
+        Assert.Equal({"Head Office", "Branch"}, profiles.Nodes.Cast(Of Node)().Select(Function(n) n.Text))
+
+        profiles.Nodes(1).Select()
+        GetType(frmEasyInterface).GetMethod("TreeControl_Prof_DoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(EasyInterface, {profiles, EventArgs.Empty})
+        Pump()
+
+        Assert.Equal(2, m_Shell.SelProfileID)
+        Dim bars As IEnumerable(Of String) = EasyInterface.Controls.Find("Panel1", True).First().Controls.OfType(Of SlidingTitleBar)().Select(Function(b) b.Text)
+        Assert.Equal({"Company Overview", "Financials", "Module 1", "Module 2", "Module 3"}, bars)
+    End Sub
+
+    <Fact>
     Public Sub WriteThePlanShowsTheTreeOfGroupsAndOpensOnTheFirstSectionsQuestion()
         Dim writer As frmMain = OpenPlanWriter()
 
