@@ -701,4 +701,17 @@ Partial Public Class frmMain
         End Try
     End Sub
 #End Region
+
+    ''' <summary>
+    ''' Mono repaints a merged menu or toolbar item only with the strip it sits on. When a modal
+    ''' dialog closes, this form is enabled again after the shell, so the shell's strips are redrawn
+    ''' to show this form's merged items enabled.
+    ''' </summary>
+    Private Sub frmMain_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.EnabledChanged
+        If Me.Enabled AndAlso Me.MdiParent IsNot Nothing Then
+            For Each ctrl As System.Windows.Forms.Control In Me.MdiParent.Controls
+                If TypeOf ctrl Is ToolStrip Then ctrl.Invalidate()
+            Next
+        End If
+    End Sub
  End Class
