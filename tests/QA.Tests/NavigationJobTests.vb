@@ -282,6 +282,11 @@ Public Class NavigationJobTests
         m_Shell.ToolBarToolStripMenuItem.PerformClick()
         Assert.True(m_Shell.ToolStrip.Visible)
         Assert.True(m_Shell.ToolStrip1.Visible)
+        m_Shell.StatusBarToolStripMenuItem.PerformClick()
+        Assert.False(m_Shell.StatusStrip.Visible)
+        m_Shell.StatusBarToolStripMenuItem.PerformClick()
+        Assert.True(m_Shell.StatusStrip.Visible)
+        Assert.True(m_Shell.StatusStrip.Height > 0)
 
         CType(GetType(frmMain).GetField("_m_dockingManager", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(writer), Crownwood.DotNetMagic.Docking.DockingManager).HideContent(writer.c1)
         Pump()
