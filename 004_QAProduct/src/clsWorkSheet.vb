@@ -757,7 +757,7 @@ Public Class clsWorkSheet
     Public Function CreateDefaultSheet1NoExcel(ByVal WB As SpreadsheetGear.IWorkbook) As SpreadsheetGear.IWorksheet
         Dim Sheet1 As SpreadsheetGear.IWorksheet = Nothing
         Try
-            Sheet1 = WB.Worksheets.AddBefore(WB.Worksheets(1))
+            Sheet1 = WB.Worksheets.AddBefore(WB.Worksheets(0))
             m_DefaultSheet1Name = "WordLayout"
             GetTheRightWSName(WB, m_DefaultSheet1Name)
             Sheet1.Name = m_DefaultSheet1Name

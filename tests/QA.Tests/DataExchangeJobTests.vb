@@ -1,0 +1,118 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports QAProduct
+Imports SubSystems.TE
+
+''' <summary>
+''' The data exchange jobs (File > Export/Import and the admin spreadsheet and report template
+''' managers) run through their own dialogs on a temp copy of the shipped plan template, loaded into
+''' frmMain the way File > Open loads it; modal steps are answered by a DialogDriver.
+''' </summary>
+<Collection("UI")>
+Public Class DataExchangeJobTests
+    Implements IDisposable
+
+    Private ReadOnly m_Folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
+    Private ReadOnly m_Parent As New MDIParent1("NPSettings_QA.ini")
+    Private ReadOnly m_Main As New frmMain
+
+    Public Sub New()
+        Directory.CreateDirectory(m_Folder)
+        m_Main.MdiParent = m_Parent
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        m_Main.Dispose()
+        m_Parent.Dispose()
+        Directory.Delete(m_Folder, True)
+    End Sub
+
+    ''' <summary>The plan loaded in frmMain on its whole tree, with the scratch editor frmMain's Load makes.</summary>
+    Private Function OpenPlan() As clsIMDFile
+        Dim copy As String = Path.Combine(m_Folder, "Plan.qaf")
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "IMD Template", "Sample Plan.qaf"), copy)
+        Dim scratch As New Tern
+        scratch.CreateControl()
+        GetType(frmMain).GetField("m_TempTern", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(m_Main, scratch)
+        Dim plan As New clsIMDFile(copy)
+        plan.ParentForm = m_Main
+        plan.SelProfileID = -1
+        m_Main.IMDFileInst = plan
+        plan.WorkSheetInst.DatabaseInst = plan.DatabaseInst
+        Assert.True(plan.WorkSheetInst.OpenSpreadsheetFile())
+        Return plan
+    End Function
+
+    ''' <summary>Runs the call, then pumps messages until the driver has no step left.</summary>
+    Private Shared Sub RunUntilAnswered(driver As DialogDriver, start As Action)
+        start()
+        Dim deadline As Date = Now.AddSeconds(30)
+        Do While driver.StepsLeft > 0 AndAlso Now < deadline
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+        Assert.Empty(driver.Errors)
+        Assert.Equal(0, driver.StepsLeft)
+    End Sub
+
+    Private Shared Function Grid(f As Form) As DataGridView
+        Return DialogDriver.Find(Of DataGridView)(f, "DataGridView1")
+    End Function
+
+    ''' <summary>The text of a message box as Mono's MessageBox form holds it.</summary>
+    Private Shared Function MessageText(box As Form) As String
+        Return CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box))
+    End Function
+
+    ''' <summary>
+    ''' File > Export/Import > Export Sheets without Office: every group ticked, Next, the target
+    ''' file, Export; returns the message the export ends with.
+    ''' </summary>
+    Private Function ExportAll(target As String) As String
+        Dim message As String = Nothing
+        Using dlg As New frmExportSheets,
+              driver As New DialogDriver(
+                Sub(f)
+                    For Each row As DataGridViewRow In Grid(f).Rows
+                        row.Cells(2).Value = True
+                    Next
+                    DialogDriver.Click("NextButton")(f)
+                    DialogDriver.Find(Of TextBox)(f, "SaveLocTextBox").Text = target
+                    f.BeginInvoke(Sub() DialogDriver.Click("NextButton")(f))
+                End Sub,
+                Sub(box)
+                    message = MessageText(box)
+                    box.Close()
+                    dlg.Close()
+                End Sub)
+            dlg.pMainForm = m_Main
+            dlg.InitTabPageIndex = 0
+            dlg.ShowDialog()
+            Assert.Empty(driver.Errors)
+        End Using
+        Return message
+    End Function
+
+    <Fact>
+    Public Sub ExportWritesAWorkbookWithTheTableOfContentsTheSheetsAndTheAnswers()
+        Dim plan As clsIMDFile = OpenPlan()
+        plan.DatabaseInst.ExecuteNonQuery("UPDATE UserText SET Answer = '{\rtf1 Started in 1999 in a garage.\par}' WHERE NodeID = 3")
+        Dim target As String = Path.Combine(m_Folder, "Exp_Plan.xls")
+        Assert.Equal("Exported successfully!", ExportAll(target))
+        Using stream As New FileStream(target, FileMode.Open, FileAccess.Read)
+            Dim book As New NPOI.HSSF.UserModel.HSSFWorkbook(stream)
+            Assert.Equal("Table of Content", book.GetSheetName(0))
+            Dim toc As NPOI.SS.UserModel.ISheet = book.GetSheet("Table of Content")
+            Assert.Equal("Company Overview", toc.GetRow(3).GetCell(2).StringCellValue)
+            Assert.Equal("Background", toc.GetRow(4).GetCell(3).StringCellValue)
+            Dim index As NPOI.SS.UserModel.ISheet = book.GetSheet("IndexTable")
+            Assert.True(book.IsSheetVeryHidden(book.GetSheetIndex(index)))
+            Dim indexRows = Enumerable.Range(1, 5).Select(Function(r) index.GetRow(r).GetCell(1).StringCellValue & "|" & index.GetRow(r).GetCell(2).NumericCellValue & "|" & index.GetRow(r).GetCell(4).StringCellValue)
+            Assert.Equal({"Background|3|RTF", "Products and Services|4|RTF", "Quality Objectives|6|RTF", "Responsibilities|7|RTF", "Budget|9|WS"}, indexRows)
+            Dim texts = CType(book.GetSheet("Background").DrawingPatriarch, NPOI.HSSF.UserModel.HSSFPatriarch).Children.OfType(Of NPOI.HSSF.UserModel.HSSFTextbox)().Select(Function(t) t.String.String.Trim()).ToArray()
+            Assert.Equal({"How did the business start, and where does it stand today?", "Started in 1999 in a garage."}, texts)
+            Assert.False(book.IsSheetHidden(book.GetSheetIndex("Budget")) OrElse book.IsSheetVeryHidden(book.GetSheetIndex("Budget")))
+        End Using
+    End Sub
+
+End Class
