@@ -115,4 +115,53 @@ Public Class DataExchangeJobTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ImportOfAnExportedWorkbookTakesTheChangedAnswerIntoThePlan()
+        Dim plan As clsIMDFile = OpenPlan()
+        Dim exported As String = Path.Combine(m_Folder, "Exp_Plan.xls")
+        Assert.Equal("Exported successfully!", ExportAll(exported))
+        Dim changed As String = Path.Combine(m_Folder, "Changed.xls")
+        Using source As New FileStream(exported, FileMode.Open, FileAccess.Read)
+            Dim book As New NPOI.HSSF.UserModel.HSSFWorkbook(source)
+            Dim answer = CType(book.GetSheet("Products and Services").DrawingPatriarch, NPOI.HSSF.UserModel.HSSFPatriarch).Children.OfType(Of NPOI.HSSF.UserModel.HSSFTextbox)().ElementAt(1)
+            answer.String = New NPOI.HSSF.UserModel.HSSFRichTextString("Quality audits every spring.")
+            Using target As New FileStream(changed, FileMode.Create)
+                book.Write(target)
+            End Using
+        End Using
+
+        Dim message As String = Nothing
+        Dim listed As Boolean
+        Using dlg As New frmImportSheets,
+              driver As New DialogDriver(
+                Sub(f)
+                    dlg.ImpFilePathTextBox.Text = changed
+                    dlg.Timer2.Enabled = True
+                End Sub,
+                Sub(box)
+                    message = MessageText(box)
+                    box.Close()
+                    dlg.Close()
+                End Sub)
+            AddHandler dlg.Panel2.VisibleChanged,
+                Sub()
+                    If listed OrElse Not dlg.Panel2.Visible Then Return
+                    listed = True
+                    For Each row As DataGridViewRow In dlg.DataGridView1.Rows
+                        row.Cells(2).Value = True
+                    Next
+                    dlg.NextButton.PerformClick()
+                    dlg.BeginInvoke(Sub() dlg.NextButton.PerformClick())
+                End Sub
+            dlg.pForm = m_Main
+            dlg.WorkbookView1 = m_Main.WorkbookView1
+            dlg.InitTabPageIndex = 0
+            dlg.ShowDialog()
+            Assert.Empty(driver.Errors)
+        End Using
+        Assert.Equal("Imported successfully!", message)
+        Dim stored As String = CStr(plan.DatabaseInst.ExecuteReader("SELECT Answer FROM UserText WHERE NodeID = 4").Rows(0)(0))
+        Assert.Contains("Quality audits every spring.", stored)
+    End Sub
+
 End Class
