@@ -164,4 +164,45 @@ Public Class DataExchangeJobTests
         Assert.Contains("Quality audits every spring.", stored)
     End Sub
 
+    <Fact>
+    Public Sub MainSpreadsheetUpdateStoresTheChosenWorkbookProtectedInThePlan()
+        Dim copy As String = Path.Combine(m_Folder, "Plan.qaf")
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "IMD Template", "Sample Plan.qaf"), copy)
+        Dim workbook As String = Path.Combine(m_Folder, "Master.xls")
+        Dim book As New NPOI.HSSF.UserModel.HSSFWorkbook
+        book.CreateSheet("Cash Flow").CreateRow(0).CreateCell(0).SetCellValue("Opening balance")
+        Using target As New FileStream(workbook, FileMode.Create)
+            book.Write(target)
+        End Using
+
+        Dim message As String = Nothing
+        Dim result As DialogResult
+        Using dlg As New frmImportXLSToMDB,
+              driver As New DialogDriver(
+                Sub(f)
+                    dlg.XLSTextBox.Text = workbook
+                    f.BeginInvoke(Sub() dlg.UpdateButton.PerformClick())
+                End Sub,
+                Sub(box)
+                    message = MessageText(box)
+                    box.Close()
+                End Sub)
+            dlg.MDIParent1Form = m_Parent
+            dlg.IMDFilePath = copy
+            result = dlg.ShowDialog()
+            Assert.Empty(driver.Errors)
+        End Using
+        Assert.Equal("Updated successfully!", message)
+        Assert.Equal(DialogResult.OK, result)
+
+        Dim plan As New clsIMDFile(copy)
+        Dim storedPath As String = Nothing
+        Dim storedName As String = Nothing
+        Assert.True(plan.DatabaseInst.ReadXLSFromAccessAsBLOB(storedPath, storedName))
+        Assert.Equal("Master.xls", storedName)
+        Dim stored As SpreadsheetGear.IWorkbook = SpreadsheetGear.Factory.GetWorkbook(storedPath)
+        Assert.Equal("Opening balance", CStr(stored.Worksheets("Cash Flow").Cells(0, 0).Value))
+        Assert.True(stored.Worksheets("Cash Flow").ProtectContents)
+    End Sub
+
 End Class
