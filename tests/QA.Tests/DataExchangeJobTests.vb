@@ -205,4 +205,33 @@ Public Class DataExchangeJobTests
         Assert.True(stored.Worksheets("Cash Flow").ProtectContents)
     End Sub
 
+    <Fact>
+    Public Sub MasterReportTemplateAddedAndMovedUpIsStoredFirstWithItsContent()
+        Dim copy As String = Path.Combine(m_Folder, "Plan.qaf")
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "IMD Template", "Sample Plan.qaf"), copy)
+        Dim plan As New clsIMDFile(copy)
+        plan.SelProfileID = -1
+        Dim template As String = Path.Combine(m_Folder, "Scope.rtf")
+        File.WriteAllText(template, "{\rtf1 Scope of the system\par}")
+
+        Using dlg As New frmImportMultiMRTFToMDB(plan),
+              driver As New DialogDriver(
+                Sub(f)
+                    dlg.GrpTextBox.Text = "Scope"
+                    dlg.FNameTextBox.Text = "Scope.rtf"
+                    dlg.FNameTextBox.Tag = template
+                    dlg.AddButton.PerformClick()
+                    dlg.UpButton.PerformClick()
+                    dlg.OKButton.PerformClick()
+                End Sub)
+            dlg.MDIParent1Form = m_Parent
+            dlg.ShowDialog()
+            Assert.Empty(driver.Errors)
+        End Using
+
+        Dim stored As DataTable = plan.DatabaseInst.ExecuteReader("SELECT * FROM MasterRTFContent ORDER BY FileOrder")
+        Assert.Equal({"Scope|Scope.rtf|1", "Group 1|Title.rtf|2"}, stored.Rows.Cast(Of DataRow)().Select(Function(r) r("SecGroup") & "|" & r("FileName") & "|" & r("FileOrder")))
+        Assert.StartsWith("{\rtf1 Scope of the system\par}", Text.Encoding.ASCII.GetString(CType(stored.Rows(0)("Content"), Byte())))
+    End Sub
+
 End Class
