@@ -27,7 +27,7 @@ Public Class DataExchangeJobTests
         Directory.Delete(m_Folder, True)
     End Sub
 
-    ''' <summary>The plan loaded in frmMain on its whole tree, with the scratch editor frmMain's Load makes.</summary>
+    ''' <summary>The plan set in frmMain on its whole tree with its workbook open, as File > Open leaves it, and the scratch editor frmMain's Load makes.</summary>
     Private Function OpenPlan() As clsIMDFile
         Dim copy As String = Path.Combine(m_Folder, "Plan.qaf")
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "IMD Template", "Sample Plan.qaf"), copy)
@@ -43,21 +43,14 @@ Public Class DataExchangeJobTests
         Return plan
     End Function
 
-    ''' <summary>Runs the call, then pumps messages until the driver has no step left.</summary>
-    Private Shared Sub RunUntilAnswered(driver As DialogDriver, start As Action)
-        start()
-        Dim deadline As Date = Now.AddSeconds(30)
-        Do While driver.StepsLeft > 0 AndAlso Now < deadline
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        Loop
-        Assert.Empty(driver.Errors)
-        Assert.Equal(0, driver.StepsLeft)
-    End Sub
-
     Private Shared Function Grid(f As Form) As DataGridView
         Return DialogDriver.Find(Of DataGridView)(f, "DataGridView1")
     End Function
+
+    ''' <summary>Closes a further message box that a failing job shows after its first one.</summary>
+    Private Shared Sub CloseBox(box As Form)
+        box.Close()
+    End Sub
 
     ''' <summary>The text of a message box as Mono's MessageBox form holds it.</summary>
     Private Shared Function MessageText(box As Form) As String
@@ -84,7 +77,8 @@ Public Class DataExchangeJobTests
                     message = MessageText(box)
                     box.Close()
                     dlg.Close()
-                End Sub)
+                End Sub,
+                AddressOf CloseBox, AddressOf CloseBox)
             dlg.pMainForm = m_Main
             dlg.InitTabPageIndex = 0
             dlg.ShowDialog()
@@ -142,7 +136,8 @@ Public Class DataExchangeJobTests
                     message = MessageText(box)
                     box.Close()
                     dlg.Close()
-                End Sub)
+                End Sub,
+                AddressOf CloseBox, AddressOf CloseBox)
             AddHandler dlg.Panel2.VisibleChanged,
                 Sub()
                     If listed OrElse Not dlg.Panel2.Visible Then Return
@@ -186,7 +181,9 @@ Public Class DataExchangeJobTests
                 Sub(box)
                     message = MessageText(box)
                     box.Close()
-                End Sub)
+                    dlg.Close()
+                End Sub,
+                AddressOf CloseBox, AddressOf CloseBox)
             dlg.MDIParent1Form = m_Parent
             dlg.IMDFilePath = copy
             result = dlg.ShowDialog()
@@ -214,20 +211,30 @@ Public Class DataExchangeJobTests
         Dim template As String = Path.Combine(m_Folder, "Scope.rtf")
         File.WriteAllText(template, "{\rtf1 Scope of the system\par}")
 
+        Dim failure As String = Nothing
         Using dlg As New frmImportMultiMRTFToMDB(plan),
               driver As New DialogDriver(
                 Sub(f)
                     dlg.GrpTextBox.Text = "Scope"
                     dlg.FNameTextBox.Text = "Scope.rtf"
                     dlg.FNameTextBox.Tag = template
-                    dlg.AddButton.PerformClick()
-                    dlg.UpButton.PerformClick()
-                    dlg.OKButton.PerformClick()
-                End Sub)
+                    f.BeginInvoke(Sub()
+                                      dlg.AddButton.PerformClick()
+                                      dlg.UpButton.PerformClick()
+                                      dlg.OKButton.PerformClick()
+                                  End Sub)
+                End Sub,
+                Sub(box)
+                    failure = MessageText(box)
+                    box.Close()
+                    dlg.Close()
+                End Sub,
+                AddressOf CloseBox, AddressOf CloseBox)
             dlg.MDIParent1Form = m_Parent
             dlg.ShowDialog()
             Assert.Empty(driver.Errors)
         End Using
+        Assert.Null(failure)
 
         Dim stored As DataTable = plan.DatabaseInst.ExecuteReader("SELECT * FROM MasterRTFContent ORDER BY FileOrder")
         Assert.Equal({"Scope|Scope.rtf|1", "Group 1|Title.rtf|2"}, stored.Rows.Cast(Of DataRow)().Select(Function(r) r("SecGroup") & "|" & r("FileName") & "|" & r("FileOrder")))
