@@ -82,9 +82,25 @@ Public Class AuthoringJobTests
         Assert.Equal(0, driver.StepsLeft)
     End Sub
 
-    Private Function Member(Of T)(name As String) As T
-        Dim field As FieldInfo = GetType(frmMain).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance)
-        Return CType(field.GetValue(m_Main), T)
+    Private Function TreeNode(text As String) As Node
+        Return AllNodes(m_Main.TreeControl1.Nodes).First(Function(n) n.Text = text)
+    End Function
+
+    Private Shared Function AllNodes(nodes As NodeCollection) As IEnumerable(Of Node)
+        Return nodes.Cast(Of Node)().SelectMany(Function(n) {n}.Concat(AllNodes(n.Nodes)))
+    End Function
+
+    Private Sub EnterAuthorMode()
+        m_Main.ShowButtonsToolStripButton.PerformClick()
+        m_Main.AuthorModeToolStripButton.PerformClick()
+    End Sub
+
+    Private Function Grid(f As Form) As DataGridView
+        Return DialogDriver.Find(Of DataGridView)(f, "DataGridView1")
+    End Function
+
+    Private Shared Function RowOf(grid As DataGridView, nodeName As String) As DataGridViewRow
+        Return grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = nodeName)
     End Function
 
     Private Function TreeNodeRow(nodeID As Integer) As DataRow
@@ -97,8 +113,7 @@ Public Class AuthoringJobTests
         Assert.True(m_Main.ShowButtonsToolStripButton.Available)
         Assert.False(m_Main.CustomizeToolStripMenuItem.Available)
 
-        m_Main.ShowButtonsToolStripButton.PerformClick()
-        m_Main.AuthorModeToolStripButton.PerformClick()
+        EnterAuthorMode()
 
         Assert.True(tree.AutoEdit)
         Assert.True(m_Main.CustomizeToolStripMenuItem.Available)
@@ -108,6 +123,55 @@ Public Class AuthoringJobTests
         m_Main.AuthorModeToolStripButton.PerformClick()
         Assert.False(tree.AutoEdit)
         Assert.False(m_Main.CustomizeToolStripMenuItem.Available)
+    End Sub
+
+    <Fact>
+    Public Sub NewQuestionInAGroupIsAddedLastAndUpMovesItAboveItsSibling()
+        EnterAuthorMode()
+        m_Main.TreeControl1.SelectedNode = TreeNode("Company Overview")
+        m_Main.NewQuestionToolStripMenuItem.PerformClick()
+
+        Dim group As Node = TreeNode("Company Overview")
+        Dim added As Node = group.Nodes(group.Nodes.Count - 1)
+        Dim addedID As Integer = CType(added.Tag, clsTreeView.TNodeInfo).NodeID
+        Assert.Equal(3, group.Nodes.Count)
+        Assert.Equal(added.Text, TreeNodeRow(addedID)("NodeName"))
+        Assert.Equal(Of Object)(2, TreeNodeRow(addedID)("PNodeID"))
+
+        m_Main.TreeControl1.SelectedNode = added
+        m_Main.UpToolStripMenuItem.PerformClick()
+
+        Assert.Equal({"Background", added.Text, "Products and Services"}, group.Nodes.Cast(Of Node)().Select(Function(n) n.Text))
+        Assert.Equal(Of Object)(2, TreeNodeRow(addedID)("NodeOrder"))
+        Assert.Equal(Of Object)(3, TreeNodeRow(4)("NodeOrder"))
+    End Sub
+
+    <Fact>
+    Public Sub SampleTextAllowedForATickedQuestionOnly()
+        EnterAuthorMode()
+        Using driver As New DialogDriver(Sub(f)
+                                             RowOf(Grid(f), "Responsibilities").Cells(2).Value = True
+                                             DialogDriver.Click("btnOK")(f)
+                                         End Sub)
+            RunUntilAnswered(driver, AddressOf m_Main.AllowSamplTxInTreeNodesAdminToolStripMenuItem.PerformClick)
+        End Using
+        Assert.Equal(Of Object)(1, TreeNodeRow(7)("AllowSampTx"))
+        Assert.Equal(DBNull.Value, TreeNodeRow(6)("AllowSampTx"))
+    End Sub
+
+    <Fact>
+    Public Sub WorksheetLeftOutOfTheExportIsMarkedHidden()
+        EnterAuthorMode()
+        Dim listed As New List(Of String)
+        Using driver As New DialogDriver(Sub(f)
+                                             listed.AddRange(Grid(f).Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(1).Value)))
+                                             RowOf(Grid(f), "Budget").Cells(2).Value = True
+                                             DialogDriver.Click("btnOK")(f)
+                                         End Sub)
+            RunUntilAnswered(driver, AddressOf m_Main.ShowHideWorksheetInExportAdminToolStripMenuItem.PerformClick)
+        End Using
+        Assert.DoesNotContain("Background", listed)
+        Assert.Equal(1, CInt(TreeNodeRow(9)("HideWS")))
     End Sub
 
 End Class
