@@ -174,4 +174,51 @@ Public Class AuthoringJobTests
         Assert.Equal(1, CInt(TreeNodeRow(9)("HideWS")))
     End Sub
 
+    <Fact>
+    Public Sub NewGroupFromTreeViewAdministrationIsStoredAfterTheLastGroup()
+        EnterAuthorMode()
+        Using driver As New DialogDriver(Sub(f)
+                                             DialogDriver.Click("btnAdd")(f)
+                                             DialogDriver.Click("btnOK")(f)
+                                         End Sub)
+            RunUntilAnswered(driver, AddressOf m_Main.TreeViewAdminToolStripMenuItem.PerformClick)
+        End Using
+        Dim group As DataRow = m_Plan.DatabaseInst.ExecuteReader("SELECT * FROM TreeNodes WHERE NodeID = 10").Rows(0)
+        Assert.Equal("NoName", group("NodeName"))
+        Assert.Equal("Group", group("NodeType"))
+        Assert.Equal(Of Object)(0, group("PNodeID"))
+        Assert.Equal(Of Object)(5, group("NodeOrder"))
+    End Sub
+
+    <Fact>
+    Public Sub NewProfileGetsItsOwnCopyOfTheTree()
+        ' The subscription file Easy Interface opens beside the program (here a temp copy of it),
+        ' and the resource table it adds to the plan.
+        Dim subsCopy As String = Path.Combine(m_Folder, "sub.dat")
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "sub.dat"), subsCopy)
+        Dim subs As SubsDbFile = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(SubsDbFile)), SubsDbFile)
+        Dim subsDatabase As New clsDatabase(subsCopy, "", "")
+        GetType(SubsDbFile).GetField("_databaseInst", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(subs, subsDatabase)
+        m_Main.SubsDbFileInst = subs
+        m_Plan.DatabaseInst.ExecuteNonQuery("CREATE TABLE ResourceFiles (ResourceFilesID AUTOINCREMENT PRIMARY KEY, ResTitle TEXT(100), ResFilePath MEMO, UniqueID TEXT(50), SaleItemID TEXT(50), Description MEMO)")
+        Subscription.imdDatabase = m_Plan.DatabaseInst
+        Subscription.subsDatabase = subsDatabase
+        EnterAuthorMode()
+        Using driver As New DialogDriver(Sub(f)
+                                             DialogDriver.Find(Of TextBox)(f, "NewProfTextBox").Text = "Auditors"
+                                             ' The Profile page, which activating the dialog selects.
+                                             DialogDriver.Find(Of ToolStrip)(f, "ToolStrip1").Items("ProfileToolStripButton").PerformClick()
+                                             DialogDriver.Click("AddNewProfButton")(f)
+                                             DialogDriver.Click("CloseButton")(f)
+                                         End Sub),
+              dlg As New frmProfileManager
+            dlg.pForm = m_Main
+            RunUntilAnswered(driver, Sub() dlg.ShowDialog())
+        End Using
+        Dim profile As DataRow = m_Plan.DatabaseInst.ExecuteReader("SELECT * FROM Profile").Rows.Cast(Of DataRow)().Single()
+        Assert.Equal("Auditors", profile("ProfileName"))
+        Dim tree As DataTable = m_Plan.DatabaseInst.ExecuteReader("SELECT * FROM TreeNodesInst WHERE ProfileID = " & CInt(profile("ProfileID")) & " ORDER BY NodeID")
+        Assert.Equal(Enumerable.Range(1, 9), tree.Rows.Cast(Of DataRow)().Select(Function(r) CInt(r("NodeID"))))
+    End Sub
+
 End Class
