@@ -1,14 +1,13 @@
 Imports System.Reflection
 Imports System.Windows.Forms
-Imports BRADANOR_Product_Activation
 Imports Crownwood.DotNetMagic.Controls
 Imports QAProduct
 
 ''' <summary>
-''' The authoring jobs (author mode, the question tree, groups, per-node flags, profiles, module
-''' buttons) run from the Write the Plan window as the program opens it: frmMain shown inside
-''' MDIParent1 on a temp copy of the shipped template, with AuthorMode.txt's flag set; modal
-''' dialogs are answered by a DialogDriver while the test pumps messages.
+''' The authoring jobs (author mode, the question tree, groups, per-node flags, profiles) run from
+''' the Write the Plan window as the program opens it on a temp copy of the shipped template, with
+''' AuthorMode.txt's flag set; modal dialogs are answered by a DialogDriver while the test pumps
+''' messages.
 ''' </summary>
 <Collection("UI")>
 Public Class AuthoringJobTests
@@ -22,7 +21,7 @@ Public Class AuthoringJobTests
 
     ''' <summary>
     ''' Opens Write the Plan as MDIParent1 does for its toolbar button after New on the template
-    ''' (plan on its whole tree, product info read as the splash screen reads it).
+    ''' (plan on its whole tree, no profile).
     ''' </summary>
     Public Sub New()
         Directory.CreateDirectory(m_Folder)
@@ -57,6 +56,7 @@ Public Class AuthoringJobTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Module1.gbShowButton = False
+        Module1.IsNewPiracy = False
         m_Main.Dispose()
         m_Parent.Dispose()
         m_Easy.Dispose()
@@ -95,7 +95,7 @@ Public Class AuthoringJobTests
         m_Main.AuthorModeToolStripButton.PerformClick()
     End Sub
 
-    Private Function Grid(f As Form) As DataGridView
+    Private Shared Function Grid(f As Form) As DataGridView
         Return DialogDriver.Find(Of DataGridView)(f, "DataGridView1")
     End Function
 
