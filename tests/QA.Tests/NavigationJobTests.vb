@@ -64,6 +64,8 @@ Public Class NavigationJobTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' A timer left running by the job may still open a box; it is answered while the guard runs.
+        Pump()
         m_Guard.Dispose()
         ' Closing the shell ends the program (MDIParent1_FormClosed calls End), so it is only hidden.
         m_Shell.Hide()
