@@ -215,9 +215,10 @@ Public Class frmReportGenWizard2
   ''' Runs each time the form is activated. The label width is computed in Double and converted on
   ''' assignment, so a 451-pixel panel gives 150. Jumping to the blank page 3 first forces
   ''' SelectionChanged to fire even when the target page is already selected, so the toolbar checks
-  ''' and Back/Next states are refreshed.
+  ''' and Back/Next states are refreshed. Shown runs it too: Mono raises Activated only when a
+  ''' window manager gives the dialog the focus.
   ''' </summary>
-  Private Sub frmReportGenWizard2_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Activated
+  Private Sub frmReportGenWizard2_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Activated, Me.Shown
     HDRFTRLabel.Width = Panel1.Width / 3
     TabControl1.SelectedIndex = 3
     TabControl1.SelectedIndex = m_TabCtrlSelIndex
