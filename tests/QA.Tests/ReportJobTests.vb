@@ -293,4 +293,17 @@ Public Class ReportJobTests
         Assert.True(m_Main.ExportReportToolStripMenuItem.Enabled)
     End Sub
 
+    <Fact>
+    Public Sub MasterTemplateOpensInTheEditorFromTheTemplateManager()
+        ClickWith(m_Main.MasterReportTemplatertfAdminToolStripMenuItem,
+                  Sub(f)
+                      Dim manager As frmImportMultiMRTFToMDB = CType(f, frmImportMultiMRTFToMDB)
+                      manager.MasterRTFListView.Items(0).Selected = True
+                      manager.EditButton.PerformClick()
+                  End Sub)
+        Assert.Empty(m_Messages)
+        Assert.Equal("RTemplate", m_Main.MTern.Tag)
+        Assert.Contains("Quality Manual", m_Main.MTern.Data)
+    End Sub
+
 End Class
