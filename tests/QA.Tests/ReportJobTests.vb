@@ -49,7 +49,8 @@ Public Class ReportJobTests
         Dim plan As String = Path.Combine(m_Folder, "Plan.qaf")
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "IMD Template", "Sample Plan.qaf"), plan)
         m_Parent = New MDIParent1(Module1.PSettingsINIFileName)
-        ' The parent's window exists but is not loaded: its Load starts the activation chain.
+        ' The parent's window exists but is not loaded (its Load starts the activation chain), so
+        ' the children are not loaded by Show: their Load handlers are run here.
         GetType(Control).GetMethod("CreateHandle", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m_Parent, Nothing)
         Using driver As New DialogDriver(AddressOf Answer)
             m_Easy.MdiParent = m_Parent
@@ -70,6 +71,7 @@ Public Class ReportJobTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        Module1.IsNewPiracy = False
         m_Main.Dispose()
         m_Easy.Dispose()
         m_Parent.Dispose()
@@ -135,9 +137,7 @@ Public Class ReportJobTests
     ''' <summary>A step for the program's own Save dialog: types the file name and saves.</summary>
     Private Shared Function SaveAs(fileName As String) As Action(Of Form)
         Return Sub(f)
-                   Dim nameBox As Control = f.Controls.Find("fileNameComboBox", True).DefaultIfEmpty(Nothing).First()
-                   If nameBox Is Nothing Then nameBox = AllControls(f).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
-                   nameBox.Text = fileName
+                   AllControls(f).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = fileName
                    AllControls(f).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Save").PerformClick()
                End Sub
     End Function
