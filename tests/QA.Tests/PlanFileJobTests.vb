@@ -256,6 +256,38 @@ Public Class PlanFileJobTests
     End Sub
 
     <Fact>
+    Public Sub SaveAsCopiesThePlanAndGoesOnInTheCopy()
+        Dim plan As String = OpenedPlan("Plan.qaf")
+        Dim copy As String = Path.Combine(m_Folder, "Copy.qaf")
+
+        RunAnswering(AddressOf m_Parent.SaveAsToolStripMenuItem.PerformClick, ChooseFile(copy))
+
+        Assert.True(File.Exists(copy))
+        Assert.True(File.Exists(plan))
+        Assert.Equal(copy, Child(Of frmEasyInterface)().IMDFileInst.IMDFilePath)
+        Assert.Equal(copy, RecentFiles()(0))
+    End Sub
+
+    <Fact>
+    Public Sub CheckForUpdatesWithNoServerSaysThereAreNone()
+        OpenedPlan("Plan.qaf")
+        Dim caption As String = Nothing
+        Dim buttons As String() = Nothing
+
+        RunAnswering(AddressOf m_Parent.CheckForUpdatesToolStripMenuItem.PerformClick,
+                     Sub(f)
+                         caption = f.Text
+                         buttons = AllControls(f).OfType(Of Button)().Select(Function(b) b.Text).ToArray()
+                         f.Close()
+                     End Sub)
+
+        ' "No updates available." has only OK; an update on offer would ask Yes or No.
+        Assert.Equal("QA", caption)
+        Assert.Equal({"OK"}, buttons)
+        Assert.False(File.Exists(Path.Combine(Application.StartupPath, "MAUS ClientUpdater.exe.config")))
+    End Sub
+
+    <Fact>
     Public Sub CompanyDetailsAreShownAgainAndReplacedByTheNewOnes()
         Dim fill = Function(name As String) As Action(Of Form)
                        Return Sub(f)
