@@ -288,6 +288,42 @@ Public Class PlanFileJobTests
     End Sub
 
     <Fact>
+    Public Sub SaveAsTemplatePutsThePlanAmongTheTemplatesAndOpensIt()
+        Dim template As String = Path.Combine(Application.StartupPath, "IMD Template", "Audit Plan.qaf")
+        m_Placed.Add(template)
+        OpenedPlan("Plan.qaf")
+        Dim main As frmMain = WritingIn("Background", "Founded in 1990.")
+
+        RunAnswering(AddressOf main.SaveAsTemplateAdminToolStripMenuItem.PerformClick,
+                     ButtonCalled("Yes"),
+                     Sub(f)
+                         DialogDriver.Find(Of TextBox)(f, "TemplateNameTextBox").Text = "Audit Plan"
+                         DialogDriver.Click("btnOK")(f)
+                     End Sub)
+
+        Assert.Contains("Founded in 1990.", Answer(template, 3))
+        Assert.Equal(template, Child(Of frmEasyInterface)().IMDFileInst.IMDFilePath.Replace("\"c, "/"c))
+    End Sub
+
+    <Fact>
+    Public Sub ExitAsksToSaveTheEditedSectionThenClosesTheProgram()
+        Dim plan As String = OpenedPlan("Plan.qaf")
+        WritingIn("Responsibilities", "The quality manager.")
+        Dim splash As New SplashScreen
+        m_Parent.pForm = splash
+
+        RunAnswering(AddressOf m_Parent.ExitToolStripMenuItem.PerformClick, ButtonCalled("Yes"))
+
+        Assert.Contains("The quality manager.", Answer(plan, 7))
+        Assert.False(m_Parent.Visible)
+        splash.Dispose()
+    End Sub
+
+    Private Shared Function ButtonCalled(caption As String) As Action(Of Form)
+        Return Sub(f) AllControls(f).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = caption).PerformClick()
+    End Function
+
+    <Fact>
     Public Sub CompanyDetailsAreShownAgainAndReplacedByTheNewOnes()
         Dim fill = Function(name As String) As Action(Of Form)
                        Return Sub(f)
