@@ -954,7 +954,12 @@ End Class
         ''' </summary>
         Public Sub LaunchSampleManualPDF()
             If File.Exists(Application.StartupPath & "\" & Module1.ProdSampleManualPDF) Then
-                Process.Start(Application.StartupPath & "\" & Module1.ProdSampleManualPDF)
+                ' As in LaunchHelpPDF: on Unix xdg-open is given the document.
+                If Environment.OSVersion.Platform = PlatformID.Unix Then
+                    Process.Start("xdg-open", """" & Path.Combine(Application.StartupPath, Module1.ProdSampleManualPDF) & """")
+                Else
+                    Process.Start(Application.StartupPath & "\" & Module1.ProdSampleManualPDF)
+                End If
             End If
         End Sub
 
