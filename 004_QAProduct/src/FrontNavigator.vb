@@ -1145,7 +1145,7 @@ Public Class FrontNavigator
 
     ''' <summary>
     ''' Opens the selected file with the shell's default handler for its full path. Folder nodes
-    ''' have no Tag and are ignored; a node whose file is gone makes Process.Start throw.
+    ''' have no Tag and are ignored; a node whose file is gone makes OpenDocument throw on Windows.
     ''' </summary>
     Private Sub _treeControl1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _treeControl1.DoubleClick
         Dim resInfo As ResTreeNodeInfo
@@ -1156,7 +1156,7 @@ Public Class FrontNavigator
                 resInfo = DirectCast(_treeControl1.SelectedNode.Tag, ResTreeNodeInfo)
                 uid = resInfo.uniqueId
                 resFileInfo = resInfo.resFileInfo
-                System.Diagnostics.Process.Start(resFileInfo.FullName)
+                OpenDocument(resFileInfo.FullName)
             End If
         End If
     End Sub

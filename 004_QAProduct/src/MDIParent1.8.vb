@@ -939,13 +939,7 @@ End Class
         ''' </summary>
         Public Sub LaunchHelpPDF()
             If File.Exists(Application.StartupPath & "\" & Module1.ProdHelpFile) Then
-                ' Mono starts no document through the shell (it throws "Access denied"): on Unix the
-                ' desktop's opener, xdg-open, is given the file.
-                If Environment.OSVersion.Platform = PlatformID.Unix Then
-                    Process.Start("xdg-open", """" & Path.Combine(Application.StartupPath, Module1.ProdHelpFile) & """")
-                Else
-                    Process.Start(Application.StartupPath & "\" & Module1.ProdHelpFile)
-                End If
+                OpenDocument(Application.StartupPath & "\" & Module1.ProdHelpFile)
             End If
         End Sub
 
@@ -954,14 +948,21 @@ End Class
         ''' </summary>
         Public Sub LaunchSampleManualPDF()
             If File.Exists(Application.StartupPath & "\" & Module1.ProdSampleManualPDF) Then
-                ' As in LaunchHelpPDF: on Unix xdg-open is given the document.
-                If Environment.OSVersion.Platform = PlatformID.Unix Then
-                    Process.Start("xdg-open", """" & Path.Combine(Application.StartupPath, Module1.ProdSampleManualPDF) & """")
-                Else
-                    Process.Start(Application.StartupPath & "\" & Module1.ProdSampleManualPDF)
-                End If
+                OpenDocument(Application.StartupPath & "\" & Module1.ProdSampleManualPDF)
             End If
         End Sub
+
+        ''' <summary>
+        ''' Opens a document with the program the system associates with it and returns the process
+        ''' started, if any. Mono starts no document through the shell (it throws "Access denied"):
+        ''' on Unix the desktop's opener, xdg-open, is given the file, its backslashes made slashes.
+        ''' </summary>
+        Public Function OpenDocument(ByVal FilePath As String) As Process
+            If Environment.OSVersion.Platform = PlatformID.Unix Then
+                Return Process.Start("xdg-open", """" & FilePath.Replace("\", "/") & """")
+            End If
+            Return Process.Start(FilePath)
+        End Function
 
         ''' <summary>
         ''' Used to get the desired RGB from 3 RGB values in one long number

@@ -1608,9 +1608,9 @@ Public Class clsManual
 
         If PlanSet.PlanSettings.HTML = True Then
             If PlanSet.PlanSettings.Frames = True Then
-                System.Diagnostics.Process.Start(m_SelHTMLFilePath & "\" & "default.htm")
+                OpenDocument(m_SelHTMLFilePath & "\" & "default.htm")
             Else
-                System.Diagnostics.Process.Start(m_SelHTMLFilePath & "\" & "Manual.htm")
+                OpenDocument(m_SelHTMLFilePath & "\" & "Manual.htm")
             End If
         End If
     End Sub

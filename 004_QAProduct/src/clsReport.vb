@@ -1621,7 +1621,7 @@ Public Class clsReport
     Private Sub m_Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_Timer1.Tick
         m_Timer1.Enabled = False
         Try
-            Process.Start(m_SelHTMLFilePath & "\default.htm")
+            OpenDocument(m_SelHTMLFilePath & "\default.htm")
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show(ex.Message, "Error in m_Timer1_Tick", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error, System.Windows.Forms.MessageBoxDefaultButton.Button1)
         Finally

@@ -379,12 +379,12 @@ Public Class frmExportSheets
 
     ''' <summary>
     ''' One-shot: it is enabled after a successful export and turns itself off before opening the
-    ''' file with Process.Start, which uses the program registered for the file's extension.
+    ''' file with OpenDocument, which uses the program registered for the file's extension.
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Me.Timer1.Enabled = False
         If File.Exists(Me.SaveLocTextBox.Text) Then
-            Process.Start(Me.SaveLocTextBox.Text)
+            OpenDocument(Me.SaveLocTextBox.Text)
         End If
     End Sub
 

@@ -123,7 +123,7 @@ Partial Public Class frmMain
                                     '04-05-10
                                     If m_MTern.SaveTerFile(SaveFileDialog1.FileName) Then
                                         If System.IO.File.Exists(SaveFileDialog1.FileName) Then
-                                            Process.Start(SaveFileDialog1.FileName)
+                                            OpenDocument(SaveFileDialog1.FileName)
                                         End If
                                     End If
                                     '04-05-10
@@ -137,7 +137,7 @@ Partial Public Class frmMain
                                 If APanelCtrl.Tag = "Report" Then
                                     If m_MTern.SaveTerFile(SaveFileDialog1.FileName) Then
                                         If System.IO.File.Exists(SaveFileDialog1.FileName) Then
-                                            Process.Start(SaveFileDialog1.FileName)
+                                            OpenDocument(SaveFileDialog1.FileName)
                                         End If
                                     End If
                                 End If
@@ -151,7 +151,7 @@ Partial Public Class frmMain
                                     ' against the file not being written yet.
                                     If SaveReportAsPDF(SaveFileDialog1.FileName) Then
                                         If System.IO.File.Exists(SaveFileDialog1.FileName) Then
-                                            Process.Start(SaveFileDialog1.FileName)
+                                            OpenDocument(SaveFileDialog1.FileName)
                                         End If
                                     End If
                                 End If

@@ -533,7 +533,7 @@ Public Class frmModule
                     End Select
 
                     ' Opens the document with its associated application in a separate process.
-                    Process.Start(m_NavFilePath)
+                    OpenDocument(m_NavFilePath)
 
                 ElseIf FileExtension.ToLower = ".wmv" Then
                     ' Videos show the notes editor; the video itself plays in the parent's
@@ -591,7 +591,7 @@ Public Class frmModule
                         p.Kill()
                     Next
 
-                    Process.Start(m_NavFilePath)
+                    OpenDocument(m_NavFilePath)
                 ElseIf FileExtension.ToLower = ".swf" Then
                     'Launch the WEBBROWSER
                     TabControl1.TabPages.Item("WebBrowser").Selected = True

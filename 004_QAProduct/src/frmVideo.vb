@@ -12,7 +12,7 @@ Public Class frmVideo
         StopPlay()
         VideoLabel.Text = System.IO.Path.GetFileNameWithoutExtension(VideoFilePath)
         Me.Show()
-        m_PlayerProcess = Process.Start(New ProcessStartInfo(VideoFilePath) With {.UseShellExecute = True})
+        m_PlayerProcess = OpenDocument(VideoFilePath)
     End Sub
 
     Public Sub StopPlay()

@@ -59,9 +59,11 @@ Public Class DataExchangeJobTests
 
     ''' <summary>
     ''' File > Export/Import > Export Sheets without Office: every group ticked, Next, the target
-    ''' file, Export; returns the message the export ends with.
+    ''' file, Export; returns the message the export ends with. Given handedOn, the program's
+    ''' message loop then runs on until that file appears, as the dialog hands the export on from
+    ''' its timer after it has closed.
     ''' </summary>
-    Private Function ExportAll(target As String) As String
+    Private Function ExportAll(target As String, Optional handedOn As String = Nothing) As String
         Dim message As String = Nothing
         Using dlg As New frmExportSheets,
               driver As New DialogDriver(
@@ -82,6 +84,11 @@ Public Class DataExchangeJobTests
             dlg.pMainForm = m_Main
             dlg.InitTabPageIndex = 0
             dlg.ShowDialog()
+            Dim until As Date = Now.AddSeconds(20)
+            While handedOn IsNot Nothing AndAlso Not File.Exists(handedOn) AndAlso Now < until
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+            End While
             Assert.Empty(driver.Errors)
         End Using
         Return message
@@ -107,6 +114,29 @@ Public Class DataExchangeJobTests
             Assert.Equal({"How did the business start, and where does it stand today?", "Started in 1999 in a garage."}, texts)
             Assert.False(book.IsSheetHidden(book.GetSheetIndex("Budget")) OrElse book.IsSheetVeryHidden(book.GetSheetIndex("Budget")))
         End Using
+    End Sub
+
+    ''' <summary>
+    ''' Export Sheets to its end: after "Exported successfully!" the workbook is handed to the
+    ''' system's opener (an xdg-open put first on PATH that notes its argument) and the program's
+    ''' message loop goes on with no exception out of the dialog's timer.
+    ''' </summary>
+    <Fact>
+    Public Sub ExportSheetsHandsTheWorkbookToTheSystemAndTheProgramGoesOn()
+        OpenPlan()
+        Dim target As String = Path.Combine(m_Folder, "Exp_Plan.xls")
+        Dim handed As String = Path.Combine(m_Folder, "handed")
+        Dim opener As String = Path.Combine(m_Folder, "xdg-open")
+        File.WriteAllText(opener, "#!/bin/sh" & vbLf & "echo ""$1"" > '" & handed & ".tmp' && mv '" & handed & ".tmp' '" & handed & "'" & vbLf)
+        Process.Start("chmod", "+x " & opener).WaitForExit()
+        Dim searchPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", m_Folder & ":" & searchPath)
+        Try
+            Assert.Equal("Exported successfully!", ExportAll(target, handed))
+        Finally
+            Environment.SetEnvironmentVariable("PATH", searchPath)
+        End Try
+        Assert.Equal(target, File.ReadAllText(handed).Trim())
     End Sub
 
     <Fact>
