@@ -89,15 +89,14 @@ Partial Public Class MDIParent1
 		End If
         NewOpenForm = New frmNewOpen
         NewOpenForm.MDIParent1Form = Me
-        ' With a path argument present the dialog is not shown and the whole open sequence is
-        ' skipped.
-        If Not String.IsNullOrEmpty(m_FilePathArg) Then
-            GoTo CleanupAndExit
-        End If
+        ' A path argument (the plan the program was started with) is taken once as the existing
+        ' plan the dialog would have returned: the dialog is not shown and the plan is opened.
+        Dim PathArg As String = m_FilePathArg
+        m_FilePathArg = String.Empty
 
         NewOpenForm.InitTabPageIndex = InitTabPageIndex
-		NewOpenForm.IMDFilePath = LastAccFilePath
-		If NewOpenForm.ShowDialog = Windows.Forms.DialogResult.OK Then
+		NewOpenForm.IMDFilePath = If(String.IsNullOrEmpty(PathArg), LastAccFilePath, PathArg)
+		If Not String.IsNullOrEmpty(PathArg) OrElse NewOpenForm.ShowDialog = Windows.Forms.DialogResult.OK Then
             ' A non-empty template path means the user asked for a new plan. An empty one means an
             ' existing file was picked, and creation is skipped.
             If Not String.IsNullOrEmpty(NewOpenForm.IMDTemplateFilePath) Then
@@ -451,8 +450,7 @@ Partial Public Class MDIParent1
             End If
         End If
 
-' Reached after a normal finish or the path-argument skip, but not after the Exit Sub returns
-' above.
+' Reached after a normal finish or a cancelled dialog, but not after the Exit Sub returns above.
 CleanupAndExit:
 
         MPWizardInst = Nothing

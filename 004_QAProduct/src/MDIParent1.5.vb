@@ -252,8 +252,8 @@ Partial Public Class MDIParent1
     ''' <summary>
     ''' Continues startup once the setup dialogs are done. It cleans the recent-file list, hides the
     ''' splash picture and progress panel, and stops Timer6. For the MP product it shows the tip of
-    ''' the day when that setting is on, and then shows the open-plan dialog. Any exception skips
-    ''' the remaining steps without a message, and Timer6 is disabled on every path.
+    ''' the day when that setting is on, and then shows the User Guide or the open-plan dialog. Any
+    ''' exception skips the remaining steps without a message, and Timer6 is disabled on every path.
     ''' </summary>
     Private Sub KickOffMainProgram()
         Try
@@ -270,7 +270,12 @@ Partial Public Class MDIParent1
                 m_TipofTheDayForm = New frmTipoftheDay
                 m_TipofTheDayForm.ShowDialog()
             End If
-            OpenNewPlanToolStripMenuItem_Click(Me, EventArgs.Empty)
+            ' While Global.ini asks for it the User Guide comes first; closing it opens New/Open.
+            If GlobalINIInst.DoDisplayUG Then
+                ShowUserGuide()
+            Else
+                OpenNewPlanToolStripMenuItem_Click(Me, EventArgs.Empty)
+            End If
         Catch ex As Exception
             Timer6.Enabled = False
         Finally

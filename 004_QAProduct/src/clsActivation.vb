@@ -160,6 +160,11 @@ Namespace Global.BRADANOR_Product_Activation
             Finally
                 m_PSettingsINI.EncryptPSINI(IsFirstCheck)
             End Try
+            ' The start ends the program on NotValid, so the user is told why here.
+            If m_CurActivationStatus = ActivationResultStatus.NotValid Then
+                MessageBox.Show("The evaluation period of " & m_MyProdInfo.ProductTitle & " is over and this copy has not been activated.", _
+                                m_MyProdInfo.ProductTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End If
             Return m_CurActivationStatus
         End Function
 

@@ -42,7 +42,7 @@ Public Class frmUserGuide
         Dim objPDF As New clsPDF
 
         'Get the temporary HTM path
-        m_HTMPath = objPDF.GetPDFViewerHTMPath(Application.StartupPath & "\" & ProdQGuide)
+        m_HTMPath = objPDF.GetPDFViewerHTMPath(IO.Path.Combine(Application.StartupPath, ProdQGuide))
 
         ' If no file was produced, the browser stays blank and the parent keeps its previous
         ' QuickStartGuideHTMPath.

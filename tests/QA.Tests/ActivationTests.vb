@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Reflection
 Imports System.Threading
 Imports System.Windows.Forms
 Imports BRADANOR_Product_Activation
@@ -9,8 +10,10 @@ Imports Xunit
 ''' The licence check of every start (SplashScreen.Timer2_Tick, MDIParent1.Timer1_Tick/Timer4_Tick)
 ''' and of Help > Product Activation (MDIParent1.Timer5_Tick), on the settings file the build ships.
 ''' Timer1 ends the program on NotValid, double-checks OK/OKAfterEvaluation and starts it on any
-''' other status; the double check ends it unless the server answers Activated.
+''' other status; the double check ends it unless the server answers Activated. NotValid is told in
+''' a message box, which a DialogDriver answers.
 ''' </summary>
+<Collection("UI")>
 Public Class ActivationTests
     Implements IDisposable
 
@@ -77,9 +80,17 @@ Public Class ActivationTests
     End Sub
 
     <Fact>
-    Public Sub EvaluationPastItsPeriodEnds()
+    Public Sub EvaluationPastItsPeriodSaysWhyAndEnds()
         Dim Activation As clsActivation = Install("Evaluation", "Start Date", DaysAgo(clsActivation.EvaluationDays))
-        Assert.Equal(clsActivation.ActivationResultStatus.NotValid, Activation.CheckActivationStatus(False))
+        Dim Told As String = Nothing
+        Using Driver As New DialogDriver(Sub(Box)
+                                             Told = CStr(Box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Box))
+                                             Box.Close()
+                                         End Sub)
+            Assert.Equal(clsActivation.ActivationResultStatus.NotValid, Activation.CheckActivationStatus(False))
+            Assert.Equal(0, Driver.StepsLeft)
+        End Using
+        Assert.Equal("The evaluation period of QA is over and this copy has not been activated.", Told)
     End Sub
 
     <Fact>

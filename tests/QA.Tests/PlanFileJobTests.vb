@@ -206,6 +206,22 @@ Public Class PlanFileJobTests
         Assert.Equal({first, second}, RecentFiles())
     End Sub
 
+    <Fact>
+    Public Sub StartedWithAPlanFileOpensItThenNewShowsTheDialogAgain()
+        Dim plan As String = PlanCopy("Alpha.qaf")
+        m_Parent.FilePathArg = plan
+        RunAnswering(AddressOf m_Parent.OpenNewPlanToolStripMenuItem.PerformClick, Sub(box) box.Close())
+
+        Assert.Equal(plan, Child(Of frmEasyInterface)().IMDFileInst.IMDFilePath)
+        Dim offered As String = Nothing
+        RunAnswering(AddressOf m_Parent.NewToolStripMenuItem.PerformClick,
+                     Sub(f)
+                         offered = f.Name
+                         DialogDriver.Click("btnClose")(f)
+                     End Sub)
+        Assert.Equal("frmNewOpen", offered)
+    End Sub
+
     ''' <summary>File > Open, from the recent list, on a copy of the template that was opened before (its sample-text question answered).</summary>
     Private Function OpenedPlan(fileName As String) As String
         Dim plan As String = PlanCopy(fileName)
@@ -357,7 +373,7 @@ Public Class PlanFileJobTests
     Public Sub UserGuideRemembersNotToShowAgainAndThenOffersNewOrOpen()
         m_Parent.UserGuideToolStripMenuItem.PerformClick()
         Dim guide As frmUserGuide = Application.OpenForms.OfType(Of frmUserGuide)().Single()
-        Dim page As String = Directory.GetFiles(Path.GetTempPath(), "*.htm").Single(Function(f) File.ReadAllText(f).Contains("Quickstart_QA.pdf"))
+        Dim page As String = Directory.GetFiles(Path.GetTempPath(), "*.htm").Single(Function(f) File.ReadAllText(f).Contains(Path.Combine(Application.StartupPath, "Quickstart_QA.pdf")))
         Assert.Equal("QA QuickStart Guide", guide.Text)
         guide.DontDispCheckBox.Checked = True
         Dim offered As String = Nothing

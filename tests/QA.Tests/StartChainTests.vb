@@ -2,14 +2,14 @@ Imports System.Diagnostics
 
 ''' <summary>
 ''' Starting the program: QA.exe's own Main in a fresh copy of its folder, through the splash, the
-''' activation check of a fresh evaluation, the company details asked on the first start, up to
-''' the New/Open dialog (StartLauncher answers the screens).
+''' activation check of a fresh evaluation, the company details asked on the first start and the
+''' User Guide shown at start, up to the New/Open dialog (StartLauncher answers the screens).
 ''' </summary>
 <Collection("UI")>
 Public Class StartChainTests
 
     <Fact>
-    Public Sub FirstStartAsksForTheCompanyThenOffersNewOrOpen()
+    Public Sub FirstStartAsksForTheCompanyShowsTheUserGuideThenOffersNewOrOpen()
         Dim dir As String = Path.Combine(Path.GetTempPath(), "QA-start-" & Guid.NewGuid().ToString())
         Dim programDir As String = Path.GetDirectoryName(GetType(StartChainTests).Assembly.Location)
         For Each f As String In Directory.GetFiles(programDir, "*", SearchOption.AllDirectories)
@@ -27,6 +27,7 @@ Public Class StartChainTests
             Assert.DoesNotContain("failed", output)
             Assert.Contains("product: QA", output)
             Assert.Contains("reached: company details", output)
+            Assert.Contains("reached: user guide", output)
             Assert.Contains("reached: new or open", output)
         End Using
         Dim company As New QAProduct.clsDatabase(Path.Combine(dir, "Global.ini"), "", "")

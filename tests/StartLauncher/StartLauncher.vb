@@ -36,6 +36,8 @@ Module StartLauncher
                 probe.SetText("frmClientDetails", box, "Test " & box.Replace("TextBox", ""))
             Next
             probe.Click("frmClientDetails", "btnOK")
+            Reached("user guide", probe.WaitForEnabled("frmUserGuide", "OKButton"))
+            probe.Click("frmUserGuide", "OKButton")
             Reached("new or open", probe.WaitForEnabled("frmNewOpen", Nothing))
             Console.WriteLine("main window: " & probe.Text("MDIParent1", Nothing))
         Catch ex As Exception
