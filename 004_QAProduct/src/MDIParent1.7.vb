@@ -448,9 +448,12 @@ Partial Public Class MDIParent1
 
                         AssumptionForm.ModuleName = ToolStripItemInst.Name
                         ' Reusing the workbook resets the filter to 0 on TreeViewInst, not on
-                        ' IMDFileInst as the creation path does. RefreshTreeView and the check
-                        ' marks are left unchanged here.
-                        AssumptionForm.IMDFileInst.TreeViewInst.GrpFilterID = 0
+                        ' IMDFileInst as the creation path does, and rebuilds the tree when the
+                        ' filter changes (as after Tree View). The check marks are left unchanged.
+                        If AssumptionForm.IMDFileInst.TreeViewInst.GrpFilterID <> 0 Then
+                            AssumptionForm.IMDFileInst.TreeViewInst.GrpFilterID = 0
+                            AssumptionForm.RefreshTreeView()
+                        End If
                         FormInst = AssumptionForm
                         IsActivateFromMenu = True
 

@@ -496,9 +496,9 @@ Public Class frmCustTree
             If DatGrdViewGroups.SelectedCells.Count > 0 Then
                 iRowPos = DatGrdViewGroups.SelectedCells(0).RowIndex
 
-                ' GetPreviousRow with no state filter returns the index of the row above, or -1 on
+                ' GetPreviousRow over the visible rows returns the index of the row above, or -1 on
                 ' the first row, which ends the handler.
-                iPreviousRowPos = DatGrdViewGroups.Rows.GetPreviousRow(iRowPos, DataGridViewElementStates.None)
+                iPreviousRowPos = DatGrdViewGroups.Rows.GetPreviousRow(iRowPos, DataGridViewElementStates.Visible)
 
                 If (iPreviousRowPos < 0) Then
                     Exit Sub
@@ -545,7 +545,7 @@ Public Class frmCustTree
                 iRowPos = DatGrdViewGroups.SelectedCells(0).RowIndex
 
                 ' -1 means the selected group is already the last row.
-                iNextRowPos = DatGrdViewGroups.Rows.GetNextRow(iRowPos, DataGridViewElementStates.None)
+                iNextRowPos = DatGrdViewGroups.Rows.GetNextRow(iRowPos, DataGridViewElementStates.Visible)
 
                 If (iNextRowPos < 0) Then
                     Exit Sub

@@ -205,6 +205,7 @@ Public Class frmProfileManager
             If Me.m_pForm.IMDFileInst.DatabaseInst.DoesFieldExist("Profile", "SaleItemID") = False Then
                 Me.m_pForm.IMDFileInst.DatabaseInst.ExecuteNonQuery("ALTER TABLE Profile ADD SaleItemID INTEGER")
             End If
+            If Me.m_pForm.IMDFileInst.DatabaseInst.DoesFieldExist("Profile", "Description") = False Then Me.m_pForm.IMDFileInst.DatabaseInst.ExecuteNonQuery("ALTER TABLE Profile ADD Description MEMO")
             '---> Create bypass table
             If Me.m_pForm.IMDFileInst.DatabaseInst.CheckIfTableExists("SkipEasyInterface") = False Then
                 ' Holds one Skip flag for the whole project, not one per profile.

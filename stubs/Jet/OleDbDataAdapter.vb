@@ -1,7 +1,7 @@
 ' Stands in for System.Data.OleDb.OleDbDataAdapter and OleDbRowUpdatedEventArgs with the Jet 4.0
 ' provider. Fill, FillSchema and Update are the framework's DbDataAdapter working through the
 ' OleDb stand-in commands; RowUpdating is passed to the command builder and RowUpdated is raised
-' to the program.
+' to the program. FillSchema gives Yes/No columns False as default, as Jet holds no Null there.
 Imports System.Data.Common
 
 Namespace Global.System.Data.OleDb
@@ -15,6 +15,14 @@ Namespace Global.System.Data.OleDb
         Public Sub New(ByVal selectCommandText As String, ByVal selectConnection As OleDbConnection)
             SelectCommand = New OleDbCommand(selectCommandText, selectConnection)
         End Sub
+
+        Public Overrides Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable()
+            Dim tables As DataTable() = MyBase.FillSchema(dataSet, schemaType)
+            For Each column As DataColumn In tables.SelectMany(Function(table) table.Columns.Cast(Of DataColumn)())
+                If column.DataType Is GetType(Boolean) Then column.DefaultValue = False
+            Next
+            Return tables
+        End Function
 
         Protected Overrides Function CreateRowUpdatedEvent(ByVal dataRow As DataRow, ByVal command As IDbCommand, ByVal statementType As StatementType, ByVal tableMapping As DataTableMapping) As RowUpdatedEventArgs
             Return New OleDbRowUpdatedEventArgs(dataRow, command, statementType, tableMapping)

@@ -107,6 +107,39 @@ Public Class AuthoringJobTests
         Return m_Plan.DatabaseInst.ExecuteReader("SELECT * FROM TreeNodes WHERE NodeID = " & nodeID).Rows(0)
     End Function
 
+    ''' <summary>Notes the text of the message boxes shown while it runs and closes them.</summary>
+    Private Shared Function MessageBoxes(shown As List(Of String)) As DialogDriver
+        Return New DialogDriver(Enumerable.Repeat(Of Action(Of Form))(
+            Sub(f)
+                Dim message As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                If message Is Nothing Then Exit Sub
+                shown.Add(CStr(message.GetValue(f)))
+                f.Close()
+            End Sub, 20).ToArray())
+    End Function
+
+    ''' <summary>Selects the group in Tree View's group grid as a click on its name does.</summary>
+    Private Shared Sub SelectGroup(f As Form, name As String)
+        Dim groups As DataGridView = DialogDriver.Find(Of DataGridView)(f, "DatGrdViewGroups")
+        groups.CurrentCell = groups.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = name).Cells(0)
+    End Sub
+
+    ''' <summary>
+    ''' The subscription file Easy Interface opens beside the program (here a temp copy of it), and
+    ''' the resource table it adds to the plan, as the Profile Manager needs them.
+    ''' </summary>
+    Private Sub OpenSubscriptionFile()
+        Dim subsCopy As String = Path.Combine(m_Folder, "sub.dat")
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "sub.dat"), subsCopy)
+        Dim subs As SubsDbFile = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(SubsDbFile)), SubsDbFile)
+        Dim subsDatabase As New clsDatabase(subsCopy, "", "")
+        GetType(SubsDbFile).GetField("_databaseInst", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(subs, subsDatabase)
+        m_Main.SubsDbFileInst = subs
+        m_Plan.DatabaseInst.ExecuteNonQuery("CREATE TABLE ResourceFiles (ResourceFilesID AUTOINCREMENT PRIMARY KEY, ResTitle TEXT(100), ResFilePath MEMO, UniqueID TEXT(50), SaleItemID TEXT(50), Description MEMO)")
+        Subscription.imdDatabase = m_Plan.DatabaseInst
+        Subscription.subsDatabase = subsDatabase
+    End Sub
+
     <Fact>
     Public Sub AuthorModeShowsTheAuthorMenusAndLetsTheTreeBeEdited()
         Dim tree As TreeControl = m_Main.TreeControl1
@@ -191,18 +224,73 @@ Public Class AuthoringJobTests
     End Sub
 
     <Fact>
+    Public Sub GroupUpAndDnInTreeViewMoveTheGroupsAndStoreTheirOrder()
+        EnterAuthorMode()
+        Using driver As New DialogDriver(Sub(f)
+                                             SelectGroup(f, "Financials")
+                                             DialogDriver.Click("btnGrpUp")(f)
+                                             SelectGroup(f, "Company Overview")
+                                             DialogDriver.Click("btnGrpDown")(f)
+                                             DialogDriver.Click("btnOK")(f)
+                                         End Sub)
+            RunUntilAnswered(driver, AddressOf m_Main.TreeViewAdminToolStripMenuItem.PerformClick)
+        End Using
+        Assert.Equal({8, 2, 5}, {2, 3, 4}.Select(Function(order) CInt(m_Plan.DatabaseInst.ExecuteReader("SELECT NodeID FROM TreeNodes WHERE PNodeID = 0 AND NodeOrder = " & order).Rows(0)(0))))
+    End Sub
+
+    <Fact>
+    Public Sub SectionMovedIntoAGroupInTreeViewIsNotReadOnly()
+        ' A question template the author keeps in the RTF Template folder beside the program.
+        Dim templates As String = Path.Combine(Application.StartupPath, "RTF Template")
+        Dim placedFolder As Boolean = Not Directory.Exists(templates)
+        Directory.CreateDirectory(templates)
+        File.WriteAllText(Path.Combine(templates, "Review.rtf"), "{\rtf1 How are the policies reviewed?\par}")
+        Dim shown As New List(Of String)
+        Try
+            EnterAuthorMode()
+            Using guard As DialogDriver = MessageBoxes(shown),
+                  driver As New DialogDriver(Sub(f)
+                                                 SelectGroup(f, "Quality Policy")
+                                                 DialogDriver.Find(Of Crownwood.DotNetMagic.Controls.TabControl)(f, "TabControl2").SelectedIndex = 1
+                                                 DialogDriver.Find(Of ListBox)(f, "RTFListBox").SelectedItem = "Review"
+                                                 DialogDriver.Click("btnLeftArrow")(f)
+                                                 Dim readOnlyBox As CheckBox = DialogDriver.Find(Of CheckBox)(f, "ReadOnlyTxCheckBox")
+                                                 Assert.True(readOnlyBox.Enabled)
+                                                 Assert.False(readOnlyBox.Checked)
+                                                 DialogDriver.Click("btnOK")(f)
+                                             End Sub)
+                RunUntilAnswered(driver, AddressOf m_Main.TreeViewAdminToolStripMenuItem.PerformClick)
+            End Using
+        Finally
+            File.Delete(Path.Combine(templates, "Review.rtf"))
+            If placedFolder Then Directory.Delete(templates)
+        End Try
+        Assert.Empty(shown)
+        Dim added As DataRow = m_Plan.DatabaseInst.ExecuteReader("SELECT * FROM TreeNodes WHERE NodeName = 'Review'").Rows(0)
+        Assert.Equal(Of Object)(5, added("PNodeID"))
+        Assert.Equal(Of Object)(False, added("ReadOnlyTx"))
+    End Sub
+
+    <Fact>
+    Public Sub OpenWriteThePlanShowsTheTreeViewChangesAfterOK()
+        ' Write the Plan as the shell holds it: its MDI child, with its toolbar button checked.
+        m_Main.MdiParent = m_Parent
+        GetType(MDIParent1).GetField("_AssumptionForm", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(m_Parent, m_Main)
+        GetType(MDIParent1).GetField("m_SelProfileID", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(m_Parent, -1)
+        m_Parent.AssumptionToolStripButton.CheckState = CheckState.Checked
+        EnterAuthorMode()
+        Using driver As New DialogDriver(Sub(f)
+                                             DialogDriver.Click("btnAdd")(f)
+                                             DialogDriver.Click("btnOK")(f)
+                                         End Sub)
+            RunUntilAnswered(driver, AddressOf m_Main.TreeViewAdminToolStripMenuItem.PerformClick)
+        End Using
+        Assert.Equal({"Company Overview", "Quality Policy", "Financials", "NoName"}, m_Main.TreeControl1.Nodes.Cast(Of Node)().Select(Function(n) n.Text))
+    End Sub
+
+    <Fact>
     Public Sub NewProfileGetsItsOwnCopyOfTheTree()
-        ' The subscription file Easy Interface opens beside the program (here a temp copy of it),
-        ' and the resource table it adds to the plan.
-        Dim subsCopy As String = Path.Combine(m_Folder, "sub.dat")
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "sub.dat"), subsCopy)
-        Dim subs As SubsDbFile = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(SubsDbFile)), SubsDbFile)
-        Dim subsDatabase As New clsDatabase(subsCopy, "", "")
-        GetType(SubsDbFile).GetField("_databaseInst", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(subs, subsDatabase)
-        m_Main.SubsDbFileInst = subs
-        m_Plan.DatabaseInst.ExecuteNonQuery("CREATE TABLE ResourceFiles (ResourceFilesID AUTOINCREMENT PRIMARY KEY, ResTitle TEXT(100), ResFilePath MEMO, UniqueID TEXT(50), SaleItemID TEXT(50), Description MEMO)")
-        Subscription.imdDatabase = m_Plan.DatabaseInst
-        Subscription.subsDatabase = subsDatabase
+        OpenSubscriptionFile()
         EnterAuthorMode()
         Using driver As New DialogDriver(Sub(f)
                                              DialogDriver.Find(Of TextBox)(f, "NewProfTextBox").Text = "Auditors"
@@ -219,6 +307,32 @@ Public Class AuthoringJobTests
         Assert.Equal("Auditors", profile("ProfileName"))
         Dim tree As DataTable = m_Plan.DatabaseInst.ExecuteReader("SELECT * FROM TreeNodesInst WHERE ProfileID = " & CInt(profile("ProfileID")) & " ORDER BY NodeID")
         Assert.Equal(Enumerable.Range(1, 9), tree.Rows.Cast(Of DataRow)().Select(Function(r) CInt(r("NodeID"))))
+    End Sub
+
+    <Fact>
+    Public Sub DescriptionOfAPlansFirstProfileIsShownAndStored()
+        OpenSubscriptionFile()
+        ' The Details page reaches the shell through Write the Plan's MDI parent.
+        m_Main.MdiParent = m_Parent
+        EnterAuthorMode()
+        Dim shown As New List(Of String)
+        Using guard As DialogDriver = MessageBoxes(shown),
+              driver As New DialogDriver(Sub(f)
+                                             DialogDriver.Find(Of TextBox)(f, "NewProfTextBox").Text = "Auditors"
+                                             DialogDriver.Find(Of ToolStrip)(f, "ToolStrip1").Items("ProfileToolStripButton").PerformClick()
+                                             DialogDriver.Click("AddNewProfButton")(f)
+                                             DialogDriver.Find(Of ToolStrip)(f, "ToolStrip1").Items("DetailsToolStripButton").PerformClick()
+                                             DialogDriver.Find(Of ComboBox)(f, "ProfileComboBox").SelectedItem = "Auditors"
+                                             DialogDriver.Find(Of RichTextBox)(f, "RichTextBox1").Text = "The internal audit team"
+                                             DialogDriver.Click("saveDescButton")(f)
+                                             DialogDriver.Click("CloseButton")(f)
+                                         End Sub),
+              dlg As New frmProfileManager
+            dlg.pForm = m_Main
+            RunUntilAnswered(driver, Sub() dlg.ShowDialog())
+        End Using
+        Assert.Equal({"Saved!"}, shown)
+        Assert.Equal("The internal audit team", m_Plan.DatabaseInst.ExecuteReader("SELECT Description FROM Profile").Rows(0)(0))
     End Sub
 
 End Class
