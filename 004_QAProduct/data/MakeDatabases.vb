@@ -1,9 +1,9 @@
 ' Makes the databases QA.exe ships, each from a script of SQL statements (ending with ; at the
 ' end of a line) run through the Jet stand-in (stubs/Jet), so they are the SQLite files that
 ' stand-in reads. Called by QAProduct.vbproj's build:
-'   MakeDatabases <folder> <script> <database> [<script> <database> ...]
-' Each database is made anew in the folder. A statement takes the sample workbook, made here
-' with NPOI, where it says @Workbook.
+'   MakeDatabases <folder> <product> <script> <database> [<script> <database> ...]
+' Each database is made anew in the folder. A statement takes the product's sample workbook,
+' made here with NPOI, where it says @Workbook.
 Imports System.Data.OleDb
 Imports System.IO
 Imports System.Text.RegularExpressions
@@ -15,7 +15,7 @@ Module MakeDatabases
     Sub Main(ByVal args As String())
         Dim workbook As Byte() = MakeSampleWorkbook()
 
-        For index As Integer = 1 To args.Length - 2 Step 2
+        For index As Integer = 2 To args.Length - 2 Step 2
             MakeDatabase(args(index), Path.Combine(args(0), args(index + 1)), workbook)
         Next
     End Sub
