@@ -908,36 +908,36 @@ Public Class frmEasyInterface
     ''' need; a missing file throws, and frmEasyInterface_Load catches it.
     ''' </summary>
     Private Sub PopulateImages()
-        m_img1 = System.Drawing.Image.FromFile(Application.StartupPath & "\Images\" & "Tile1" & ".jpg")
+        m_img1 = System.Drawing.Image.FromFile(IO.Path.Combine(Application.StartupPath, "Images", "Tile1" & ".jpg"))
         PicPanel1.Size = m_img1.Size
         PicPanel1.BackgroundImage = m_img1
 
-        m_img2 = System.Drawing.Image.FromFile(Application.StartupPath & "\Images\" & "Tile2" & ".jpg")
-        m_img2a = System.Drawing.Image.FromFile(Application.StartupPath & "\Images\" & "Tile2a" & ".jpg")
+        m_img2 = System.Drawing.Image.FromFile(IO.Path.Combine(Application.StartupPath, "Images", "Tile2" & ".jpg"))
+        m_img2a = System.Drawing.Image.FromFile(IO.Path.Combine(Application.StartupPath, "Images", "Tile2a" & ".jpg"))
         PicPanel2.Size = m_img2.Size
         PicPanel2.BackgroundImage = m_img2
 
-        m_img3 = System.Drawing.Image.FromFile(Application.StartupPath & "\Images\" & "Tile3" & ".jpg")
-        m_img3a = System.Drawing.Image.FromFile(Application.StartupPath & "\Images\" & "Tile3a" & ".jpg")
+        m_img3 = System.Drawing.Image.FromFile(IO.Path.Combine(Application.StartupPath, "Images", "Tile3" & ".jpg"))
+        m_img3a = System.Drawing.Image.FromFile(IO.Path.Combine(Application.StartupPath, "Images", "Tile3a" & ".jpg"))
         PicPanel3.Size = m_img3.Size
         PicPanel3.BackgroundImage = m_img3
 
-        m_img4 = System.Drawing.Image.FromFile(Application.StartupPath & "\Images\" & "Tile4" & ".jpg")
-        m_img4a = System.Drawing.Image.FromFile(Application.StartupPath & "\Images\" & "Tile4a" & ".jpg")
+        m_img4 = System.Drawing.Image.FromFile(IO.Path.Combine(Application.StartupPath, "Images", "Tile4" & ".jpg"))
+        m_img4a = System.Drawing.Image.FromFile(IO.Path.Combine(Application.StartupPath, "Images", "Tile4a" & ".jpg"))
         PicPanel4.Size = m_img4.Size
         PicPanel4.BackgroundImage = m_img4
 
-        m_img5 = System.Drawing.Image.FromFile(Application.StartupPath & "\Images\" & "Tile5" & ".jpg")
-        m_img5a = System.Drawing.Image.FromFile(Application.StartupPath & "\Images\" & "Tile5a" & ".jpg")
+        m_img5 = System.Drawing.Image.FromFile(IO.Path.Combine(Application.StartupPath, "Images", "Tile5" & ".jpg"))
+        m_img5a = System.Drawing.Image.FromFile(IO.Path.Combine(Application.StartupPath, "Images", "Tile5a" & ".jpg"))
         PicPanel5.Size = m_img5.Size
         PicPanel5.BackgroundImage = m_img5
 
-        m_img6 = System.Drawing.Image.FromFile(Application.StartupPath & "\Images\" & "Tile6" & ".jpg")
-        m_img6a = System.Drawing.Image.FromFile(Application.StartupPath & "\Images\" & "Tile6a" & ".jpg")
+        m_img6 = System.Drawing.Image.FromFile(IO.Path.Combine(Application.StartupPath, "Images", "Tile6" & ".jpg"))
+        m_img6a = System.Drawing.Image.FromFile(IO.Path.Combine(Application.StartupPath, "Images", "Tile6a" & ".jpg"))
         PicPanel6.Size = m_img6.Size
         PicPanel6.BackgroundImage = m_img6
 
-        m_img7 = System.Drawing.Image.FromFile(Application.StartupPath & "\Images\" & "Tile7" & ".jpg")
+        m_img7 = System.Drawing.Image.FromFile(IO.Path.Combine(Application.StartupPath, "Images", "Tile7" & ".jpg"))
         PicPanel7.Size = m_img7.Size
         PicPanel7.BackgroundImage = m_img7
 

@@ -382,7 +382,7 @@ Partial Public Class frmMain
         ' The background image is used only for the MP product type. Bitmap.FromFile throws if the
         ' file is missing, and Load's Catch reports it.
         If gbProdType = ProductType.MP Then
-            TreeControl1.BackgroundImage = Bitmap.FromFile(Application.StartupPath & "\Images\treeback.jpg")
+            TreeControl1.BackgroundImage = Bitmap.FromFile(IO.Path.Combine(Application.StartupPath, "Images", "treeback.jpg"))
 
         End If
 
