@@ -179,7 +179,8 @@ Public Class MPJobTests
                                              DialogDriver.Click("OKButton")(f)
                                          End Sub
 
-        ' The start goes on to New/Open, closed here.
+        ' With the User Guide turned off the start goes on to New/Open, closed here.
+        GlobalINIInst.DoDisplayUG = False
         RunAnswering(Sub() GetType(MDIParent1).GetMethod("KickOffMainProgram", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m_Parent, Nothing),
                      readTip, Sub(f) f.Close())
         RunAnswering(AddressOf m_Parent.TipOfTheDayToolStripMenuItem.PerformClick, readTip)
