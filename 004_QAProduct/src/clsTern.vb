@@ -167,6 +167,9 @@ Public Class clsSpellChecker
                     If (Not String.IsNullOrEmpty(wp)) Then
                         ' let's do the Change All work
                         m_MainForm.MTern.TerSearchReplace2(String.Empty, wp, TerConst.TER_REPL_REPLACE, m_StartPos, m_StartPos + m_CurWord.Length - 1)
+                        ' the rest of the line is read again, moved by the change of length
+                        m_CurIndex = m_CurIndex + wp.Length - m_CurWord.Length
+                        m_MainForm.MTern.TerGetLine(m_LineNo, m_LineText, Nothing)
                         IterateWordsInLine()
                     Else
                         ' When the word is in neither list, nothing further is called here, so the
@@ -232,6 +235,8 @@ Public Class clsSpellChecker
                 ' empty and nothing is replaced.
                 If (Not String.IsNullOrEmpty(wp)) Then
                     m_MainForm.MTern.TerSearchReplace2(String.Empty, wp, 4, m_StartPos, m_StartPos + m_CurWord.Length - 1)
+                    m_CurIndex = m_CurIndex + wp.Length - m_CurWord.Length
+                    m_MainForm.MTern.TerGetLine(m_LineNo, m_LineText, Nothing)
                     IterateWordsInLine()
                 End If
 
@@ -246,6 +251,8 @@ Public Class clsSpellChecker
                     End If
 
                     m_MainForm.MTern.TerSearchReplace2(String.Empty, wp, 4, m_StartPos, m_StartPos + m_CurWord.Length - 1)
+                    m_CurIndex = m_CurIndex + wp.Length - m_CurWord.Length
+                    m_MainForm.MTern.TerGetLine(m_LineNo, m_LineText, Nothing)
                     IterateWordsInLine()
                 End If
 

@@ -735,6 +735,8 @@ Partial Public Class frmMain
             NumberingToolStripMenuItem.Visible = True
             SpellCheck2ToolStripMenuItem.Visible = True
         End If
+        ' Merged into the shell's menu bar, the item is laid out there (Mono lays out only its owner, the hidden MenuStrip1).
+        If InsertToolStripMenuItem.GetCurrentParent() IsNot Nothing Then InsertToolStripMenuItem.GetCurrentParent().PerformLayout()
     End Sub
 
 #Region "Add File Menus Items "

@@ -1,7 +1,7 @@
 // Stand-in for SpreadsheetGear.Windows.Forms.WorkbookView and its CommandManager and event types: an
 // editable grid of the active sheet of an NPOI workbook, drawn here, with sheet tabs, selection, active
 // cell, copy/cut/paste, undo/redo, the events the program handles, and Print/PrintPreview through a
-// PrintDocument.
+// PrintDocument (the preview drawing its own pages when no printer is installed).
 using System;
 using System.Collections.Generic;
 using System.Drawing;
@@ -122,6 +122,9 @@ namespace SpreadsheetGear.Windows.Forms
         Pick dragKind;
         string displayReference;
         Color extraColor = SystemColors.AppWorkspace;
+
+        // a menu clicked under Mono takes the focus flag but not the focus: the view still counts as focused, as on Windows
+        public override bool Focused { get { return base.Focused || ContainsFocus; } }
 
         public WorkbookView()
         {
@@ -955,14 +958,14 @@ namespace SpreadsheetGear.Windows.Forms
         /// Prints the active sheet's print area, or its used cells, with its margins and orientation:
         /// pages go down the rows first, then across the columns.
         /// </summary>
-        PrintDocument CreatePrintDocument()
+        SheetDocument CreatePrintDocument()
         {
             var worksheet = Sheet;
             var sheet = worksheet.Sheet;
             var setup = worksheet.PageSetup;
             var area = (setup.PrintArea == null ? null : Range.Parse(worksheet, setup.PrintArea))
                 ?? new Range(worksheet, 0, 0, Math.Max(0, sheet.LastRowNum), LastUsedColumn(sheet), false);
-            var document = new PrintDocument { DocumentName = worksheet.Name };
+            var document = new SheetDocument { DocumentName = worksheet.Name };
             document.DefaultPageSettings.Landscape = setup.Orientation == PageOrientation.Landscape;
             document.DefaultPageSettings.Margins = new Margins((int)(setup.LeftMargin * 100 / 72), (int)(setup.RightMargin * 100 / 72),
                 (int)(setup.TopMargin * 100 / 72), (int)(setup.BottomMargin * 100 / 72));
@@ -1013,8 +1016,49 @@ namespace SpreadsheetGear.Windows.Forms
         public void PrintPreview()
         {
             using (var document = CreatePrintDocument())
-            using (var dialog = new PrintPreviewDialog { Document = document })
-                dialog.ShowDialog(this);
+            {
+                if (PrinterSettings.InstalledPrinters.Count == 0) { ShowPages(document); return; }
+                using (var dialog = new PrintPreviewDialog { Document = document })
+                    dialog.ShowDialog(this);
+            }
+        }
+
+        /// <summary>A PrintDocument whose pages can be drawn without a printer.</summary>
+        class SheetDocument : PrintDocument
+        {
+            public void Begin() { OnBeginPrint(new PrintEventArgs()); }
+            public void DrawPage(PrintPageEventArgs e) { OnPrintPage(e); }
+        }
+
+        /// <summary>The preview where no printer is installed: the pages drawn as letter-size pictures, 100 dots an inch.</summary>
+        void ShowPages(SheetDocument document)
+        {
+            var setup = Sheet.PageSetup;
+            var page = setup.Orientation == PageOrientation.Landscape ? new Rectangle(0, 0, 1100, 850) : new Rectangle(0, 0, 850, 1100);
+            var margins = Rectangle.FromLTRB((int)(setup.LeftMargin * 100 / 72), (int)(setup.TopMargin * 100 / 72),
+                page.Width - (int)(setup.RightMargin * 100 / 72), page.Height - (int)(setup.BottomMargin * 100 / 72));
+            using (var form = new Form { Text = "Print Preview", Width = 900, Height = 900, StartPosition = FormStartPosition.CenterScreen })
+            {
+                var panel = new FlowLayoutPanel { Dock = DockStyle.Fill, AutoScroll = true, BackColor = Color.Gray, FlowDirection = FlowDirection.TopDown, WrapContents = false };
+                form.Controls.Add(panel);
+                document.Begin();
+                var more = true;
+                while (more)
+                {
+                    var bitmap = new Bitmap(page.Width, page.Height);
+                    bitmap.SetResolution(100, 100);
+                    using (var g = Graphics.FromImage(bitmap))
+                    {
+                        g.Clear(Color.White);
+                        var e = new PrintPageEventArgs(g, margins, page, null);
+                        document.DrawPage(e);
+                        more = e.HasMorePages;
+                    }
+                    panel.Controls.Add(new PictureBox { Image = bitmap, Size = bitmap.Size, Margin = new Padding(10) });
+                }
+                form.ShowDialog(this);
+                foreach (Control c in panel.Controls) ((PictureBox)c).Image.Dispose();
+            }
         }
     }
 }

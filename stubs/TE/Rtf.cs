@@ -235,7 +235,7 @@ namespace SubSystems.TE
                 case "themedata": case "colorschememapping": case "latentstyles": case "datastore": case "nonshppict":
                 case "headerf": case "footerf": case "footnote": case "annotation":
                 case "pgdsctbl": case "mmathPr": case "filetbl": case "revtbl": case "userprops": case "xe": case "tc": case "bkmkstart": case "bkmkend":
-                case "falt": case "panose": case "objdata":
+                case "falt": case "panose": case "objdata": case "pntxta": case "pntxtb":
                     st.Dest = Dest.Skip; return;
                 case "pntext": case "listtext":
                     st.Dest = Dest.ListText; st.Collect = new StringBuilder(); return;

@@ -133,6 +133,14 @@ Public Class NavigationJobTests
         Return text.TrimEnd(ChrW(13), ChrW(10))
     End Function
 
+    ''' <summary>
+    ''' What a mouse click on the shell's menu bar does to the focused control under Mono: it gets
+    ''' WM_KILLFOCUS (its focus flag goes) while the keyboard focus stays in it.
+    ''' </summary>
+    Private Shared Sub MenuClickedWithTheMouse(focused As Control)
+        focused.GetType().GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(focused, {Message.Create(focused.Handle, &H8, IntPtr.Zero, IntPtr.Zero)})
+    End Sub
+
     ''' <summary>The worksheet the plan file holds now.</summary>
     Private Function SavedBudgetSheet() As SpreadsheetGear.IWorksheet
         Dim xlsPath As String = Nothing
@@ -330,6 +338,100 @@ Public Class NavigationJobTests
             Directory.Delete(Path.Combine(moduleDir, "Lessons"))
             Directory.Delete(Path.Combine(moduleDir, "Intro_files"))
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub InsertMenuTakesItsPlaceOnTheShellsMenuBarOnMovingFromTheBudgetToATextSection()
+        ' Write the Plan opened on the Budget, from the Easy Interface.
+        ClickView(m_Shell.EasyInterfaceToolStripButton)
+        Dim financials As TreeControl = EasyInterface.Controls.Find("Panel1", True).First().Controls.OfType(Of SlidingTitleBar)().ToList()(2).Panel.Controls.OfType(Of TreeControl)().Single()
+        financials.Nodes(0).Select()
+        GetType(frmEasyInterface).GetMethod("TreeControl_DoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(EasyInterface, {financials, EventArgs.Empty})
+        Pump()
+        m_Unexpected.Clear()
+        Dim writer As frmMain = PlanWriter
+        GoToSection(writer, "Background")
+
+        Assert.Equal(ToolStripItemPlacement.Main, writer.InsertToolStripMenuItem.Placement)
+        Dim shown As List(Of ToolStripItem) = m_Shell.MenuStrip.Items.Cast(Of ToolStripItem)().Where(Function(i) i.Available AndAlso i.Text <> "").ToList()
+        Assert.Contains(writer.InsertToolStripMenuItem, shown)
+        For k As Integer = 1 To shown.Count - 1
+            Assert.True(shown(k).Bounds.Left >= shown(k - 1).Bounds.Right, shown(k).Text & " overlaps " & shown(k - 1).Text)
+        Next
+        Assert.Empty(m_Unexpected)
+    End Sub
+
+    <Fact>
+    Public Sub CopyAndPasteFromTheEditMenuClickedWithTheMouseCopyABudgetCell()
+        Dim writer As frmMain = OpenPlanWriter()
+        GoToSection(writer, "Budget")
+        Dim sheet As SpreadsheetGear.IWorksheet = writer.WorkbookView1.ActiveWorksheet
+        sheet.Cells("B2").Select()
+        writer.WorkbookView1.Focus()
+        Pump()
+
+        MenuClickedWithTheMouse(writer.WorkbookView1)
+        writer.CopyToolStripMenuItem.PerformClick()
+        sheet.Cells("B3").Select()
+        writer.WorkbookView1.Focus()
+        MenuClickedWithTheMouse(writer.WorkbookView1)
+        writer.PasteToolStripMenuItem.PerformClick()
+
+        Assert.Equal(120000.0, CDbl(sheet.Cells("B3").Value))
+        Assert.Equal(0.0, CDbl(sheet.Cells("B4").Value))
+        Assert.Empty(m_Unexpected)
+    End Sub
+
+    <Fact>
+    Public Sub PrintPreviewOfTheBudgetShowsItsPageWithNoPrinterInstalled()
+        Dim writer As frmMain = OpenPlanWriter()
+        GoToSection(writer, "Budget")
+
+        m_Guard.Dispose()
+        Dim pages As Integer = -1
+        Dim closeIt As Action(Of Form) = Sub(f) f.Close()
+        Using driver As New DialogDriver(Sub(preview)
+                                             pages = preview.Controls(0).Controls.OfType(Of PictureBox)().Count()
+                                             preview.Close()
+                                         End Sub, closeIt, closeIt)
+            writer.PrintPreviewToolStripMenuItem.PerformClick()
+        End Using
+        StartGuard()
+
+        Assert.Equal(1, pages)
+        Assert.Empty(m_Unexpected)
+    End Sub
+
+    <Fact>
+    Public Sub SpellCheckChangesEachMisspeltWordOfTheLineInItsPlace()
+        Dim writer As frmMain = OpenPlanWriter()
+        writer.MTern.InsertTerText("The pumpp is verry good.", True)
+
+        m_Guard.Dispose()
+        Dim shown As New List(Of String)
+        Using driver As New DialogDriver(Sub(dialog)
+                                             Dim checker As frmSpellChecker = CType(dialog, frmSpellChecker)
+                                             checker.AlternateWordTextBox.Text = "pump"
+                                             checker.ChangeButton.PerformClick()
+                                             checker.AlternateWordTextBox.Text = "very"
+                                             checker.ChangeButton.PerformClick()
+                                         End Sub,
+                                         Sub(box)
+                                             shown.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)))
+                                             box.Close()
+                                         End Sub)
+            writer.SpellCheck2ToolStripMenuItem.PerformClick()
+            For i As Integer = 1 To 50
+                If driver.StepsLeft = 0 Then Exit For
+                Pump()
+            Next
+            Pump()
+        End Using
+        StartGuard()
+
+        Assert.Equal("The pump is very good.", FirstLine(writer.MTern))
+        Assert.Contains("reached the end of the document", Assert.Single(shown))
+        Assert.Empty(m_Unexpected)
     End Sub
 
 End Class

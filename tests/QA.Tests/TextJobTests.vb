@@ -126,6 +126,26 @@ Public Class TextJobTests
         Next
     End Function
 
+    ''' <summary>
+    ''' What a mouse click on the shell's menu bar does to the editor under Mono: the control with
+    ''' the keys gets WM_KILLFOCUS (its focus flag goes) while the keyboard focus stays in it.
+    ''' </summary>
+    Private Shared Sub MenuClickedWithTheMouse(editor As Control)
+        Dim focused As Control = Descendants(editor).Single(Function(c) c.Focused)
+        SendMessageTo(focused, &H8)
+    End Sub
+
+    Private Shared Sub SendMessageTo(target As Control, msg As Integer, Optional lParam As Integer = 0)
+        target.GetType().GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {Message.Create(target.Handle, msg, IntPtr.Zero, New IntPtr(lParam))})
+    End Sub
+
+    Private Shared Sub Pump()
+        For i As Integer = 1 To 20
+            Application.DoEvents()
+            Threading.Thread.Sleep(5)
+        Next
+    End Sub
+
     ''' <summary>Opens the modal dialog the handler shows and runs the answer on it.</summary>
     Private Sub RunAnswered(handler As String, answer As Action(Of Form))
         m_Answer = answer
@@ -225,6 +245,58 @@ Public Class TextJobTests
         OpenSection(4)
         Assert.Contains("\landscape", StoredAnswer(3))
         Assert.Empty(m_Shown)
+    End Sub
+
+    <Fact>
+    Public Sub PageBreakFromTheInsertMenuClickedWithTheMouseGoesIntoTheAnswer()
+        Dim editor As Tern = AnswerWith("First page")
+        MenuClickedWithTheMouse(editor)
+        Invoke("PageBreakToolStripMenuItem_Click")
+        editor.InsertTerText("Second page", True)
+
+        Dim fields As tc.StrTerField
+        editor.GetTerFields(fields)
+        Assert.Equal(2, fields.TotalPages)
+    End Sub
+
+    <Fact>
+    Public Sub CopyFromTheEditMenuEnablesPaste()
+        Clipboard.Clear()
+        AnswerWith("alpha beta")
+        Invoke("SelectAllToolStripMenuItem_Click")
+        Assert.False(m_Main.PasteToolStripMenuItem.Enabled)
+
+        Invoke("CopyToolStripMenuItem_Click")
+        Assert.True(m_Main.PasteToolStripMenuItem.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub BulletsAndNumberingFromTheFormatMenuAreSavedAsSuchAndReadBackAsTheText()
+        AnswerWith("Item")
+        Invoke("BulletsToolStripMenuItem_Click", m_Main.BulletsToolStripMenuItem)
+        OpenSection(4)
+        Assert.Contains("\pnlvlblt", StoredAnswer(3))
+        Assert.DoesNotContain("\pndec", StoredAnswer(3))
+
+        OpenSection(3)
+        Assert.Equal("Item", LineText(m_Main.MTern))
+        m_Main.MTern.Focus()
+        Invoke("NumberingToolStripMenuItem_Click", m_Main.NumberingToolStripMenuItem)
+        OpenSection(4)
+        Assert.Contains("\pndec", StoredAnswer(3))
+        Assert.DoesNotContain("\pnlvlblt", StoredAnswer(3))
+    End Sub
+
+    <Fact>
+    Public Sub AfterTheParagraphDialogAClickIntoTheAnswerGivesItTheKeys()
+        Dim editor As Tern = AnswerWith("Some text")
+        Dim box As Control = Descendants(editor).Single(Function(c) c.Focused)
+        RunAnswered("ParagraphToolStripMenuItem_Click", DialogDriver.Click("btnOK"))
+        Pump()
+
+        SendMessageTo(box, &H201, &H50005)
+        SendMessageTo(box, &H202, &H50005)
+        Assert.True(CType(editor, Control).ContainsFocus)
     End Sub
 
 End Class
