@@ -40,7 +40,16 @@ INSERT INTO SpreadSheet (ID, ExcelFile, ExcelFileName) VALUES (1, @Workbook, 'Sa
 CREATE TABLE HDRFTRPgNum (ID INTEGER NOT NULL PRIMARY KEY, Item TEXT(50), InsChecked BIT, InsText TEXT(100), CompanyFormat INTEGER);
 
 -- Master report templates (whole RTF files). The program stores each file with one extra
--- zero byte at the end and leaves it out when it reads the file back.
+-- zero byte at the end and leaves it out when it reads the file back. Its merge fields are filled
+-- when the report is generated: 'Sheet!Name.rtf' takes the answer of the section Name (any sheet
+-- name), 'Budget!B2' the cell of the plan's workbook as shown.
 CREATE TABLE MasterRTFContent (FileID INTEGER NOT NULL PRIMARY KEY, FileName TEXT(255), FileOrder INTEGER, Content OLEOBJECT, Included BIT, SecGroup TEXT(100), Hidden INTEGER);
 INSERT INTO MasterRTFContent (FileID, FileName, FileOrder, Content, Included, SecGroup) VALUES
-    (1, 'Title.rtf', 1, CAST('{\rtf1\ansi\deff0{\fonttbl{\f0\fswiss Arial;}}\qc\f0\fs48 Quality Manual\par}' || char(0) AS BLOB), 1, 'Group 1');
+    (1, 'Title.rtf', 1, CAST('{\rtf1\ansi\deff0{\fonttbl{\f0\fswiss Arial;}}\qc\f0\fs48 Quality Manual\par
+\pard\fs28\b Background\b0\par\fs20 {\field{\*\fldinst MERGEFIELD "Sections!Background.rtf"}{\fldrslt }}\par
+\fs28\b Products and Services\b0\par\fs20 {\field{\*\fldinst MERGEFIELD "Sections!Products and Services.rtf"}{\fldrslt }}\par
+\fs28\b Quality Objectives\b0\par\fs20 {\field{\*\fldinst MERGEFIELD "Sections!Quality Objectives.rtf"}{\fldrslt }}\par
+\fs28\b Responsibilities\b0\par\fs20 {\field{\*\fldinst MERGEFIELD "Sections!Responsibilities.rtf"}{\fldrslt }}\par
+\fs28\b Budget\b0\par\fs20 Sales: {\field{\*\fldinst MERGEFIELD Budget!B2}{\fldrslt }}\par
+Costs: {\field{\*\fldinst MERGEFIELD Budget!B3}{\fldrslt }}\par
+Profit: {\field{\*\fldinst MERGEFIELD Budget!B4}{\fldrslt }}\par}' || char(0) AS BLOB), 1, 'Group 1');

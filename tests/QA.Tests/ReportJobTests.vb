@@ -13,6 +13,7 @@ Public Class ReportJobTests
 
     Private ReadOnly m_Folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
     Private ReadOnly m_StylesDir As String = Path.Combine(Application.StartupPath, "Styles_Fly")
+    Private ReadOnly m_MasterStylesDir As String = Path.Combine(Application.StartupPath, "Styles_MRTF")
     Private ReadOnly m_ReportDir As String = Path.Combine(Application.StartupPath, "TempGenReport")
     Private ReadOnly m_Parent As MDIParent1
     Private ReadOnly m_Easy As New frmEasyInterface
@@ -44,6 +45,7 @@ Public Class ReportJobTests
         ' The program reads report styles from, and caches reports in, folders beside the
         ' executable, which here is the test host.
         CopyFolder(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Styles_Fly"), m_StylesDir)
+        CopyFolder(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Styles_MRTF"), m_MasterStylesDir)
         Directory.CreateDirectory(m_ReportDir)
 
         Dim plan As String = Path.Combine(m_Folder, "Plan.qaf")
@@ -76,6 +78,7 @@ Public Class ReportJobTests
         m_Easy.Dispose()
         m_Parent.Dispose()
         Directory.Delete(m_StylesDir, True)
+        Directory.Delete(m_MasterStylesDir, True)
         Directory.Delete(m_ReportDir, True)
         Directory.Delete(m_Folder, True)
     End Sub
@@ -248,6 +251,22 @@ Public Class ReportJobTests
         Assert.Contains("Information Memorandum Prepared For: Abco", report)
         Dim cached As String = Directory.GetFiles(m_ReportDir, "*.rtf").Single()
         Assert.Contains("The business was founded in 2010", File.ReadAllText(cached))
+    End Sub
+
+    <Fact>
+    Public Sub MasterRtfReportHoldsTheAnswersAndTheBudgetNumbers()
+        AnswerTwoQuestions()
+        Dim book As SpreadsheetGear.IWorkbook = SpreadsheetGear.Factory.GetWorkbook(m_Main.IMDFileInst.WorkSheetInst.SpreadsheetFilePath)
+        book.Worksheets("Budget").Cells("B2").Value = 150000
+        book.Save()
+        m_Main.UsingMasterRTFToolStripMenuItem.PerformClick()
+
+        Dim report As String = GenerateOnTheFly()
+        Assert.Empty(m_Messages)
+        Assert.Contains("The business was founded in 2010", report)
+        Assert.Contains("Fewer than 1% of parts returned", report)
+        Assert.Contains("Sales: 150000", report)
+        Assert.Contains("Profit: 70000", report)
     End Sub
 
     <Fact>
