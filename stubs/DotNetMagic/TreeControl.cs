@@ -259,6 +259,7 @@ namespace Crownwood.DotNetMagic.Controls
         private CheckStates checkStates;
         private LineBoxVisibility lineVisibility = LineBoxVisibility.Visible;
         private SelectMode selectMode;
+        private bool clickPending;
 
         public TreeControl()
         {
@@ -269,7 +270,13 @@ namespace Crownwood.DotNetMagic.Controls
             view.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
             view.AfterSelect += delegate (object sender, TreeViewEventArgs e)
             {
-                if (e.Node != null) AfterSelect?.Invoke(this, new NodeEventArgs((Node)e.Node.Tag));
+                if (e.Node == null) return;
+                if (GroupAutoCollapse) CollapseOtherGroups(e.Node);
+                AfterSelect?.Invoke(this, new NodeEventArgs((Node)e.Node.Tag));
+            };
+            view.AfterExpand += delegate (object sender, TreeViewEventArgs e)
+            {
+                if (GroupAutoCollapse) CollapseOtherGroups(e.Node);
             };
             view.AfterCheck += delegate (object sender, TreeViewEventArgs e)
             {
@@ -299,7 +306,15 @@ namespace Crownwood.DotNetMagic.Controls
                 ShowContextMenuNode?.Invoke(this, args);
                 if (!args.Cancel && ContextMenuStrip != null) ContextMenuStrip.Show(view, e.Location);
             };
-            view.Click += delegate (object sender, EventArgs e) { OnClick(e); };
+            // Mono raises the TreeView's Click before the clicked node is selected; the control
+            // raises it after, on the mouse button's release.
+            view.Click += delegate (object sender, EventArgs e) { clickPending = true; };
+            view.MouseUp += delegate (object sender, MouseEventArgs e)
+            {
+                if (!clickPending) return;
+                clickPending = false;
+                OnClick(e);
+            };
             view.DoubleClick += delegate (object sender, EventArgs e) { OnDoubleClick(e); };
             view.MouseClick += delegate (object sender, MouseEventArgs e) { OnMouseClick(e); };
             view.GotFocus += delegate (object sender, EventArgs e) { OnGotFocus(e); };
@@ -353,6 +368,7 @@ namespace Crownwood.DotNetMagic.Controls
             }
         }
 
+        /// <summary>Opening or selecting into one top-level group collapses the other groups.</summary>
         public bool GroupAutoCollapse { get; set; }
         public ScrollVisibility HorizontalScrollbar { get; set; }
         public Color HotBackColor { get; set; }
@@ -420,6 +436,18 @@ namespace Crownwood.DotNetMagic.Controls
             bool buttons = styles != TreeControlStyles.List && styles != TreeControlStyles.TextOnly && styles != TreeControlStyles.HideAllButtons && styles != TreeControlStyles.HideExpandButtons;
             view.ShowPlusMinus = buttons;
             view.ShowRootLines = buttons;
+        }
+
+        /// <summary>Collapses the top-level groups other than the node's own, and other than the one holding the selection.</summary>
+        private void CollapseOtherGroups(TreeNode node)
+        {
+            TreeNode selected = view.SelectedNode;
+            while (node.Parent != null) node = node.Parent;
+            while (selected != null && selected.Parent != null) selected = selected.Parent;
+            foreach (TreeNode group in view.Nodes)
+            {
+                if (group != node && group != selected && group.IsExpanded) group.Collapse();
+            }
         }
 
         public new bool Focus()

@@ -222,6 +222,21 @@ Public Class NavigationJobTests
     End Sub
 
     <Fact>
+    Public Sub TreeAutoCollapseKeepsOnlyTheGroupOfTheSectionGoneToOpen()
+        Dim writer As frmMain = OpenPlanWriter()
+        writer.TreeAutoCollapseToolStripMenuItem.PerformClick()
+        Pump()
+
+        GoToSection(writer, "Quality Objectives")
+        GoToSection(writer, "Budget")
+        Assert.Equal({False, False, True}, writer.TreeControl1.Nodes.Cast(Of Node)().Select(Function(n) n.Expanded))
+        writer.TreeControl1.Nodes(0).Expand()
+        Assert.Equal({True, False, True}, writer.TreeControl1.Nodes.Cast(Of Node)().Select(Function(n) n.Expanded))
+        Assert.Equal(9, writer.TreeNodeInfo.NodeID)
+        Assert.Empty(m_Unexpected)
+    End Sub
+
+    <Fact>
     Public Sub CellTextAcceptedIntoTheBudgetRecalculatesAndIsSavedIntoThePlanOnLeavingTheSection()
         Dim writer As frmMain = OpenPlanWriter()
         GoToSection(writer, "Budget")
@@ -329,6 +344,36 @@ Public Class NavigationJobTests
             Next
             Directory.Delete(Path.Combine(moduleDir, "Lessons"))
             Directory.Delete(Path.Combine(moduleDir, "Intro_files"))
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ModuleViewerClickOpensTheClickedFile()
+        Dim moduleDir As String = Path.Combine(Application.StartupPath, "TraRes", "Module1")
+        Dim added As String() = {Path.Combine(moduleDir, "Intro.htm"), Path.Combine(moduleDir, "Summary.htm")}
+        For Each f As String In added
+            File.WriteAllText(f, "<html><body>Page</body></html>")
+        Next
+        Try
+            ClickView(m_Shell.Module1ToolStripButton)
+            Dim viewer As frmModule = m_Shell.MdiChildren.OfType(Of frmModule)().Single()
+            Dim opened As String = Nothing
+            AddHandler viewer.TreeControl1.Click, Sub() opened = CStr(GetType(frmModule).GetField("m_NavFilePath", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(viewer))
+            Dim tree As TreeView = viewer.TreeControl1.Controls.OfType(Of TreeView)().Single()
+            Assert.NotNull(tree.SelectedNode)
+            Dim target As TreeNode = tree.Nodes.Cast(Of TreeNode)().Single(Function(n) n IsNot tree.SelectedNode)
+            Dim at As New IntPtr(((target.Bounds.Top + 2) << 16) Or (target.Bounds.Left + 2))
+            Dim wndProc As MethodInfo = GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
+            wndProc.Invoke(tree, {Message.Create(tree.Handle, &H201, New IntPtr(1), at)})
+            wndProc.Invoke(tree, {Message.Create(tree.Handle, &H202, IntPtr.Zero, at)})
+            Pump()
+
+            Assert.Equal(Path.Combine(moduleDir, target.Text & ".htm"), opened)
+            Assert.Empty(m_Unexpected)
+        Finally
+            For Each f As String In added
+                File.Delete(f)
+            Next
         End Try
     End Sub
 
