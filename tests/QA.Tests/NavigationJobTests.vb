@@ -377,4 +377,44 @@ Public Class NavigationJobTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ModuleViewerNotesTypedForAVideoAreSavedOnMovingOnAndShownAgain()
+        Dim lessons As String = Path.Combine(Application.StartupPath, "TraRes", "Module1", "Lessons")
+        Dim notes As String = Path.Combine(Application.StartupPath, "TraRes", "Module1", "Your Notes")
+        Directory.CreateDirectory(lessons)
+        File.WriteAllText(Path.Combine(lessons, "Lesson 1.wmv"), "video")
+        File.WriteAllText(Path.Combine(lessons, "Lesson 2.wmv"), "video")
+        Try
+            ClickView(m_Shell.Module1ToolStripButton)
+            Dim viewer As frmModule = m_Shell.MdiChildren.OfType(Of frmModule)().Single()
+            Dim tree As TreeControl = viewer.TreeControl1
+            Dim lesson As Func(Of String, Node) = Function(name) tree.Nodes(0).Nodes.Cast(Of Node)().Single(Function(n) n.Text = name)
+            lesson("Lesson 1").Select()
+            Pump()
+            Dim box As RichTextBox = viewer.Tern1.Controls.OfType(Of RichTextBox)().Single()
+            Dim wndProc As MethodInfo = GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
+            wndProc.Invoke(box, {Message.Create(box.Handle, &H201, New IntPtr(1), New IntPtr((5 << 16) Or 5))})
+            wndProc.Invoke(box, {Message.Create(box.Handle, &H202, IntPtr.Zero, New IntPtr((5 << 16) Or 5))})
+            ' The keys go to the control that has the focus.
+            Dim focused As Control = viewer
+            While focused.Controls.Cast(Of Control)().Any(Function(c) c.ContainsFocus)
+                focused = focused.Controls.Cast(Of Control)().First(Function(c) c.ContainsFocus)
+            End While
+            For Each c As Char In "Pause at 2 minutes"
+                wndProc.Invoke(focused, {Message.Create(focused.Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero)})
+            Next
+            Pump()
+
+            lesson("Lesson 2").Select()
+            Pump()
+            Assert.Contains("Pause at 2 minutes", File.ReadAllText(Path.Combine(notes, "Lesson 1.rtf")))
+            lesson("Lesson 1").Select()
+            Pump()
+            Assert.Contains("Pause at 2 minutes", viewer.Tern1.Data)
+        Finally
+            Directory.Delete(lessons, True)
+            If Directory.Exists(notes) Then Directory.Delete(notes, True)
+        End Try
+    End Sub
+
 End Class
