@@ -126,6 +126,22 @@ Public Class NavigationJobTests
         Pump()
     End Sub
 
+    ''' <summary>A click into the editor, then the keys, which go to the control that has the focus.</summary>
+    Private Shared Sub TypeInto(form As Form, editor As Tern, text As String)
+        Dim box As RichTextBox = editor.Controls.OfType(Of RichTextBox)().Single()
+        Dim wndProc As MethodInfo = GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
+        wndProc.Invoke(box, {Message.Create(box.Handle, &H201, New IntPtr(1), New IntPtr((5 << 16) Or 5))})
+        wndProc.Invoke(box, {Message.Create(box.Handle, &H202, IntPtr.Zero, New IntPtr((5 << 16) Or 5))})
+        Dim focused As Control = form
+        While focused.Controls.Cast(Of Control)().Any(Function(c) c.ContainsFocus)
+            focused = focused.Controls.Cast(Of Control)().First(Function(c) c.ContainsFocus)
+        End While
+        For Each c As Char In text
+            wndProc.Invoke(focused, {Message.Create(focused.Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero)})
+        Next
+        Pump()
+    End Sub
+
     Private Shared Function FirstLine(editor As Tern) As String
         Dim text As String = String.Empty
         Dim fmt() As Integer = Nothing
@@ -391,19 +407,7 @@ Public Class NavigationJobTests
             Dim lesson As Func(Of String, Node) = Function(name) tree.Nodes(0).Nodes.Cast(Of Node)().Single(Function(n) n.Text = name)
             lesson("Lesson 1").Select()
             Pump()
-            Dim box As RichTextBox = viewer.Tern1.Controls.OfType(Of RichTextBox)().Single()
-            Dim wndProc As MethodInfo = GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
-            wndProc.Invoke(box, {Message.Create(box.Handle, &H201, New IntPtr(1), New IntPtr((5 << 16) Or 5))})
-            wndProc.Invoke(box, {Message.Create(box.Handle, &H202, IntPtr.Zero, New IntPtr((5 << 16) Or 5))})
-            ' The keys go to the control that has the focus.
-            Dim focused As Control = viewer
-            While focused.Controls.Cast(Of Control)().Any(Function(c) c.ContainsFocus)
-                focused = focused.Controls.Cast(Of Control)().First(Function(c) c.ContainsFocus)
-            End While
-            For Each c As Char In "Pause at 2 minutes"
-                wndProc.Invoke(focused, {Message.Create(focused.Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero)})
-            Next
-            Pump()
+            TypeInto(viewer, viewer.Tern1, "Pause at 2 minutes")
 
             lesson("Lesson 2").Select()
             Pump()
@@ -415,6 +419,28 @@ Public Class NavigationJobTests
             Directory.Delete(lessons, True)
             If Directory.Exists(notes) Then Directory.Delete(notes, True)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub TextTypedIntoTheMasterReportTemplateIsSavedIntoThePlan()
+        Dim writer As frmMain = OpenPlanWriter()
+        m_Guard.Dispose()
+        Using driver As New DialogDriver(Sub(f)
+                                             Dim manager As frmImportMultiMRTFToMDB = CType(f, frmImportMultiMRTFToMDB)
+                                             manager.MasterRTFListView.Items(0).Selected = True
+                                             manager.EditButton.PerformClick()
+                                         End Sub)
+            writer.MasterReportTemplatertfAdminToolStripMenuItem.PerformClick()
+            Pump()
+        End Using
+        StartGuard()
+
+        TypeInto(writer, writer.MTern, "Prepared by Ann")
+        writer.SaveToolStripMenuItem.PerformClick()
+        Pump()
+        Dim saved As Byte() = CType(New clsDatabase(m_PlanPath, "", "").ExecuteReader("SELECT Content FROM MasterRTFContent WHERE FileID = 1").Rows(0)(0), Byte())
+        Assert.Contains("Prepared by Ann", Text.Encoding.Default.GetString(saved))
+        Assert.Empty(m_Unexpected)
     End Sub
 
 End Class
