@@ -40,9 +40,9 @@ Public Class frmReportGenWizard2
   Private m_MDIParent1Form As MDIParent1
 
   ''' <summary>
-  ''' Set in the Finally of Load. That Finally also runs on the early Return of the first pass, so
-  ''' the flag is already True before Timer1 fires the second pass. While it is False, tab changes
-  ''' and checkbox unchecks skip their extra logic.
+  ''' Set in the Finally of Load once the second pass (Timer1 stopped) has run, so the style pages
+  ''' exist when the Styles page is chosen. While it is False, tab changes and checkbox unchecks
+  ''' skip their extra logic.
   ''' </summary>
   Private m_IsFormLoaded As Boolean
 
@@ -365,12 +365,14 @@ Public Class frmReportGenWizard2
       ' disabled and the progress bar stays visible.
       MessageBox.Show(ex.Message, "Error in frmReportGenWizard2_Load", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
     Finally
-      m_IsFormLoaded = True
+      m_IsFormLoaded = Not Timer1.Enabled
     End Try
 
     dtTempl = Nothing
     dtHdrFtrPgNum = Nothing
     drTmp = Nothing
+    ' The pages are built now: the page is chosen again, so its toolbar checks and buttons follow.
+    frmReportGenWizard2_Activated(Me, EventArgs.Empty)
 
   End Sub
 
@@ -479,7 +481,7 @@ Public Class frmReportGenWizard2
     Dim RowCount As Integer
 
     Try
-      ' Ignored until the first Load pass has finished. After that, it keeps the toolbar checks,
+      ' Ignored until the second Load pass has finished. After that, it keeps the toolbar checks,
       ' the style-edit buttons and Back/Next in step with the page. Page 3, used briefly by
       ' Activated, matches no case.
       If Not m_IsFormLoaded Then Exit Sub

@@ -230,6 +230,7 @@ Public Class ReportJobTests
         Dim page As Integer = -1
         ClickWith(m_Main.ReportStylesToolStripMenuItem, Wizard(Sub(wiz) page = wiz.TabControl1.SelectedIndex))
         Assert.Equal(2, page)
+        Assert.Empty(m_Messages)
         Dim chosen As DataRow = Plan().ExecuteReader("SELECT * FROM Styles_Fly").Rows(0)
         Assert.Equal({"Plain", "Normal"}, {CStr(chosen("StyleTab")), CStr(chosen("StyleName"))})
     End Sub
