@@ -185,9 +185,11 @@ Public Class ReportJobTests
                                                                    Assert.Equal(0, wiz.TabControl1.SelectedIndex)
                                                                    wiz.HDRTextBox.Text = "Quality Manual of"
                                                                    wiz.PgNumCheckBox.Checked = False
+                                                                   wiz.FooterComboBox.SelectedIndex = 1
                                                                End Sub))
         Dim header As DataRow = Plan().ExecuteReader("SELECT * FROM HDRFTRPgNum WHERE ID = 1").Rows(0)
         Assert.Equal("Quality Manual of", header("InsText"))
+        Assert.Equal(1, CInt(Plan().ExecuteReader("SELECT CompanyFormat FROM HDRFTRPgNum WHERE ID = 2").Rows(0)(0)))
         Assert.Equal(0, CInt(Plan().ExecuteReader("SELECT InsChecked FROM HDRFTRPgNum WHERE ID = 3").Rows(0)(0)))
 
         Dim report As String = GenerateOnTheFly()
