@@ -126,6 +126,22 @@ Public Class NavigationJobTests
         Pump()
     End Sub
 
+    ''' <summary>A click into the editor, then the keys, which go to the control that has the focus.</summary>
+    Private Shared Sub TypeInto(form As Form, editor As Tern, text As String)
+        Dim box As RichTextBox = editor.Controls.OfType(Of RichTextBox)().Single()
+        Dim wndProc As MethodInfo = GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
+        wndProc.Invoke(box, {Message.Create(box.Handle, &H201, New IntPtr(1), New IntPtr((5 << 16) Or 5))})
+        wndProc.Invoke(box, {Message.Create(box.Handle, &H202, IntPtr.Zero, New IntPtr((5 << 16) Or 5))})
+        Dim focused As Control = form
+        While focused.Controls.Cast(Of Control)().Any(Function(c) c.ContainsFocus)
+            focused = focused.Controls.Cast(Of Control)().First(Function(c) c.ContainsFocus)
+        End While
+        For Each c As Char In text
+            wndProc.Invoke(focused, {Message.Create(focused.Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero)})
+        Next
+        Pump()
+    End Sub
+
     Private Shared Function FirstLine(editor As Tern) As String
         Dim text As String = String.Empty
         Dim fmt() As Integer = Nothing
@@ -226,6 +242,21 @@ Public Class NavigationJobTests
         Assert.Equal(6, writer.TreeNodeInfo.NodeID)
         Assert.Equal("Quality Objectives", CStr(writer.navigationToolStripComboBox.SelectedItem).Trim())
         Assert.Equal("Which quality objectives has the business set, and how are they measured?", FirstLine(writer.QTern))
+        Assert.Empty(m_Unexpected)
+    End Sub
+
+    <Fact>
+    Public Sub TreeAutoCollapseKeepsOnlyTheGroupOfTheSectionGoneToOpen()
+        Dim writer As frmMain = OpenPlanWriter()
+        writer.TreeAutoCollapseToolStripMenuItem.PerformClick()
+        Pump()
+
+        GoToSection(writer, "Quality Objectives")
+        GoToSection(writer, "Budget")
+        Assert.Equal({False, False, True}, writer.TreeControl1.Nodes.Cast(Of Node)().Select(Function(n) n.Expanded))
+        writer.TreeControl1.Nodes(0).Expand()
+        Assert.Equal({True, False, True}, writer.TreeControl1.Nodes.Cast(Of Node)().Select(Function(n) n.Expanded))
+        Assert.Equal(9, writer.TreeNodeInfo.NodeID)
         Assert.Empty(m_Unexpected)
     End Sub
 
@@ -431,6 +462,86 @@ Public Class NavigationJobTests
 
         Assert.Equal("The pump is very good.", FirstLine(writer.MTern))
         Assert.Contains("reached the end of the document", Assert.Single(shown))
+        Assert.Empty(m_Unexpected)
+    End Sub
+
+    <Fact>
+    Public Sub ModuleViewerClickOpensTheClickedFile()
+        Dim moduleDir As String = Path.Combine(Application.StartupPath, "TraRes", "Module1")
+        Dim added As String() = {Path.Combine(moduleDir, "Intro.htm"), Path.Combine(moduleDir, "Summary.htm")}
+        For Each f As String In added
+            File.WriteAllText(f, "<html><body>Page</body></html>")
+        Next
+        Try
+            ClickView(m_Shell.Module1ToolStripButton)
+            Dim viewer As frmModule = m_Shell.MdiChildren.OfType(Of frmModule)().Single()
+            Dim opened As String = Nothing
+            AddHandler viewer.TreeControl1.Click, Sub() opened = CStr(GetType(frmModule).GetField("m_NavFilePath", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(viewer))
+            Dim tree As TreeView = viewer.TreeControl1.Controls.OfType(Of TreeView)().Single()
+            Assert.NotNull(tree.SelectedNode)
+            Dim target As TreeNode = tree.Nodes.Cast(Of TreeNode)().Single(Function(n) n IsNot tree.SelectedNode)
+            Dim at As New IntPtr(((target.Bounds.Top + 2) << 16) Or (target.Bounds.Left + 2))
+            Dim wndProc As MethodInfo = GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
+            wndProc.Invoke(tree, {Message.Create(tree.Handle, &H201, New IntPtr(1), at)})
+            wndProc.Invoke(tree, {Message.Create(tree.Handle, &H202, IntPtr.Zero, at)})
+            Pump()
+
+            Assert.Equal(Path.Combine(moduleDir, target.Text & ".htm"), opened)
+            Assert.Empty(m_Unexpected)
+        Finally
+            For Each f As String In added
+                File.Delete(f)
+            Next
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ModuleViewerNotesTypedForAVideoAreSavedOnMovingOnAndShownAgain()
+        Dim lessons As String = Path.Combine(Application.StartupPath, "TraRes", "Module1", "Lessons")
+        Dim notes As String = Path.Combine(Application.StartupPath, "TraRes", "Module1", "Your Notes")
+        Directory.CreateDirectory(lessons)
+        File.WriteAllText(Path.Combine(lessons, "Lesson 1.wmv"), "video")
+        File.WriteAllText(Path.Combine(lessons, "Lesson 2.wmv"), "video")
+        Try
+            ClickView(m_Shell.Module1ToolStripButton)
+            Dim viewer As frmModule = m_Shell.MdiChildren.OfType(Of frmModule)().Single()
+            Dim tree As TreeControl = viewer.TreeControl1
+            Dim lesson As Func(Of String, Node) = Function(name) tree.Nodes(0).Nodes.Cast(Of Node)().Single(Function(n) n.Text = name)
+            lesson("Lesson 1").Select()
+            Pump()
+            TypeInto(viewer, viewer.Tern1, "Pause at 2 minutes")
+
+            lesson("Lesson 2").Select()
+            Pump()
+            Assert.Contains("Pause at 2 minutes", File.ReadAllText(Path.Combine(notes, "Lesson 1.rtf")))
+            lesson("Lesson 1").Select()
+            Pump()
+            Assert.Contains("Pause at 2 minutes", viewer.Tern1.Data)
+        Finally
+            Directory.Delete(lessons, True)
+            If Directory.Exists(notes) Then Directory.Delete(notes, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TextTypedIntoTheMasterReportTemplateIsSavedIntoThePlan()
+        Dim writer As frmMain = OpenPlanWriter()
+        m_Guard.Dispose()
+        Using driver As New DialogDriver(Sub(f)
+                                             Dim manager As frmImportMultiMRTFToMDB = CType(f, frmImportMultiMRTFToMDB)
+                                             manager.MasterRTFListView.Items(0).Selected = True
+                                             manager.EditButton.PerformClick()
+                                         End Sub)
+            writer.MasterReportTemplatertfAdminToolStripMenuItem.PerformClick()
+            Pump()
+        End Using
+        StartGuard()
+
+        TypeInto(writer, writer.MTern, "Prepared by Ann")
+        writer.SaveToolStripMenuItem.PerformClick()
+        Pump()
+        Dim saved As Byte() = CType(New clsDatabase(m_PlanPath, "", "").ExecuteReader("SELECT Content FROM MasterRTFContent WHERE FileID = 1").Rows(0)(0), Byte())
+        Assert.Contains("Prepared by Ann", Text.Encoding.Default.GetString(saved))
         Assert.Empty(m_Unexpected)
     End Sub
 
