@@ -394,6 +394,8 @@ Public Class NavigationJobTests
 
     <Fact>
     Public Sub CopyAndPasteFromTheEditMenuClickedWithTheMouseCopyABudgetCell()
+        ' Paste is enabled by the answer editor from the clipboard, which on a desktop holds text.
+        Clipboard.SetText("text")
         Dim writer As frmMain = OpenPlanWriter()
         GoToSection(writer, "Budget")
         Dim sheet As SpreadsheetGear.IWorksheet = writer.WorkbookView1.ActiveWorksheet
