@@ -519,7 +519,7 @@ CleanupAndExit:
 	''' The list box holds the other recent paths. The accessed path is written as "File 1" and the
 	''' remaining list entries as "File 2" onwards. For example, with list A,B,C,D,E and a new path
 	''' X, E is dropped and the file gets X,A,B,C,D. If X is C instead, C is removed and the file
-	''' gets C,A,B,D,E. The list box itself is never given the new path here.
+	''' gets C,A,B,D,E. The new path then goes first in the list box too.
 	''' </summary>
 	Private Sub StoreRecentFileList(ByVal RecentFilesListBox As ListBox, ByVal LastAccFilePath As String)
 		Dim IAlreadyExist As Boolean
@@ -578,6 +578,8 @@ CleanupAndExit:
 				' The plain decrypted copy is deleted once it has been re-encrypted.
 				If System.IO.File.Exists(Decrypted_FileDir & "\" & TempINIFileName & ".ini") Then Kill(Decrypted_FileDir & "\" & TempINIFileName & ".ini")
 			End If
+			' The list box now holds what was stored, so a later call (Save As) keeps these paths.
+			RecentFilesListBox.Items.Insert(0, LastAccFilePath)
 		Catch ex As Exception
 			' Every error is shown and swallowed, so the caller goes on to the database
 			' conversion.

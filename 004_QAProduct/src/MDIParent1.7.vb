@@ -399,6 +399,9 @@ Partial Public Class MDIParent1
                 ' Setting MdiParent before Show opens the form inside this shell rather than as a
                 ' separate top-level window.
                 FormInst.MdiParent = Me
+                ' Windows raises MdiChildActivate when a child closes (ActiveMdiChild is then the next
+                ' child or Nothing); Mono does not, so the shell raises it.
+                AddHandler FormInst.FormClosed, Sub() OnMdiChildActivate(EventArgs.Empty)
                 FormInst.Show()
             Else
                 ' Reuse path: the existing child is reconfigured in place. Check marks are updated
@@ -591,6 +594,9 @@ Partial Public Class MDIParent1
             FormInst.WindowState = FormWindowState.Maximized
 
             FormInst.BringToFront()
+            ' Mono activates a child on BringToFront without raising MdiChildActivate, which merges
+            ' each view's menus and toolbar; Activate raises it, as Windows does on BringToFront.
+            FormInst.Activate()
 
             ' The cover and progress panels are hidden only on the normal path; the Catch below
             ' does not hide them.

@@ -593,7 +593,9 @@ Public Class clsRTF
                 dbUserDataAdpt.UpdateCommand = dbUserCmd
                 dbUserDataAdpt.Update(dbUserDtTable)
             End If
-
+            ' Once stored, the editors hold no unsaved change.
+            m_ParentForm.QTern.TerSetModify(False)
+            m_ParentForm.MTern.TerSetModify(False)
 
         Catch ex As System.Exception
             MessageBox.Show(ex.Message, "Error in SaveRTFFromTernToString", _

@@ -207,6 +207,8 @@ Public Class frmPageSetup
                     .Orientation = PageOrientation.Landscape
                 End If
             End With
+            ' Page setup is a change to the workbook, which Save writes only when it is marked modified.
+            m_MainForm.IsWorkbookModified = True
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Information, "Page Setup Error (SpreadSheet).")
         End Try

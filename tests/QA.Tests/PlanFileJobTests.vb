@@ -245,7 +245,7 @@ Public Class PlanFileJobTests
     End Function
 
     <Fact>
-    Public Sub SaveStoresTheTypedAnswerOfTheSection()
+    Public Sub SaveStoresTheTypedAnswerOfTheSectionAndLeavesNothingToAskAbout()
         Dim plan As String = OpenedPlan("Plan.qaf")
         Dim main As frmMain = WritingIn("Background", "Founded in 1990.")
 
@@ -253,10 +253,52 @@ Public Class PlanFileJobTests
 
         Assert.Contains("Founded in 1990.", Answer(plan, 3))
         Assert.DoesNotContain("Founded in 1990.", Answer(plan, 4))
+        ' Exit, New and Open ask to save while an editor counts as modified.
+        Assert.False(main.MTern.TerIsModified())
     End Sub
 
     <Fact>
-    Public Sub SaveAsCopiesThePlanAndGoesOnInTheCopy()
+    Public Sub WorksheetPageSetupCountsAsAChangeAndIsSavedWithThePlan()
+        Dim plan As String = OpenedPlan("Plan.qaf")
+        Dim main As frmMain = WritingIn("Budget", "")
+
+        RunAnswering(AddressOf main.PageSetupToolStripMenuItem.PerformClick,
+                     Sub(f)
+                         DialogDriver.Find(Of NumericUpDown)(f, "LeftMNumericUpDown").Value = 2D
+                         DialogDriver.Click("LandscapeButtonWithStyle")(f)
+                         DialogDriver.Click("btnOk")(f)
+                     End Sub)
+        main.SaveToolStripMenuItem.PerformClick()
+
+        Dim xlsPath As String = Nothing
+        Assert.True(New clsDatabase(plan, "", "").ReadXLSFromAccessAsBLOB(xlsPath, Nothing))
+        Dim setup As SpreadsheetGear.IPageSetup = SpreadsheetGear.Factory.GetWorkbook(xlsPath).Worksheets("Budget").PageSetup
+        Assert.Equal(144.0, setup.LeftMargin)
+        Assert.Equal(SpreadsheetGear.PageOrientation.Landscape, setup.Orientation)
+    End Sub
+
+    <Fact>
+    Public Sub EachViewShowsTheMenusAndToolbarItMergesAndCloseAllLeavesTheEmptyShell()
+        OpenedPlan("Plan.qaf")
+        Dim main As frmMain = WritingIn("Background", "")
+        Assert.True(m_Parent.EditMenu.Available)
+        Assert.Contains(main.GenRepToolStripButton, m_Parent.ToolStrip.Items.Cast(Of ToolStripItem)())
+
+        m_Parent.EasyInterfaceToolStripButton.PerformClick()
+
+        Assert.True(m_Parent.NewToolStripMenuItem.Available And m_Parent.OpenToolStripMenuItem.Available And m_Parent.SaveAsToolStripMenuItem.Available)
+        Assert.False(m_Parent.EditMenu.Available)
+        Assert.DoesNotContain(main.GenRepToolStripButton, m_Parent.ToolStrip.Items.Cast(Of ToolStripItem)())
+
+        m_Parent.AssumptionToolStripButton.PerformClick()
+        m_Parent.CloseAllToolStripMenuItem.PerformClick()
+
+        Assert.DoesNotContain(main.ToolStripLabel4, m_Parent.ToolStrip.Items.Cast(Of ToolStripItem)())
+        Assert.False(m_Parent.WindowsMenu.Available)
+    End Sub
+
+    <Fact>
+    Public Sub SaveAsCopiesThePlanGoesOnInTheCopyAndKeepsTheEarlierRecentPlans()
         Dim plan As String = OpenedPlan("Plan.qaf")
         Dim copy As String = Path.Combine(m_Folder, "Copy.qaf")
 
@@ -265,7 +307,7 @@ Public Class PlanFileJobTests
         Assert.True(File.Exists(copy))
         Assert.True(File.Exists(plan))
         Assert.Equal(copy, Child(Of frmEasyInterface)().IMDFileInst.IMDFilePath)
-        Assert.Equal(copy, RecentFiles()(0))
+        Assert.Equal({copy, plan}, RecentFiles())
     End Sub
 
     <Fact>
