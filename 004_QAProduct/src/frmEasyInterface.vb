@@ -753,6 +753,9 @@ Public Class frmEasyInterface
             ' MdiParent must already be set when the form loads, since every later step relies on
             ' this reference.
             m_MDIParent1Form = CType(Me.MdiParent, MDIParent1)
+            ' Write the Plan keeps this file instance, and builds its tree with these images, after
+            ' this window closes; so the image list is not disposed with the window.
+            components.Remove(imageList)
             m_IMDFileInst = New clsIMDFile(m_IMDFilePath, imageList)
             _subsDbFileInst = New SubsDbFile()
             ' Subscription's shared fields receive both databases, so other code reaches them

@@ -295,6 +295,30 @@ Public Class PlanFileJobTests
 
         Assert.DoesNotContain(main.ToolStripLabel4, m_Parent.ToolStrip.Items.Cast(Of ToolStripItem)())
         Assert.False(m_Parent.WindowsMenu.Available)
+        Assert.False(m_Parent.ToolStrip1.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub WriteThePlanRebuildsItsWholeTreeAfterTheEasyInterfaceIsClosed()
+        OpenedPlan("Plan.qaf")
+        Dim main As frmMain = WritingIn("Background", "")
+        Dim shown As Integer = AllNodes(main.TreeControl1.Nodes).Count
+        Child(Of frmEasyInterface)().Close()
+        Dim errors As New List(Of String)
+
+        Using guard As New Timer With {.Interval = 100}
+            AddHandler guard.Tick, Sub()
+                                       For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso f.Text.StartsWith("Error")).ToList()
+                                           errors.Add(box.Text)
+                                           box.Close()
+                                       Next
+                                   End Sub
+            guard.Start()
+            RunAnswering(AddressOf main.ShowHideTreeNodesToolStripMenuItem.PerformClick, DialogDriver.Click("btnOK"))
+        End Using
+
+        Assert.Empty(errors)
+        Assert.Equal(shown, AllNodes(main.TreeControl1.Nodes).Count)
     End Sub
 
     <Fact>
