@@ -399,8 +399,10 @@ Partial Public Class MDIParent1
                 ' Setting MdiParent before Show opens the form inside this shell rather than as a
                 ' separate top-level window.
                 FormInst.MdiParent = Me
-                ' Windows raises MdiChildActivate when a child closes (ActiveMdiChild is then the next
-                ' child or Nothing); Mono does not, so the shell raises it.
+                ' MdiChildActivate merges each view's menus and toolbar. Windows raises it whenever a
+                ' child is activated or closed; Mono only when a child is shown (not on BringToFront
+                ' below, from the Windows menu's list or on a close), so the shell raises it.
+                AddHandler FormInst.Activated, Sub() OnMdiChildActivate(EventArgs.Empty)
                 AddHandler FormInst.FormClosed, Sub() OnMdiChildActivate(EventArgs.Empty)
                 FormInst.Show()
             Else
@@ -594,9 +596,7 @@ Partial Public Class MDIParent1
             FormInst.WindowState = FormWindowState.Maximized
 
             FormInst.BringToFront()
-            ' Mono activates a child on BringToFront without raising MdiChildActivate, which merges
-            ' each view's menus and toolbar; Activate raises it, as Windows does on BringToFront.
-            FormInst.Activate()
+            OnMdiChildActivate(EventArgs.Empty)
 
             ' The cover and progress panels are hidden only on the normal path; the Catch below
             ' does not hide them.

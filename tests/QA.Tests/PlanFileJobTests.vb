@@ -291,6 +291,9 @@ Public Class PlanFileJobTests
         Assert.DoesNotContain(main.GenRepToolStripButton, m_Parent.ToolStrip.Items.Cast(Of ToolStripItem)())
 
         m_Parent.AssumptionToolStripButton.PerformClick()
+        Assert.True(m_Parent.EditMenu.Available)
+        m_Parent.WindowsMenu.DropDownItems.Cast(Of ToolStripItem)().Single(Function(i) i.Text.EndsWith("Easy Interface")).PerformClick()
+        Assert.False(m_Parent.EditMenu.Available)
         m_Parent.CloseAllToolStripMenuItem.PerformClick()
 
         Assert.DoesNotContain(main.ToolStripLabel4, m_Parent.ToolStrip.Items.Cast(Of ToolStripItem)())
