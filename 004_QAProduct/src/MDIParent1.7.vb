@@ -399,6 +399,11 @@ Partial Public Class MDIParent1
                 ' Setting MdiParent before Show opens the form inside this shell rather than as a
                 ' separate top-level window.
                 FormInst.MdiParent = Me
+                ' MdiChildActivate merges each view's menus and toolbar. Windows raises it whenever a
+                ' child is activated or closed; Mono only when a child is shown (not on BringToFront
+                ' below, from the Windows menu's list or on a close), so the shell raises it.
+                AddHandler FormInst.Activated, Sub() OnMdiChildActivate(EventArgs.Empty)
+                AddHandler FormInst.FormClosed, Sub() OnMdiChildActivate(EventArgs.Empty)
                 FormInst.Show()
             Else
                 ' Reuse path: the existing child is reconfigured in place. Check marks are updated
@@ -594,6 +599,7 @@ Partial Public Class MDIParent1
             FormInst.WindowState = FormWindowState.Maximized
 
             FormInst.BringToFront()
+            OnMdiChildActivate(EventArgs.Empty)
 
             ' The cover and progress panels are hidden only on the normal path; the Catch below
             ' does not hide them.

@@ -261,7 +261,7 @@ Public Class PlanFileJobTests
     End Function
 
     <Fact>
-    Public Sub SaveStoresTheTypedAnswerOfTheSection()
+    Public Sub SaveStoresTheTypedAnswerOfTheSectionAndLeavesNothingToAskAbout()
         Dim plan As String = OpenedPlan("Plan.qaf")
         Dim main As frmMain = WritingIn("Background", "Founded in 1990.")
 
@@ -269,10 +269,79 @@ Public Class PlanFileJobTests
 
         Assert.Contains("Founded in 1990.", Answer(plan, 3))
         Assert.DoesNotContain("Founded in 1990.", Answer(plan, 4))
+        ' Exit, New and Open ask to save while an editor counts as modified.
+        Assert.False(main.MTern.TerIsModified())
     End Sub
 
     <Fact>
-    Public Sub SaveAsCopiesThePlanAndGoesOnInTheCopy()
+    Public Sub WorksheetPageSetupCountsAsAChangeAndIsSavedWithThePlan()
+        Dim plan As String = OpenedPlan("Plan.qaf")
+        Dim main As frmMain = WritingIn("Budget", "")
+
+        RunAnswering(AddressOf main.PageSetupToolStripMenuItem.PerformClick,
+                     Sub(f)
+                         DialogDriver.Find(Of NumericUpDown)(f, "LeftMNumericUpDown").Value = 2D
+                         DialogDriver.Click("LandscapeButtonWithStyle")(f)
+                         DialogDriver.Click("btnOk")(f)
+                     End Sub)
+        main.SaveToolStripMenuItem.PerformClick()
+
+        Dim xlsPath As String = Nothing
+        Assert.True(New clsDatabase(plan, "", "").ReadXLSFromAccessAsBLOB(xlsPath, Nothing))
+        Dim setup As SpreadsheetGear.IPageSetup = SpreadsheetGear.Factory.GetWorkbook(xlsPath).Worksheets("Budget").PageSetup
+        Assert.Equal(144.0, setup.LeftMargin)
+        Assert.Equal(SpreadsheetGear.PageOrientation.Landscape, setup.Orientation)
+    End Sub
+
+    <Fact>
+    Public Sub EachViewShowsTheMenusAndToolbarItMergesAndCloseAllLeavesTheEmptyShell()
+        OpenedPlan("Plan.qaf")
+        Dim main As frmMain = WritingIn("Background", "")
+        Assert.True(m_Parent.EditMenu.Available)
+        Assert.Contains(main.GenRepToolStripButton, m_Parent.ToolStrip.Items.Cast(Of ToolStripItem)())
+
+        m_Parent.EasyInterfaceToolStripButton.PerformClick()
+
+        Assert.True(m_Parent.NewToolStripMenuItem.Available And m_Parent.OpenToolStripMenuItem.Available And m_Parent.SaveAsToolStripMenuItem.Available)
+        Assert.False(m_Parent.EditMenu.Available)
+        Assert.DoesNotContain(main.GenRepToolStripButton, m_Parent.ToolStrip.Items.Cast(Of ToolStripItem)())
+
+        m_Parent.AssumptionToolStripButton.PerformClick()
+        Assert.True(m_Parent.EditMenu.Available)
+        m_Parent.WindowsMenu.DropDownItems.Cast(Of ToolStripItem)().Single(Function(i) i.Text.EndsWith("Easy Interface")).PerformClick()
+        Assert.False(m_Parent.EditMenu.Available)
+        m_Parent.CloseAllToolStripMenuItem.PerformClick()
+
+        Assert.DoesNotContain(main.ToolStripLabel4, m_Parent.ToolStrip.Items.Cast(Of ToolStripItem)())
+        Assert.False(m_Parent.WindowsMenu.Available)
+        Assert.False(m_Parent.ToolStrip1.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub WriteThePlanRebuildsItsWholeTreeAfterTheEasyInterfaceIsClosed()
+        OpenedPlan("Plan.qaf")
+        Dim main As frmMain = WritingIn("Background", "")
+        Dim shown As Integer = AllNodes(main.TreeControl1.Nodes).Count
+        Child(Of frmEasyInterface)().Close()
+        Dim errors As New List(Of String)
+
+        Using guard As New Timer With {.Interval = 100}
+            AddHandler guard.Tick, Sub()
+                                       For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso f.Text.StartsWith("Error")).ToList()
+                                           errors.Add(box.Text)
+                                           box.Close()
+                                       Next
+                                   End Sub
+            guard.Start()
+            RunAnswering(AddressOf main.ShowHideTreeNodesToolStripMenuItem.PerformClick, DialogDriver.Click("btnOK"))
+        End Using
+
+        Assert.Empty(errors)
+        Assert.Equal(shown, AllNodes(main.TreeControl1.Nodes).Count)
+    End Sub
+
+    <Fact>
+    Public Sub SaveAsCopiesThePlanGoesOnInTheCopyAndKeepsTheEarlierRecentPlans()
         Dim plan As String = OpenedPlan("Plan.qaf")
         Dim copy As String = Path.Combine(m_Folder, "Copy.qaf")
 
@@ -281,7 +350,7 @@ Public Class PlanFileJobTests
         Assert.True(File.Exists(copy))
         Assert.True(File.Exists(plan))
         Assert.Equal(copy, Child(Of frmEasyInterface)().IMDFileInst.IMDFilePath)
-        Assert.Equal(copy, RecentFiles()(0))
+        Assert.Equal({copy, plan}, RecentFiles())
     End Sub
 
     <Fact>
