@@ -1156,7 +1156,12 @@ Public Class FrontNavigator
                 resInfo = DirectCast(_treeControl1.SelectedNode.Tag, ResTreeNodeInfo)
                 uid = resInfo.uniqueId
                 resFileInfo = resInfo.resFileInfo
-                System.Diagnostics.Process.Start(resFileInfo.FullName)
+                ' As for the help PDF (Module1.LaunchHelpPDF): on Unix xdg-open is given the file.
+                If Environment.OSVersion.Platform = PlatformID.Unix Then
+                    System.Diagnostics.Process.Start("xdg-open", """" & resFileInfo.FullName & """")
+                Else
+                    System.Diagnostics.Process.Start(resFileInfo.FullName)
+                End If
             End If
         End If
     End Sub
@@ -1216,10 +1221,8 @@ Public Class FrontNavigator
             End If
             With openDlg
                 If (.ShowDialog(Me) = Windows.Forms.DialogResult.OK) Then
-                    ' The file name is everything after the last backslash of the chosen path.
-                    Dim slashIndex As Integer = .FileName.LastIndexOf("\")
                     If (.FileName.Trim() <> "") Then
-                        Dim resFile As String = .FileName.Substring(slashIndex + 1)
+                        Dim resFile As String = Path.GetFileName(.FileName)
                         ' File.Copy without overwrite throws when the name already exists, and the
                         ' Catch reports it as "Fail to add resources".
                         File.Copy(.FileName, directory & "\" & resFile)

@@ -16,9 +16,11 @@ Public Class ViewModuleUniqueId
         Dim ModuleRow As DataRow
 
         With m_MainForm.IMDFileInst.DatabaseInst
-            For Each ModuleRow In .ExecuteReader("SELECT ProfileName, UniqueID FROM Profile ORDER BY ProfileOrder").Rows
-                ModuleListView.Items.Add(ModuleRow("ProfileName").ToString).SubItems.AddRange(New String() {"Profile", ModuleRow("UniqueID").ToString})
-            Next
+            If .CheckIfTableExists("Profile") Then
+                For Each ModuleRow In .ExecuteReader("SELECT ProfileName, UniqueID FROM Profile ORDER BY ProfileOrder").Rows
+                    ModuleListView.Items.Add(ModuleRow("ProfileName").ToString).SubItems.AddRange(New String() {"Profile", ModuleRow("UniqueID").ToString})
+                Next
+            End If
             If .CheckIfTableExists("ResourceFiles") Then
                 For Each ModuleRow In .ExecuteReader("SELECT ResTitle, UniqueID FROM ResourceFiles ORDER BY ResourceFilesID").Rows
                     ModuleListView.Items.Add(ModuleRow("ResTitle").ToString).SubItems.AddRange(New String() {"Resource", ModuleRow("UniqueID").ToString})
