@@ -1216,10 +1216,8 @@ Public Class FrontNavigator
             End If
             With openDlg
                 If (.ShowDialog(Me) = Windows.Forms.DialogResult.OK) Then
-                    ' The file name is everything after the last backslash of the chosen path.
-                    Dim slashIndex As Integer = .FileName.LastIndexOf("\")
                     If (.FileName.Trim() <> "") Then
-                        Dim resFile As String = .FileName.Substring(slashIndex + 1)
+                        Dim resFile As String = Path.GetFileName(.FileName)
                         ' File.Copy without overwrite throws when the name already exists, and the
                         ' Catch reports it as "Fail to add resources".
                         File.Copy(.FileName, directory & "\" & resFile)
