@@ -131,15 +131,7 @@ Public Class ConsultantNavigatorJobTests
     End Function
 
     Private Shared Function ButtonCalled(caption As String) As Action(Of Form)
-        Return Sub(f) AllControls(f).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = caption).PerformClick()
-    End Function
-
-    ''' <summary>A step that clicks the named button once the step has returned (the click opens a dialog of its own).</summary>
-    Private Shared Function ClickLater(name As String) As Action(Of Form)
-        Return Sub(f)
-                   Dim button As Button = DialogDriver.Find(Of Button)(f, name)
-                   f.BeginInvoke(New MethodInvoker(AddressOf button.PerformClick))
-               End Sub
+        Return Sub(f) DialogDriver.AllControls(f).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = caption).PerformClick()
     End Function
 
     ''' <summary>Closes the open form of the type once the current dialog has returned to it.</summary>
@@ -147,15 +139,6 @@ Public Class ConsultantNavigatorJobTests
         Dim owner As Form = Application.OpenForms.OfType(Of T)().Single()
         owner.BeginInvoke(New MethodInvoker(AddressOf owner.Close))
     End Sub
-
-    Private Shared Function AllControls(parent As Control) As List(Of Control)
-        Dim found As New List(Of Control)
-        For Each c As Control In parent.Controls
-            found.Add(c)
-            found.AddRange(AllControls(c))
-        Next
-        Return found
-    End Function
 
     Private ReadOnly Property EasyInterface As frmEasyInterface
         Get
@@ -171,7 +154,7 @@ Public Class ConsultantNavigatorJobTests
     ''' <summary>The Profiles screen as the shell shows it after New.</summary>
     Private Function ProfilesScreen() As FrontNavigator
         ClickView(m_Shell.ProfileListToolStripButton)
-        Return AllControls(EasyInterface).OfType(Of FrontNavigator)().Single()
+        Return DialogDriver.AllControls(EasyInterface).OfType(Of FrontNavigator)().Single()
     End Function
 
     ''' <summary>Show buttons, then Display All.</summary>
@@ -308,7 +291,7 @@ Public Class ConsultantNavigatorJobTests
 
         Assert.Empty(Run(AddressOf navigator.btnAddSibling.PerformClick,
                          Sub(f)
-                             AllControls(f).OfType(Of TextBox)().First().Text = "Letters"
+                             DialogDriver.AllControls(f).OfType(Of TextBox)().First().Text = "Letters"
                              ButtonCalled("OK")(f)
                          End Sub))
         Dim letters As Node = tree.Nodes.Cast(Of Node)().Single(Function(n) n.Text = "Letters")
@@ -319,7 +302,7 @@ Public Class ConsultantNavigatorJobTests
                          Sub(f)
                              ' The folder first (the dialog may be left in one that is gone), then the file.
                              For Each typed As String In {m_Folder, Path.GetFileName(source)}
-                                 AllControls(f).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = typed
+                                 DialogDriver.AllControls(f).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = typed
                                  ButtonCalled("Open")(f)
                              Next
                          End Sub))
@@ -352,7 +335,7 @@ Public Class ConsultantNavigatorJobTests
         Dim writer As frmMain = PlanWriter()
 
         Assert.Empty(Run(AddressOf writer.ResourceManagerAdminToolStripMenuItem.PerformClick,
-                         ClickLater("addButton"),
+                         DialogDriver.ClickLater("addButton"),
                          Sub(f)
                              DialogDriver.Find(Of TextBox)(f, "TextBox1").Text = "Strategy Papers"
                              DialogDriver.Find(Of TextBox)(f, "TextBox2").Text = "Resources\Strategy"
@@ -371,7 +354,7 @@ Public Class ConsultantNavigatorJobTests
         Dim writer As frmMain = PlanWriter()
 
         Assert.Empty(Run(AddressOf writer.PriceManagerAdminToolStripMenuItem.PerformClick,
-                         ClickLater("addNewButton"),
+                         DialogDriver.ClickLater("addNewButton"),
                          Sub(f)
                              Dim modules As TreeControl = DialogDriver.Find(Of TreeControl)(f, "TreeControl1")
                              modules.Nodes.Cast(Of Node)().Single(Function(n) n.Text = "Succession Planning").Checked = True

@@ -50,6 +50,33 @@ Public Class DialogDriver
         Return Sub(f) Find(Of Button)(f, name).PerformClick()
     End Function
 
+    ''' <summary>A step that clicks the named button once the step has returned (the click opens a dialog of its own).</summary>
+    Public Shared Function ClickLater(name As String) As Action(Of Form)
+        Return Sub(f)
+                   Dim button As Button = Find(Of Button)(f, name)
+                   f.BeginInvoke(New MethodInvoker(AddressOf button.PerformClick))
+               End Sub
+    End Function
+
+    ''' <summary>A step that types the path into the file dialog's name box and clicks its Save or Open button.</summary>
+    Public Shared Function ChooseFile(fileName As String) As Action(Of Form)
+        Return Sub(f)
+                   Dim controls As List(Of Control) = AllControls(f)
+                   controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = fileName
+                   controls.OfType(Of Button)().First(Function(b) {"Save", "Open"}.Contains(b.Text.Replace("&", ""))).PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>Every control inside the parent, at any depth.</summary>
+    Public Shared Function AllControls(parent As Control) As List(Of Control)
+        Dim found As New List(Of Control)
+        For Each c As Control In parent.Controls
+            found.Add(c)
+            found.AddRange(AllControls(c))
+        Next
+        Return found
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         tmr.Stop()
         tmr.Dispose()

@@ -110,32 +110,6 @@ Public Class MPJobTests
         Assert.Empty(waiting)
     End Sub
 
-    ''' <summary>A step that clicks the named button once the step has returned (the click opens a dialog of its own).</summary>
-    Private Shared Function ClickLater(name As String) As Action(Of Form)
-        Return Sub(f)
-                   Dim button As Button = DialogDriver.Find(Of Button)(f, name)
-                   f.BeginInvoke(New MethodInvoker(AddressOf button.PerformClick))
-               End Sub
-    End Function
-
-    ''' <summary>The file dialog's step: the path typed into its name box, then Save.</summary>
-    Private Shared Function ChooseFile(fileName As String) As Action(Of Form)
-        Return Sub(f)
-                   Dim controls As List(Of Control) = AllControls(f)
-                   controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = fileName
-                   controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Save").PerformClick()
-               End Sub
-    End Function
-
-    Private Shared Function AllControls(parent As Control) As List(Of Control)
-        Dim found As New List(Of Control)
-        For Each c As Control In parent.Controls
-            found.Add(c)
-            found.AddRange(AllControls(c))
-        Next
-        Return found
-    End Function
-
     ''' <summary>The wizard's step: the given boxes filled in, then Next up to Finish.</summary>
     Private Shared Function Wizard(ParamArray boxes() As (Name As String, Text As String)) As Action(Of Form)
         Return Sub(f)
@@ -151,7 +125,7 @@ Public Class MPJobTests
     ''' <summary>File > New on MP's template, the wizard answered by the given step.</summary>
     Private Function NewPlan(wizardStep As Action(Of Form)) As String
         Dim plan As String = Path.Combine(m_Folder, "Harbour.pln")
-        RunAnswering(AddressOf m_Parent.NewToolStripMenuItem.PerformClick, ClickLater("btnOK"), ChooseFile(plan), wizardStep)
+        RunAnswering(AddressOf m_Parent.NewToolStripMenuItem.PerformClick, DialogDriver.ClickLater("btnOK"), DialogDriver.ChooseFile(plan), wizardStep)
         Return plan
     End Function
 

@@ -121,32 +121,6 @@ Public Class PlanFileJobTests
         Assert.Empty(waiting)
     End Sub
 
-    ''' <summary>A step that clicks the named button once the step has returned (the click opens a dialog of its own).</summary>
-    Private Shared Function ClickLater(name As String) As Action(Of Form)
-        Return Sub(f)
-                   Dim button As Button = DialogDriver.Find(Of Button)(f, name)
-                   f.BeginInvoke(New MethodInvoker(AddressOf button.PerformClick))
-               End Sub
-    End Function
-
-    ''' <summary>A step that types the path into the file dialog's name box and clicks its Save or Open button.</summary>
-    Private Shared Function ChooseFile(fileName As String) As Action(Of Form)
-        Return Sub(f)
-                   Dim controls As List(Of Control) = AllControls(f)
-                   controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = fileName
-                   controls.OfType(Of Button)().First(Function(b) {"Save", "Open"}.Contains(b.Text.Replace("&", ""))).PerformClick()
-               End Sub
-    End Function
-
-    Private Shared Function AllControls(parent As Control) As List(Of Control)
-        Dim found As New List(Of Control)
-        For Each c As Control In parent.Controls
-            found.Add(c)
-            found.AddRange(AllControls(c))
-        Next
-        Return found
-    End Function
-
     Private Function Child(Of T As Form)() As T
         Return m_Parent.MdiChildren.OfType(Of T)().Single(Function(f) Not f.IsDisposed)
     End Function
@@ -178,7 +152,7 @@ Public Class PlanFileJobTests
     <Fact>
     Public Sub NewCopiesTheTemplateOpensItAndPutsItFirstInTheRecentFiles()
         Dim plan As String = Path.Combine(m_Folder, "My Plan.qaf")
-        RunAnswering(AddressOf m_Parent.NewToolStripMenuItem.PerformClick, ClickLater("btnOK"), ChooseFile(plan), Sub(box) box.Close())
+        RunAnswering(AddressOf m_Parent.NewToolStripMenuItem.PerformClick, DialogDriver.ClickLater("btnOK"), DialogDriver.ChooseFile(plan), Sub(box) box.Close())
 
         Assert.True(File.Exists(plan))
         Dim opened As clsIMDFile = Child(Of frmEasyInterface)().IMDFileInst
@@ -198,7 +172,7 @@ Public Class PlanFileJobTests
                          Dim list As ListView = DialogDriver.Find(Of ListView)(f, "RecentListView")
                          Assert.Equal({"Other Files...", "Second.qaf", "First.qaf"}, list.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
                          list.Items(2).Selected = True
-                         ClickLater("btnOK")(f)
+                         DialogDriver.ClickLater("btnOK")(f)
                      End Sub,
                      Sub(box) box.Close())
 
@@ -232,7 +206,7 @@ Public Class PlanFileJobTests
         RunAnswering(AddressOf m_Parent.OpenToolStripMenuItem.PerformClick,
                      Sub(f)
                          DialogDriver.Find(Of ListView)(f, "RecentListView").Items(1).Selected = True
-                         ClickLater("btnOK")(f)
+                         DialogDriver.ClickLater("btnOK")(f)
                      End Sub)
         Return plan
     End Function
@@ -345,7 +319,7 @@ Public Class PlanFileJobTests
         Dim plan As String = OpenedPlan("Plan.qaf")
         Dim copy As String = Path.Combine(m_Folder, "Copy.qaf")
 
-        RunAnswering(AddressOf m_Parent.SaveAsToolStripMenuItem.PerformClick, ChooseFile(copy))
+        RunAnswering(AddressOf m_Parent.SaveAsToolStripMenuItem.PerformClick, DialogDriver.ChooseFile(copy))
 
         Assert.True(File.Exists(copy))
         Assert.True(File.Exists(plan))
@@ -362,7 +336,7 @@ Public Class PlanFileJobTests
         RunAnswering(AddressOf m_Parent.CheckForUpdatesToolStripMenuItem.PerformClick,
                      Sub(f)
                          caption = f.Text
-                         buttons = AllControls(f).OfType(Of Button)().Select(Function(b) b.Text).ToArray()
+                         buttons = DialogDriver.AllControls(f).OfType(Of Button)().Select(Function(b) b.Text).ToArray()
                          f.Close()
                      End Sub)
 
@@ -405,7 +379,7 @@ Public Class PlanFileJobTests
     End Sub
 
     Private Shared Function ButtonCalled(caption As String) As Action(Of Form)
-        Return Sub(f) AllControls(f).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = caption).PerformClick()
+        Return Sub(f) DialogDriver.AllControls(f).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = caption).PerformClick()
     End Function
 
     <Fact>

@@ -137,18 +137,6 @@ Public Class ReportJobTests
                End Sub
     End Function
 
-    ''' <summary>A step for the program's own Save dialog: types the file name and saves.</summary>
-    Private Shared Function SaveAs(fileName As String) As Action(Of Form)
-        Return Sub(f)
-                   AllControls(f).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = fileName
-                   AllControls(f).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Save").PerformClick()
-               End Sub
-    End Function
-
-    Private Shared Function AllControls(parent As Control) As IEnumerable(Of Control)
-        Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
-    End Function
-
     Private Function Plan() As clsDatabase
         Return m_Main.IMDFileInst.DatabaseInst
     End Function
@@ -283,7 +271,7 @@ Public Class ReportJobTests
         AnswerTwoQuestions()
         GenerateOnTheFly()
         Dim rtf As String = Path.Combine(m_Folder, "Manual.rtf")
-        ClickWith(m_Main.ExportReportToolStripMenuItem, Sub(f) CType(f, frmExportTocWin).btnOK.PerformClick(), SaveAs(rtf))
+        ClickWith(m_Main.ExportReportToolStripMenuItem, Sub(f) CType(f, frmExportTocWin).btnOK.PerformClick(), DialogDriver.ChooseFile(rtf))
         Assert.Contains("The business was founded in 2010", File.ReadAllText(rtf))
 
         m_Messages.Clear()
@@ -293,7 +281,7 @@ Public Class ReportJobTests
                       Dim options As frmExportTocWin = CType(f, frmExportTocWin)
                       options.PDFRadioButton.Checked = True
                       options.btnOK.PerformClick()
-                  End Sub, SaveAs(pdf))
+                  End Sub, DialogDriver.ChooseFile(pdf))
         Assert.Equal({"Error in SaveReportAsPDF: Setting file does not exist."}, m_Messages)
         Assert.False(File.Exists(pdf))
     End Sub
