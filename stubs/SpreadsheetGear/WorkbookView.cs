@@ -209,7 +209,11 @@ namespace SpreadsheetGear.Windows.Forms
 
         public void ReleaseLock() { Monitor.Exit(lockObject); }
 
-        void ValuesSet(object sender, EventArgs e) { if (RangeChanged != null) RangeChanged(this, new RangeChangedEventArgs()); }
+        void ValuesSet(object sender, EventArgs e)
+        {
+            if (RangeChanged != null) RangeChanged(this, new RangeChangedEventArgs());
+            if (Calculate != null) Calculate(this, new CalculateEventArgs());
+        }
 
         /// <summary>Repaints, and raises RangeSelectionChanged when the selection or the shown sheet changed, by code or by the user.</summary>
         void WorkbookChanged(object sender, EventArgs e)
@@ -728,6 +732,8 @@ namespace SpreadsheetGear.Windows.Forms
             }
             return base.IsInputKey(keyData);
         }
+
+        protected override bool IsInputChar(char charCode) { return !char.IsControl(charCode) || base.IsInputChar(charCode); }
 
         protected override void OnKeyDown(KeyEventArgs e)
         {

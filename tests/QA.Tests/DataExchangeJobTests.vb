@@ -113,6 +113,7 @@ Public Class DataExchangeJobTests
             Dim texts = CType(book.GetSheet("Background").DrawingPatriarch, NPOI.HSSF.UserModel.HSSFPatriarch).Children.OfType(Of NPOI.HSSF.UserModel.HSSFTextbox)().Select(Function(t) t.String.String.Trim()).ToArray()
             Assert.Equal({"How did the business start, and where does it stand today?", "Started in 1999 in a garage."}, texts)
             Assert.False(book.IsSheetHidden(book.GetSheetIndex("Budget")) OrElse book.IsSheetVeryHidden(book.GetSheetIndex("Budget")))
+            Assert.Equal("Budget!$A$1:$B$4", book.GetPrintArea(book.GetSheetIndex("Budget")))
         End Using
     End Sub
 

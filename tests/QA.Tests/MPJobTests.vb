@@ -218,4 +218,20 @@ Public Class MPJobTests
         Assert.True(products.Cells("B14").EntireRow.Hidden)
         Assert.Empty(m_Unexpected)
     End Sub
+
+    <Fact>
+    Public Sub ProductCountAcceptedIntoD3ShowsThatManyProductRows()
+        NewPlan(Sub(f) DialogDriver.Click("CancelButton")(f))
+        RunAnswering(AddressOf m_Parent.StrategicOverviewToolStripButton.PerformClick)
+        Dim writer As frmMain = Child(Of frmMain)()
+        RunAnswering(Sub() writer.navigationToolStripComboBox.SelectedIndex = writer.navigationToolStripComboBox.Items.Cast(Of String)().ToList().FindIndex(Function(item) item.Trim() = "Product Overview"))
+        Dim products As SpreadsheetGear.IWorksheet = writer.WorkbookView1.ActiveWorksheet
+        products.Cells("D3").Select()
+        writer.RichTextBox1.Text = "3"
+        writer.AcceptTextButton.PerformClick()
+
+        Assert.False(products.Cells("B12").EntireRow.Hidden)
+        Assert.True(products.Cells("B13").EntireRow.Hidden)
+        Assert.Empty(m_Unexpected)
+    End Sub
 End Class

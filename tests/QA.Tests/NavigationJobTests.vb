@@ -284,6 +284,28 @@ Public Class NavigationJobTests
     End Sub
 
     <Fact>
+    Public Sub LettersTypedIntoABudgetCellAreEnteredIntoIt()
+        Dim writer As frmMain = OpenPlanWriter()
+        GoToSection(writer, "Budget")
+        Dim sheet As SpreadsheetGear.IWorksheet = writer.WorkbookView1.ActiveWorksheet
+        sheet.Cells("B2").Select()
+        writer.WorkbookView1.Focus()
+        Pump()
+
+        ' Each key as the message loop hands it on: to the focused control unless its forms take it first.
+        Dim wndProc As MethodInfo = GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
+        For Each c As Char In "two"
+            Dim focused As Control = If(writer.WorkbookView1.Controls.Cast(Of Control)().FirstOrDefault(Function(x) x.Focused), writer.WorkbookView1)
+            Dim key As Message = Message.Create(focused.Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero)
+            If Not focused.PreProcessMessage(key) Then wndProc.Invoke(focused, {key})
+        Next
+        writer.WorkbookView1.Focus()
+        Pump()
+        Assert.Equal("two", sheet.Cells("B2").Value)
+        Assert.Empty(m_Unexpected)
+    End Sub
+
+    <Fact>
     Public Sub FormatFontOnTheWorksheetChangesTheCellKeepsTheSheetProtectedAndIsSaved()
         Dim writer As frmMain = OpenPlanWriter()
         GoToSection(writer, "Budget")
