@@ -330,6 +330,7 @@ namespace SubSystems.TE
                 case "sl": pf.LineSpacing = n; break;
                 case "brdrt": pf.BorderTop = true; break;
                 case "brdrb": pf.BorderBottom = true; break;
+                case "box": pf.Box = true; break;
                 case "pnlvlblt": listKind = 1; break;
                 case "pnlvlbody": case "pndec": case "pnucltr": case "pnlcltr": case "pnucrm": case "pnlcrm": listKind = 2; break;
                 case "pnstart": listStart = n; break;
@@ -742,6 +743,7 @@ namespace SubSystems.TE
             if (p.LineSpacing != 0) sb.Append("\\sl").Append(p.LineSpacing).Append("\\slmult1");
             if (p.BorderTop) sb.Append("\\brdrt\\brdrs\\brdrw10");
             if (p.BorderBottom) sb.Append("\\brdrb\\brdrs\\brdrw10");
+            if (p.Box) sb.Append("\\box\\brdrs\\brdrw10");
             return sb.ToString();
         }
 

@@ -52,7 +52,7 @@ namespace SubSystems.TE
         public int Style;                               // index into TerDocument.Styles
         public int Bullet;                              // 0 none, 1 bullet, 2 numbered
         public int NumStart = 1, NumLevel = 1, NumType;
-        public bool BorderTop, BorderBottom;
+        public bool BorderTop, BorderBottom, Box;      // Box: framed on all sides
 
         public ParaFmt Clone() { return (ParaFmt)MemberwiseClone(); }
     }

@@ -135,8 +135,8 @@ Public Class TextJobTests
         SendMessageTo(focused, &H8)
     End Sub
 
-    Private Shared Sub SendMessageTo(target As Control, msg As Integer, Optional lParam As Integer = 0)
-        target.GetType().GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {Message.Create(target.Handle, msg, IntPtr.Zero, New IntPtr(lParam))})
+    Private Shared Sub SendMessageTo(target As Control, msg As Integer, Optional lParam As Integer = 0, Optional wParam As Integer = 0)
+        target.GetType().GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {Message.Create(target.Handle, msg, New IntPtr(wParam), New IntPtr(lParam))})
     End Sub
 
     Private Shared Sub Pump()
@@ -181,6 +181,35 @@ Public Class TextJobTests
 
         Invoke("UndoToolStripMenuItem_Click")
         Assert.Equal("alpha beta", LineText(editor))
+    End Sub
+
+    <Fact>
+    Public Sub UndoAfterPastingIntoTypedTextGivesBackTheTypedText()
+        Dim editor As Tern = AnswerWith("")
+        Dim box As RichTextBox = Descendants(editor).OfType(Of RichTextBox)().Single()
+        For Each c As Char In "alpha beta"
+            SendMessageTo(box, &H102, wParam:=AscW(c))
+        Next
+        box.Select(6, 4)
+        Invoke("CopyToolStripMenuItem_Click")
+        box.Select(10, 0)
+        Invoke("PasteToolStripMenuItem_Click")
+        Assert.Equal("alpha betabeta", LineText(editor))
+
+        Invoke("UndoToolStripMenuItem_Click")
+        Assert.Equal("alpha beta", LineText(editor))
+    End Sub
+
+    <Fact>
+    Public Sub TextBoxFromTheInsertMenuIsAFramedParagraphThatThePlanKeeps()
+        AnswerWith("Above")
+        RunAnswered("DrawingObjectToolStripMenuItem_Click", DialogDriver.Click("btnOK"))
+        m_Main.MTern.InsertTerText("Inside", True)
+        OpenSection(4)
+        Assert.Matches("\\box.*Inside", StoredAnswer(3))
+
+        OpenSection(3)
+        Assert.Matches("\\box.*Inside", m_Main.MTern.Data)
     End Sub
 
     <Fact>
