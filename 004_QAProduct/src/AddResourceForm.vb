@@ -193,7 +193,7 @@ Public Class AddResourceForm
                             ' Strips the startup path plus its separator. With StartupPath
                             ' "C:\App" (6 characters) and "C:\App\Docs\Intro", Substring(7) gives
                             ' "Docs\Intro", the form stored in ResFilePath.
-                            path = path.Substring(Application.StartupPath.Length + 1)
+                            path = path.Substring(Application.StartupPath.Length + 1).Replace("/", "\")
 
                             mySQL = "SELECT * FROM ResourceFiles"
                             resourceTable = _resourceManager.MainForm.IMDFileInst.DatabaseInst.ExecuteReader(mySQL)
@@ -274,7 +274,7 @@ Public Class AddResourceForm
                         Else
                             ' Uses the same relative conversion as folders. For example,
                             ' "C:\App\Docs\a.pdf" becomes "Docs\a.pdf".
-                            filePath = filePath.Substring(Application.StartupPath.Length + 1)
+                            filePath = filePath.Substring(Application.StartupPath.Length + 1).Replace("/", "\")
 
                             mySQL = "SELECT * FROM ResourceFiles"
                             resourceTable = _resourceManager.MainForm.IMDFileInst.DatabaseInst.ExecuteReader(mySQL)

@@ -260,7 +260,7 @@ Public Class CategoryManagerForm
                     Else
                         ' With StartupPath "C:\App" (length 6) and selection "C:\App\Res\Maths",
                         ' Substring(7) skips the separator and stores "Res\Maths".
-                        resourceDirPath = resourceDirPath.Substring(Application.StartupPath.Length + 1)
+                        resourceDirPath = resourceDirPath.Substring(Application.StartupPath.Length + 1).Replace("/", "\")
                         Me._category.UpdateResourceSubPathInDatabase(categoryId, resourceDirPath)
                         Me._category.RefreshCategoryTreeControl()
                         Me._category.SelectCategory(categoryId)
@@ -290,7 +290,7 @@ Public Class CategoryManagerForm
                     MessageBox.Show("Invalid Resource Directory!", Me._mdiParent1Form.ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                     Exit Sub
                 Else
-                    resourceDirPath = resourceDirPath.Substring(Application.StartupPath.Length + 1)
+                    resourceDirPath = resourceDirPath.Substring(Application.StartupPath.Length + 1).Replace("/", "\")
                     Me._category.UpdateResourceRootDirPathInDatabase(resourceDirPath)
                     ' The text box is reloaded from storage, not from the local variable, so it
                     ' shows what was actually saved.

@@ -471,7 +471,7 @@ Public Class FrontNavigator
             ' Strips StartupPath plus one separator to get the relative path that ResourceFiles
             ' stores. For example, with StartupPath "C:\App" (6 characters),
             ' "C:\App\Res\Cat1".Substring(7) gives "Res\Cat1".
-            dirPath = di.FullName.Substring(Application.StartupPath.Length + 1)
+            dirPath = di.FullName.Substring(Application.StartupPath.Length + 1).Replace("/", "\")
             ' Single quotes are doubled because DataTable.Select filters delimit string literals
             ' with quotes.
             rows = _resFilesDataTable.Select("ResFilePath = '" & Replace(dirPath, "'", "''") & "'")
@@ -582,7 +582,7 @@ Public Class FrontNavigator
                     If String.IsNullOrEmpty(uniqueId) Then
                         ' Only when no ancestor folder supplied a UniqueID is the file's own
                         ' relative path looked up in ResourceFiles.
-                        resSubDir = g2.FullName.Substring(Application.StartupPath.Length + 1)
+                        resSubDir = g2.FullName.Substring(Application.StartupPath.Length + 1).Replace("/", "\")
                         rows = _resFilesDataTable.Select("ResFilePath = '" & Replace(resSubDir, "'", "''") & "'")
                         If rows.GetLength(0) > 0 Then
                             resInfo.uniqueId = rows(0)("UniqueID").ToString()
@@ -638,7 +638,7 @@ Public Class FrontNavigator
                 ' An inherited UniqueID takes priority; otherwise the subfolder's own relative
                 ' path is looked up and passed down.
                 If String.IsNullOrEmpty(uniqueId) Then
-                    subDirUniqueId = DirInfo.FullName.Substring(Application.StartupPath.Length + 1)
+                    subDirUniqueId = DirInfo.FullName.Substring(Application.StartupPath.Length + 1).Replace("/", "\")
                     rows = _resFilesDataTable.Select("ResFilePath = '" & Replace(subDirUniqueId, "'", "''") & "'")
                     If rows.GetLength(0) > 0 Then
                         resourceLocation = rows(0)("UniqueID").ToString()

@@ -195,14 +195,14 @@ Public Class ConsultantNavigatorJobTests
 
     <Fact>
     Public Sub SplashGivesAPersonalCopyTheVideoModuleAndTheProductsName()
+        ' A first start: the shipped settings as the build encrypts them, the splash, then the shell's toolbar.
+        Assert.True(clsCommonMod.EncryptFile(Path.Combine(Shipped, "Settings_CN.ini"), Path.Combine(Application.StartupPath, "Settings_CN.ini")))
         Dim splash As New SplashScreen With {.MDIParent1Form = m_Shell}
         Assert.Empty(Run(Sub() Invoke(splash, "Timer2_Tick", splash, EventArgs.Empty)))
+        m_Shell.ApplySoftwareConfig()
 
         Assert.Equal("Consultant Navigator", splash.ProdNameLabel.Text)
-        Dim plain As String = Path.Combine(m_Folder, "settings.ini")
-        Assert.True(clsCommonMod.DecryptFile(Path.Combine(Application.StartupPath, "Settings_CN.ini"), plain))
-        Dim ini As New INIAccess
-        Assert.Equal({"Yes", "Video", ""}, {ini.INIRead(plain, "Module 4", "Show", "?"), ini.INIRead(plain, "Module 4", "Name", "?"), ini.INIRead(plain, "Module 5", "Show", "?")})
+        Assert.Equal({"Video", "True", "False"}, {m_Shell.Module1ToolStripButton.Text, CStr(m_Shell.Module1ToolStripButton.Available), CStr(m_Shell.Module2ToolStripButton.Available)})
         splash.Dispose()
     End Sub
 
@@ -317,6 +317,18 @@ Public Class ConsultantNavigatorJobTests
     End Sub
 
     <Fact>
+    Public Sub ResourceLibraryMarksTheResourcesSoldInASubscription()
+        Module1.gbShowButton = False
+        Dim navigator As FrontNavigator = ProfilesScreen()
+        Dim tree As TreeControl = navigator.resRefSlidingTitleBar.Panel.Controls.OfType(Of TreeControl)().Single()
+
+        navigator.category2Button.PerformClick()
+        Assert.Equal({"Customer Survey"}, tree.Nodes.Cast(Of Node)().Where(Function(n) n.BackColor = Drawing.Color.LightBlue).Select(Function(n) n.Text))
+        DisplayAll(navigator)
+        Assert.Equal({"Customer Survey"}, tree.Nodes.Cast(Of Node)().SelectMany(Function(n) n.Nodes.Cast(Of Node)()).Where(Function(n) n.BackColor = Drawing.Color.LightBlue).Select(Function(n) n.Text))
+    End Sub
+
+    <Fact>
     Public Sub CategoryManagerAddsACategoryThatTheProfilesScreenShows()
         Dim writer As frmMain = PlanWriter()
 
@@ -347,6 +359,25 @@ Public Class ConsultantNavigatorJobTests
         Assert.Equal("Resources\Strategy", added("ResFilePath"))
         Assert.Equal(2, CStr(added("UniqueID")).Length)
         Assert.Single(New clsDatabase(Path.Combine(Application.StartupPath, "sub.dat"), "", "").ExecuteReader("SELECT * FROM SubsInfo WHERE ModuleType = 'Resource' AND UniqueID = '" & CStr(added("UniqueID")) & "'").Rows)
+    End Sub
+
+    <Fact>
+    Public Sub ResourceManagerRefusesAFolderAlreadyAdded()
+        Dim writer As frmMain = PlanWriter()
+
+        Assert.Equal({"Consultant Navigator: This folder is already added." & vbCrLf & "Please try again."},
+                     Run(AddressOf writer.ResourceManagerAdminToolStripMenuItem.PerformClick,
+                         DialogDriver.ClickLater("addButton"),
+                         Sub(f) f.BeginInvoke(New MethodInvoker(Sub()
+                                                                    DialogDriver.Find(Of Button)(f, "browseButton").PerformClick()
+                                                                    f.Close()
+                                                                    CloseLater(Of ResourceManagerForm)()
+                                                                End Sub)),
+                         Sub(f)
+                             ' The template's own Marketing Kit folder, chosen again.
+                             Application.OpenForms.OfType(Of AddResourceForm)().Single().FolderBrowserDialog1.SelectedPath = Path.Combine(Application.StartupPath, "Resources", "Marketing")
+                             ButtonCalled("OK")(f)
+                         End Sub))
     End Sub
 
     <Fact>
