@@ -154,6 +154,15 @@ Partial Public Class MDIParent1
     End Sub
 
     ''' <summary>
+    ''' Mono activates the child chosen from the window list after this event and raises no
+    ''' MdiChildActivate (nor the child's Activated when it is still the parent's active control), so
+    ''' the shell raises it once the choice is done.
+    ''' </summary>
+    Private Sub WindowsMenu_DropDownItemClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles WindowsMenu.DropDownItemClicked
+        BeginInvoke(New MethodInvoker(Sub() OnMdiChildActivate(EventArgs.Empty)))
+    End Sub
+
+    ''' <summary>
     ''' Children are matched by their Name string. Each frmMain gets ClosedByFileOpen set before
     ''' Close, so its own closing logic runs with that flag already True.
     ''' </summary>

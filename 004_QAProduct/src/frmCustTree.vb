@@ -512,7 +512,7 @@ Public Class frmCustTree
                 DatGrdViewGroups.Rows.RemoveAt(iRowPos)
                 DatGrdViewGroups.Rows.Insert(iPreviousRowPos, dtRow)
 
-                DatGrdViewGroups.Rows(iPreviousRowPos).Cells(0).Selected = True
+                DatGrdViewGroups.CurrentCell = DatGrdViewGroups.Rows(iPreviousRowPos).Cells(0)
 
                 'Loop to reorder the nodes orders following the datguidgridview
                 For iRow = 0 To DatGrdViewGroups.Rows.Count - 1
@@ -556,7 +556,7 @@ Public Class frmCustTree
                 DatGrdViewGroups.Rows.RemoveAt(iRowPos)
                 DatGrdViewGroups.Rows.Insert(iNextRowPos, dtRow)
 
-                DatGrdViewGroups.Rows(iNextRowPos).Cells(0).Selected = True
+                DatGrdViewGroups.CurrentCell = DatGrdViewGroups.Rows(iNextRowPos).Cells(0)
 
 
                 'Loop to reorder the nodes orders following the datguidgridview

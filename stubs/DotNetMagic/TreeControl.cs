@@ -448,6 +448,8 @@ namespace Crownwood.DotNetMagic.Controls
             {
                 if (group != node && group != selected && group.IsExpanded) group.Collapse();
             }
+            // Mono redraws only the rows of the node being toggled, so the whole tree is drawn again.
+            view.Invalidate();
         }
 
         public new bool Focus()

@@ -239,6 +239,26 @@ Public Class AuthoringJobTests
     End Sub
 
     <Fact>
+    Public Sub GroupMovedUpInTreeViewIsTheOnlySelectedGroupAndItsSectionsAreShown()
+        EnterAuthorMode()
+        Dim selected As New List(Of String)
+        Dim shown As New List(Of String)
+        Using driver As New DialogDriver(Sub(f)
+                                             SelectGroup(f, "Financials")
+                                             DialogDriver.Click("btnGrpUp")(f)
+                                             Dim groups As DataGridView = DialogDriver.Find(Of DataGridView)(f, "DatGrdViewGroups")
+                                             selected.AddRange(groups.SelectedCells.Cast(Of DataGridViewCell)().Select(Function(c) CStr(c.Value)))
+                                             selected.Add(CStr(groups.CurrentCell.Value))
+                                             shown.AddRange(DialogDriver.Find(Of ListView)(f, "SngleGrpListView").Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
+                                             DialogDriver.Click("btnOK")(f)
+                                         End Sub)
+            RunUntilAnswered(driver, AddressOf m_Main.TreeViewAdminToolStripMenuItem.PerformClick)
+        End Using
+        Assert.Equal({"Financials", "Financials"}, selected)
+        Assert.Equal({"Budget"}, shown)
+    End Sub
+
+    <Fact>
     Public Sub SectionMovedIntoAGroupInTreeViewIsNotReadOnly()
         ' A question template the author keeps in the RTF Template folder beside the program.
         Dim templates As String = Path.Combine(Application.StartupPath, "RTF Template")

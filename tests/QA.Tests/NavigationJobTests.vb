@@ -260,6 +260,33 @@ Public Class NavigationJobTests
         Assert.Empty(m_Unexpected)
     End Sub
 
+    ''' <summary>The control as the screen shows it, as PNG bytes.</summary>
+    Private Shared Function OnScreen(c As Control) As Byte()
+        Using shot As New Drawing.Bitmap(c.Width, c.Height), g As Drawing.Graphics = Drawing.Graphics.FromImage(shot), png As New MemoryStream
+            g.CopyFromScreen(c.PointToScreen(Drawing.Point.Empty), Drawing.Point.Empty, c.Size)
+            shot.Save(png, Drawing.Imaging.ImageFormat.Png)
+            Return png.ToArray()
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub TreeAutoCollapseLeavesTheGroupItClosesDrawnClosed()
+        Dim writer As frmMain = OpenPlanWriter()
+        writer.TreeAutoCollapseToolStripMenuItem.PerformClick()
+        writer.TreeControl1.Nodes(0).Select()
+        Pump()
+        writer.TreeControl1.Nodes(1).Expand()
+        Pump()
+
+        writer.TreeControl1.Nodes(0).Expand()
+        Pump()
+        Dim shown As Byte() = OnScreen(writer.TreeControl1)
+        ' The tree drawn again from its nodes.
+        writer.TreeControl1.Refresh()
+        Pump()
+        Assert.Equal(OnScreen(writer.TreeControl1), shown)
+    End Sub
+
     <Fact>
     Public Sub CellTextAcceptedIntoTheBudgetRecalculatesAndIsSavedIntoThePlanOnLeavingTheSection()
         Dim writer As frmMain = OpenPlanWriter()

@@ -292,6 +292,18 @@ Public Class PlanFileJobTests
     End Sub
 
     <Fact>
+    Public Sub WriteThePlanChosenFromTheWindowListAfterTheEasyInterfaceButtonShowsItsMenus()
+        OpenedPlan("Plan.qaf")
+        WritingIn("Background", "")
+        m_Parent.EasyInterfaceToolStripButton.PerformClick()
+
+        m_Parent.WindowsMenu.DropDownItems.Cast(Of ToolStripItem)().Single(Function(i) i.Text.Contains("Write the Plan")).PerformClick()
+        Application.DoEvents()
+
+        Assert.True(m_Parent.EditMenu.Available)
+    End Sub
+
+    <Fact>
     Public Sub WriteThePlanRebuildsItsWholeTreeAfterTheEasyInterfaceIsClosed()
         OpenedPlan("Plan.qaf")
         Dim main As frmMain = WritingIn("Background", "")
