@@ -77,6 +77,11 @@ Public Class DialogDriver
         Return found
     End Function
 
+    ''' <summary>The message handed to the control's own WndProc, as the message loop hands it on.</summary>
+    Public Shared Sub SendMessageTo(target As Control, msg As Integer, Optional lParam As Integer = 0, Optional wParam As Integer = 0)
+        target.GetType().GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {Message.Create(target.Handle, msg, New IntPtr(wParam), New IntPtr(lParam))})
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         tmr.Stop()
         tmr.Dispose()

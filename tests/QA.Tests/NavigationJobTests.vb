@@ -129,15 +129,14 @@ Public Class NavigationJobTests
     ''' <summary>A click into the editor, then the keys, which go to the control that has the focus.</summary>
     Private Shared Sub TypeInto(form As Form, editor As Tern, text As String)
         Dim box As RichTextBox = editor.Controls.OfType(Of RichTextBox)().Single()
-        Dim wndProc As MethodInfo = GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
-        wndProc.Invoke(box, {Message.Create(box.Handle, &H201, New IntPtr(1), New IntPtr((5 << 16) Or 5))})
-        wndProc.Invoke(box, {Message.Create(box.Handle, &H202, IntPtr.Zero, New IntPtr((5 << 16) Or 5))})
+        DialogDriver.SendMessageTo(box, &H201, (5 << 16) Or 5, 1)
+        DialogDriver.SendMessageTo(box, &H202, (5 << 16) Or 5)
         Dim focused As Control = form
         While focused.Controls.Cast(Of Control)().Any(Function(c) c.ContainsFocus)
             focused = focused.Controls.Cast(Of Control)().First(Function(c) c.ContainsFocus)
         End While
         For Each c As Char In text
-            wndProc.Invoke(focused, {Message.Create(focused.Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero)})
+            DialogDriver.SendMessageTo(focused, &H102, wParam:=AscW(c))
         Next
         Pump()
     End Sub
@@ -154,7 +153,7 @@ Public Class NavigationJobTests
     ''' WM_KILLFOCUS (its focus flag goes) while the keyboard focus stays in it.
     ''' </summary>
     Private Shared Sub MenuClickedWithTheMouse(focused As Control)
-        focused.GetType().GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(focused, {Message.Create(focused.Handle, &H8, IntPtr.Zero, IntPtr.Zero)})
+        DialogDriver.SendMessageTo(focused, &H8)
     End Sub
 
     ''' <summary>The worksheet the plan file holds now.</summary>
@@ -320,11 +319,10 @@ Public Class NavigationJobTests
         Pump()
 
         ' Each key as the message loop hands it on: to the focused control unless its forms take it first.
-        Dim wndProc As MethodInfo = GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
         For Each c As Char In "two"
             Dim focused As Control = If(writer.WorkbookView1.Controls.Cast(Of Control)().FirstOrDefault(Function(x) x.Focused), writer.WorkbookView1)
             Dim key As Message = Message.Create(focused.Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero)
-            If Not focused.PreProcessMessage(key) Then wndProc.Invoke(focused, {key})
+            If Not focused.PreProcessMessage(key) Then DialogDriver.SendMessageTo(focused, &H102, wParam:=AscW(c))
         Next
         writer.WorkbookView1.Focus()
         Pump()
@@ -531,10 +529,9 @@ Public Class NavigationJobTests
             Dim tree As TreeView = viewer.TreeControl1.Controls.OfType(Of TreeView)().Single()
             Assert.NotNull(tree.SelectedNode)
             Dim target As TreeNode = tree.Nodes.Cast(Of TreeNode)().Single(Function(n) n IsNot tree.SelectedNode)
-            Dim at As New IntPtr(((target.Bounds.Top + 2) << 16) Or (target.Bounds.Left + 2))
-            Dim wndProc As MethodInfo = GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
-            wndProc.Invoke(tree, {Message.Create(tree.Handle, &H201, New IntPtr(1), at)})
-            wndProc.Invoke(tree, {Message.Create(tree.Handle, &H202, IntPtr.Zero, at)})
+            Dim at As Integer = ((target.Bounds.Top + 2) << 16) Or (target.Bounds.Left + 2)
+            DialogDriver.SendMessageTo(tree, &H201, at, 1)
+            DialogDriver.SendMessageTo(tree, &H202, at)
             Pump()
 
             Assert.Equal(Path.Combine(moduleDir, target.Text & ".htm"), opened)

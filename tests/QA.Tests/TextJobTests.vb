@@ -132,11 +132,7 @@ Public Class TextJobTests
     ''' </summary>
     Private Shared Sub MenuClickedWithTheMouse(editor As Control)
         Dim focused As Control = Descendants(editor).Single(Function(c) c.Focused)
-        SendMessageTo(focused, &H8)
-    End Sub
-
-    Private Shared Sub SendMessageTo(target As Control, msg As Integer, Optional lParam As Integer = 0, Optional wParam As Integer = 0)
-        target.GetType().GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {Message.Create(target.Handle, msg, New IntPtr(wParam), New IntPtr(lParam))})
+        DialogDriver.SendMessageTo(focused, &H8)
     End Sub
 
     Private Shared Sub Pump()
@@ -188,7 +184,7 @@ Public Class TextJobTests
         Dim editor As Tern = AnswerWith("")
         Dim box As RichTextBox = Descendants(editor).OfType(Of RichTextBox)().Single()
         For Each c As Char In "alpha beta"
-            SendMessageTo(box, &H102, wParam:=AscW(c))
+            DialogDriver.SendMessageTo(box, &H102, wParam:=AscW(c))
         Next
         box.Select(6, 4)
         Invoke("CopyToolStripMenuItem_Click")
@@ -323,8 +319,8 @@ Public Class TextJobTests
         RunAnswered("ParagraphToolStripMenuItem_Click", DialogDriver.Click("btnOK"))
         Pump()
 
-        SendMessageTo(box, &H201, &H50005)
-        SendMessageTo(box, &H202, &H50005)
+        DialogDriver.SendMessageTo(box, &H201, &H50005)
+        DialogDriver.SendMessageTo(box, &H202, &H50005)
         Assert.True(CType(editor, Control).ContainsFocus)
     End Sub
 
