@@ -183,10 +183,10 @@ Public Class AddResourceForm
                     Dim OK As Boolean
                     Dim errMsg As String
 
-                    ' InStr returns a 1-based position or 0, so the startup path counts wherever
-                    ' it occurs. The install folder itself is then refused, because a resource
+                    ' The path counts only when it is the startup path or lies below it. The
+                    ' install folder itself is then refused, because a resource
                     ' must lie below it.
-                    If (InStr(path, Application.StartupPath) > 0) Then
+                    If (String.Compare(path, Application.StartupPath, True) = 0 OrElse path.StartsWith(Application.StartupPath & System.IO.Path.DirectorySeparatorChar, StringComparison.OrdinalIgnoreCase)) Then
                         If (String.Compare(path, Application.StartupPath, True) = 0) Then
                             MessageBox.Show("Invalid Resource Folder!", _resourceManager.MdiParent1Form.ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                         Else
@@ -216,18 +216,18 @@ Public Class AddResourceForm
                                     Exit For
                                 End If
 
-                                ' Containment is a plain substring search. A new "Docs\Intro"
-                                ' contains a registered "Docs", so it is refused as a sub folder.
-                                If (InStr(path, existingFilePath) > 0) Then
+                                ' Containment is a test on leading folder names. A new "Docs\Intro"
+                                ' begins with a registered "Docs", so it is refused as a sub folder.
+                                If (path.StartsWith(existingFilePath & "\", StringComparison.OrdinalIgnoreCase)) Then
                                     errMsg = "This folder is already a sub folder of one of the added folders." & vbCrLf & "Please try again."
                                     OK = True
                                     Exit For
                                 End If
 
                                 ' This is the reverse test. A registered "Docs\Intro\a.pdf"
-                                ' contains a new "Docs", so the new folder would enclose an
+                                ' begins with a new "Docs", so the new folder would enclose an
                                 ' existing entry.
-                                If (InStr(existingFilePath, path) > 0) Then
+                                If (existingFilePath.StartsWith(path & "\", StringComparison.OrdinalIgnoreCase)) Then
                                     errMsg = "There exists a sub folder or file under this folder." & vbCrLf & _
                                              "If you would like to add this folder please remove all the sub folders and files under this folder and try again."
                                     OK = True
@@ -268,7 +268,7 @@ Public Class AddResourceForm
                     Dim OK As Boolean
                     Dim errMsg As String
 
-                    If (InStr(filePath, Application.StartupPath) > 0) Then
+                    If (String.Compare(filePath, Application.StartupPath, True) = 0 OrElse filePath.StartsWith(Application.StartupPath & System.IO.Path.DirectorySeparatorChar, StringComparison.OrdinalIgnoreCase)) Then
                         If (String.Compare(filePath, Application.StartupPath, True) = 0) Then
                             MessageBox.Show("Invalid Resource File!", _resourceManager.MdiParent1Form.ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                         Else
@@ -291,9 +291,9 @@ Public Class AddResourceForm
                                     Exit For
                                 End If
 
-                                ' A registered folder "Docs" is a substring of "Docs\a.pdf", so a
+                                ' A registered folder "Docs" is a leading folder of "Docs\a.pdf", so a
                                 ' file inside an already registered folder is refused.
-                                If (InStr(filePath, existingFilePath) > 0) Then
+                                If (filePath.StartsWith(existingFilePath & "\", StringComparison.OrdinalIgnoreCase)) Then
                                     errMsg = "There already exists a folder under which this file exists." & vbCrLf & "Please try again."
                                     OK = True
                                     Exit For
