@@ -615,21 +615,25 @@ Public Class Category
         With _frontNavigatorUC
             'Category 1
             .category1Button.Enabled = False
+            If .category1Button.Image IsNot Nothing Then .category1Button.Image.Dispose()
             .category1Button.Image = Nothing
             .category1Button.Text = String.Empty
             .category1Button.Tag = Nothing
             'Category 2
             .category2Button.Enabled = False
+            If .category2Button.Image IsNot Nothing Then .category2Button.Image.Dispose()
             .category2Button.Image = Nothing
             .category2Button.Text = String.Empty
             .category2Button.Tag = Nothing
             'Category 3
             .category3Button.Enabled = False
+            If .category3Button.Image IsNot Nothing Then .category3Button.Image.Dispose()
             .category3Button.Image = Nothing
             .category3Button.Text = String.Empty
             .category3Button.Tag = Nothing
             'Category 4
             .category4Button.Enabled = False
+            If .category4Button.Image IsNot Nothing Then .category4Button.Image.Dispose()
             .category4Button.Image = Nothing
             .category4Button.Text = String.Empty
             .category4Button.Tag = Nothing
@@ -711,7 +715,10 @@ Public Class Category
                 ' Rows without an image leave selectedImage as Nothing, so the button shows no
                 ' picture.
                 If ExtractImageFileFromDatabase(dtMain.Rows(rowIndex), tmpImageFilePath) Then
-                    selectedImage = Image.FromFile(tmpImageFilePath)
+                    Using fileImage As Image = Image.FromFile(tmpImageFilePath)
+                        selectedImage = New Bitmap(fileImage)
+                    End Using
+                    File.Delete(tmpImageFilePath)
                 End If
                 ' rowIndex starts at a multiple of 4, so rows map to buttons 1 to 4 in order.
                 ' Button 1 is therefore always filled, which makes the PerformClick after the loop
@@ -830,8 +837,10 @@ Public Class Category
             Dim strSQL As String
             strSQL = "UPDATE Category" & " SET ResourceSubPath = '" & resourceSubPath.Replace("'", "''") & "'" & " WHERE CategoryID = " & CStr(categoryId)
             _catMngForm.MainForm.IMDFileInst.DatabaseInst.ExecuteNonQuery(strSQL)
+            Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error in UpdateResourceSubPathInDatabase", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            Return False
         End Try
     End Function
 
@@ -842,8 +851,10 @@ Public Class Category
             ' nothing is stored and GetResourceRootDirPath keeps returning an empty string.
             strSQL = "UPDATE ResourceRootDirPath" & " SET DirPath = '" & resourceRootSubPath.Replace("'", "''") & "'"
             _catMngForm.MainForm.IMDFileInst.DatabaseInst.ExecuteNonQuery(strSQL)
+            Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error in UpdateResourceRootDirPathInDatabase", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            Return False
         End Try
     End Function
 
