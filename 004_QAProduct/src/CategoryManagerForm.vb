@@ -252,7 +252,7 @@ Public Class CategoryManagerForm
                 Dim resourceDirPath As String = Me.FolderBrowserDialog1.SelectedPath
 
                 ' must be inside our root directory
-                If InStr(resourceDirPath, Application.StartupPath) > 0 Then
+                If String.Compare(resourceDirPath, Application.StartupPath, True) = 0 OrElse resourceDirPath.StartsWith(Application.StartupPath & System.IO.Path.DirectorySeparatorChar, StringComparison.OrdinalIgnoreCase) Then
                     ' root directory itself cannot be a resource directory
                     If String.Compare(resourceDirPath, Application.StartupPath, True) = 0 Then
                         MessageBox.Show("Invalid Resource Directory!", Me._mdiParent1Form.ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
@@ -284,7 +284,7 @@ Public Class CategoryManagerForm
             Dim resourceDirPath As String = Me.FolderBrowserDialog1.SelectedPath
 
             ' must be inside our root directory
-            If InStr(resourceDirPath, Application.StartupPath) > 0 Then
+            If String.Compare(resourceDirPath, Application.StartupPath, True) = 0 OrElse resourceDirPath.StartsWith(Application.StartupPath & System.IO.Path.DirectorySeparatorChar, StringComparison.OrdinalIgnoreCase) Then
                 ' root directory itself cannot be a resource directory
                 If String.Compare(resourceDirPath, Application.StartupPath, True) = 0 Then
                     MessageBox.Show("Invalid Resource Directory!", Me._mdiParent1Form.ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
