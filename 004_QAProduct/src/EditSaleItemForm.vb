@@ -403,9 +403,9 @@ Public Class EditSaleItemForm
                 TextBox2.Focus()
                 Return False
             End If
-            'Check the price is numeric
-            If Not IsNumeric(TextBox2.Text.Trim) Then
-                MessageBox.Show("The price must be numeric.", _priceManager.MdiParent1Form.ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
+            'Check the price is a whole number of zero or more
+            If Not IsNumeric(TextBox2.Text.Trim) OrElse CDbl(TextBox2.Text.Trim) < 0 OrElse CDbl(TextBox2.Text.Trim) <> Math.Floor(CDbl(TextBox2.Text.Trim)) Then
+                MessageBox.Show("The price must be a whole number of zero or more.", _priceManager.MdiParent1Form.ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                 TextBox2.Focus()
                 Return False
             End If
@@ -523,8 +523,8 @@ Public Class EditSaleItemForm
                 Return False
             End If
 
-            If Not IsNumeric(TextBox2.Text.Trim) Then
-                MessageBox.Show("The price must be numeric.", _priceManager.MdiParent1Form.ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
+            If Not IsNumeric(TextBox2.Text.Trim) OrElse CDbl(TextBox2.Text.Trim) < 0 OrElse CDbl(TextBox2.Text.Trim) <> Math.Floor(CDbl(TextBox2.Text.Trim)) Then
+                MessageBox.Show("The price must be a whole number of zero or more.", _priceManager.MdiParent1Form.ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                 TextBox2.Focus()
                 Return False
             End If
