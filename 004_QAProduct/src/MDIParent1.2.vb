@@ -499,9 +499,9 @@ Partial Public Class MDIParent1
                             ' later lookups by the new text still pair the two.
                             tsmnuitem.Text = IniModuleName
 
-                            ' Any non-empty Show value counts as shown; only a missing or empty
-                            ' value hides. For example, Show="No" still makes the button visible.
-                            If String.IsNullOrEmpty(IniModuleShow) Then
+                            ' A missing or empty Show value, or Show="No", hides the button; any
+                            ' other value counts as shown.
+                            If String.IsNullOrEmpty(IniModuleShow) OrElse String.Equals(IniModuleShow.Trim, "No", StringComparison.OrdinalIgnoreCase) Then
                                 MDIBtnModule = False
                             Else
                                 MDIBtnModule = True
