@@ -15,6 +15,10 @@ Public Class Subscription
     ''' writes; like imdDatabase, it is assigned from outside.
     ''' </summary>
     Public Shared subsDatabase As clsDatabase
+    ''' <summary>
+    ''' True when the last UniqueIDExists call could not complete its lookups.
+    ''' </summary>
+    Private Shared uniqueIdCheckFailed As Boolean
 #End Region
 
     ''' <summary>
@@ -23,6 +27,7 @@ Public Class Subscription
     ''' like O'Neil still matches.
     ''' </summary>
     Public Shared Function UniqueIDExists(ByVal uniqueId As String) As Boolean
+        uniqueIdCheckFailed = False
         Try
             Dim sqlQuery As String
 
@@ -46,8 +51,9 @@ Public Class Subscription
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error in UniqueIDExists", MessageBoxButtons.OK, _
                             MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
-            ' Any failure counts as the ID being taken, so the loop in GenerateNewBatchQuoteNumber
-            ' draws another key rather than accepting one that was never checked.
+            ' Any failure counts as the ID being taken, so a key that was never checked is not
+            ' accepted; GenerateNewBatchQuoteNumber stops drawing keys when the lookup failed.
+            uniqueIdCheckFailed = True
             Return True
         End Try
     End Function
@@ -138,7 +144,8 @@ Public Class Subscription
         Dim quoteNumber As String
         Do
             uniqueId = GetUniqueKey()
-        Loop Until (UniqueIDExists(uniqueId) = False)
+        Loop Until (UniqueIDExists(uniqueId) = False) OrElse uniqueIdCheckFailed
+        If uniqueIdCheckFailed Then Return String.Empty
         quoteNumber = piracy.GenerateSerialCode2(uniqueId)
         RegisterUniqueIdAndQuoteNoInBatchInfo(uniqueId, quoteNumber)
         Return quoteNumber
