@@ -155,14 +155,15 @@ Public Class clsDBConversion
     ''' <summary>
     ''' Runs the whole conversion: it creates the tables, then converts each queued item in three
     ''' steps (load, split, store). Each step stops the item at the first failure and marks it
-    ''' Failed, and the loop moves on. The old tables are dropped and ConvSuccess is set True
-    ''' whatever the per-item results.
+    ''' Failed, and the loop moves on. The old tables are dropped only when every item is
+    ''' converted. ConvSuccess is set True whatever the per-item results.
     ''' </summary>
     Public Sub ConvertDB()
         Dim NodeID As Integer
         Dim TempRTFFilePath As String = String.Empty
         Dim QText As String = String.Empty
         Dim AText As String = String.Empty
+        Dim AllConverted As Boolean = True
         m_DBConvWizardForm.StartButton.Visible = False
         m_DBConvWizardForm.CancelButton.Text = "Close"
         m_DBConvWizardForm.CancelButton.Enabled = False
@@ -205,12 +206,13 @@ Public Class clsDBConversion
                 Else
                     LVI.SubItems(1).Text = "Failed"
                 End If
+                If LVI.SubItems(1).Text = "Failed" Then AllConverted = False
             End If
         Next
 
         ' This runs after the loop because LoadRTFFromBLOBToFile reads DefaultRTFContent for every
         ' item.
-        DeleteOldTables()
+        If AllConverted Then DeleteOldTables()
         m_DBConvWizardForm.ConvSuccess = True
         m_DBConvWizardForm.CancelButton.Enabled = True
 
