@@ -130,7 +130,7 @@ Public Class clsDatabase
 
         Finally
             If drDataReader IsNot Nothing AndAlso Not drDataReader.IsClosed Then drDataReader.Close()
-            If cnn.State <> ConnectionState.Closed Then cnn.Close()
+            If cnn IsNot Nothing AndAlso cnn.State <> ConnectionState.Closed Then cnn.Close()
         End Try
 
     End Function
@@ -173,7 +173,7 @@ Public Class clsDatabase
 
         Finally
             If drDataReader IsNot Nothing AndAlso Not drDataReader.IsClosed Then drDataReader.Close()
-            If cnn.State <> ConnectionState.Closed Then cnn.Close()
+            If cnn IsNot Nothing AndAlso cnn.State <> ConnectionState.Closed Then cnn.Close()
 
             cmd = Nothing
             cnn = Nothing
@@ -209,7 +209,7 @@ Public Class clsDatabase
             MessageBox.Show("Error Number: " & Err.Number & vbCrLf & "Error Description: " & Err.Description, "Error in ExecuteNonQuery", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
 
         Finally
-            If cnn.State <> ConnectionState.Closed Then cnn.Close()
+            If cnn IsNot Nothing AndAlso cnn.State <> ConnectionState.Closed Then cnn.Close()
         End Try
 
 
@@ -230,7 +230,7 @@ Public Class clsDatabase
         Dim drDataReader As OleDbDataReader = Nothing
         Dim dtTable As DataTable
         Dim oleParm As OleDbParameter
-        Dim fsXls As FileStream
+        Dim fsXls As FileStream = Nothing
         Dim arrXls() As Byte
         Dim TotalRows As Integer
 
@@ -257,12 +257,12 @@ Public Class clsDatabase
             drDataReader.Close()
 
             ' Fewer than three columns means the table lacks ExcelFileName. The column is added
-            ' through ExecuteNonQuery, which opens a second connection while this one is still
-            ' open.
+            ' through this same connection.
             If dtTable.Columns.Count < 3 Then
 
                 ' Add ExcelFileName field to SpreadSheet table
-                ExecuteNonQuery("ALTER TABLE SpreadSheet ADD ExcelFileName TEXT(100)")
+                cmd.CommandText = "ALTER TABLE SpreadSheet ADD ExcelFileName TEXT(100)"
+                cmd.ExecuteNonQuery()
 
             End If
 
@@ -299,8 +299,9 @@ Public Class clsDatabase
             Return False
 
         Finally
+            If fsXls IsNot Nothing Then fsXls.Close()
             If drDataReader IsNot Nothing AndAlso Not drDataReader.IsClosed Then drDataReader.Close()
-            If cnn.State <> ConnectionState.Closed Then cnn.Close()
+            If cnn IsNot Nothing AndAlso cnn.State <> ConnectionState.Closed Then cnn.Close()
         End Try
 
     End Function
@@ -317,7 +318,7 @@ Public Class clsDatabase
         Dim cmd As OleDbCommand
         Dim cnn As OleDbConnection = Nothing
         Dim drDataReader As OleDbDataReader = Nothing
-        Dim fsXls As FileStream
+        Dim fsXls As FileStream = Nothing
         Dim outByte As Byte()
         Dim xlsLength As Integer
         Dim startIndex As Long
@@ -374,8 +375,9 @@ Public Class clsDatabase
             Return False
 
         Finally
+            If fsXls IsNot Nothing Then fsXls.Close()
             If drDataReader IsNot Nothing AndAlso Not drDataReader.IsClosed Then drDataReader.Close()
-            If cnn.State <> ConnectionState.Closed Then cnn.Close()
+            If cnn IsNot Nothing AndAlso cnn.State <> ConnectionState.Closed Then cnn.Close()
         End Try
 
     End Function
@@ -424,7 +426,7 @@ Public Class clsDatabase
             MessageBox.Show(ex.Message, "Error in UpdateFieldWithParameters", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
 
         Finally
-            If cnn.State <> ConnectionState.Closed Then cnn.Close()
+            If cnn IsNot Nothing AndAlso cnn.State <> ConnectionState.Closed Then cnn.Close()
         End Try
 
     End Sub
@@ -474,7 +476,7 @@ Public Class clsDatabase
             Return False
 
         Finally
-            If cnn.State <> ConnectionState.Closed Then cnn.Close()
+            If cnn IsNot Nothing AndAlso cnn.State <> ConnectionState.Closed Then cnn.Close()
         End Try
 
     End Function
@@ -493,9 +495,9 @@ Public Class clsDatabase
         ' Read the SpreadSheet table
         dtTable = ExecuteReader("SELECT * FROM SpreadSheet")
 
-        ' ExecuteReader returns Nothing after an error. In that case this line raises an
-        ' exception, because there is no table to check.
-        If dtTable.Columns.Count < 3 Then
+        ' ExecuteReader returns Nothing after an error. In that case there is no table to
+        ' check, so the layout is not treated as the latest.
+        If dtTable Is Nothing OrElse dtTable.Columns.Count < 3 Then
 
             ' Table layout not the latest
             Return False
@@ -545,7 +547,7 @@ Public Class clsDatabase
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error in DoesFieldExist", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         Finally
-            If cnn.State <> ConnectionState.Closed Then
+            If cnn IsNot Nothing AndAlso cnn.State <> ConnectionState.Closed Then
                 cnn.Close()
                 cnn.Dispose()
             End If
