@@ -1081,11 +1081,20 @@ Public Class clsExportData
 
             Return False
         Finally
-            'We need to delete the copy we just did
-            If System.IO.File.Exists(My.Computer.FileSystem.SpecialDirectories.Temp & "\" & TmpExpSpreadSheetName & ".xls") Then
-                ' The temporary copy is removed on success and on failure.
-                Kill(My.Computer.FileSystem.SpecialDirectories.Temp & "\" & TmpExpSpreadSheetName & ".xls")
-            End If
+            Try
+                If xlWorkBook IsNot Nothing Then
+                    xlWorkBook.Close(False)
+                End If
+                If xlApp IsNot Nothing Then
+                    xlApp.Quit()
+                End If
+                'We need to delete the copy we just did
+                If System.IO.File.Exists(My.Computer.FileSystem.SpecialDirectories.Temp & "\" & TmpExpSpreadSheetName & ".xls") Then
+                    ' The temporary copy is removed on success and on failure.
+                    Kill(My.Computer.FileSystem.SpecialDirectories.Temp & "\" & TmpExpSpreadSheetName & ".xls")
+                End If
+            Catch
+            End Try
             ' Cleanup waits three seconds, then calls KillWordAndExcelProcess on the form.
             System.Threading.Thread.Sleep(3000)
             m_ExportSheetsForm.KillWordAndExcelProcess()
@@ -1510,11 +1519,20 @@ Public Class clsExportData
 
             Return False
         Finally
-            'We need to delete the copy we just did
-            If System.IO.File.Exists(My.Computer.FileSystem.SpecialDirectories.Temp & "\" & TmpExpSpreadSheetName & ".xls") Then
-                ' The temporary copy is deleted whatever the outcome.
-                Kill(My.Computer.FileSystem.SpecialDirectories.Temp & "\" & TmpExpSpreadSheetName & ".xls")
-            End If
+            Try
+                If xlWorkBook IsNot Nothing Then
+                    xlWorkBook.Close(False)
+                End If
+                If xlApp IsNot Nothing Then
+                    xlApp.Quit()
+                End If
+                'We need to delete the copy we just did
+                If System.IO.File.Exists(My.Computer.FileSystem.SpecialDirectories.Temp & "\" & TmpExpSpreadSheetName & ".xls") Then
+                    ' The temporary copy is deleted whatever the outcome.
+                    Kill(My.Computer.FileSystem.SpecialDirectories.Temp & "\" & TmpExpSpreadSheetName & ".xls")
+                End If
+            Catch
+            End Try
             System.Threading.Thread.Sleep(3000)
             ' After a three-second wait, KillWordAndExcelProcess runs on both success and failure.
             m_ExportSheetsForm.KillWordAndExcelProcess()
