@@ -334,7 +334,7 @@ Public Class clsHDRFTRPageNum
             If My.Application.Info.AssemblyName = "EP" And dRow("InsText").ToString.StartsWith("Information Memorandum") Then
                 m_ReportGenWizard2Form.HDRTextBox.Text = "Environmental Plan Prepared For:"
             Else
-                m_ReportGenWizard2Form.HDRTextBox.Text = dRow("InsText")
+                m_ReportGenWizard2Form.HDRTextBox.Text = dRow("InsText").ToString
             End If
 
             With m_ReportGenWizard2Form.HeaderComboBox
@@ -373,9 +373,12 @@ Public Class clsHDRFTRPageNum
                     End If
                 End If
 
-                ' The header takes the stored index as it is, with no limit against the list
-                ' length.
-                .SelectedIndex = dRow("CompanyFormat")
+                ' As with the footer, a stored 3 or 4 is shown as 2 when only three choices exist.
+                If .Items.Count = 3 AndAlso CInt(dRow("CompanyFormat")) > 2 Then
+                    .SelectedIndex = 2
+                Else
+                    .SelectedIndex = dRow("CompanyFormat")
+                End If
             End With
 
 
@@ -387,7 +390,7 @@ Public Class clsHDRFTRPageNum
                 m_ReportGenWizard2Form.FTRCheckBox.Checked = False
             End If
             ' The footer text is shown as stored, with no substitution like the header's.
-            m_ReportGenWizard2Form.FTRTextBox.Text = dRow("InsText")
+            m_ReportGenWizard2Form.FTRTextBox.Text = dRow("InsText").ToString
 
             With m_ReportGenWizard2Form.FooterComboBox
                 .Items.Clear()
@@ -506,7 +509,7 @@ Public Class clsHDRFTRPageNum
             End If
 
             ' The header text is shown as stored, without the EP substitution the wizard applies.
-            m_ProfileManagerForm.HDRTextBox.Text = dRow("InsText")
+            m_ProfileManagerForm.HDRTextBox.Text = dRow("InsText").ToString
 
             With m_ProfileManagerForm.HeaderComboBox
                 .Items.Clear()
@@ -539,8 +542,12 @@ Public Class clsHDRFTRPageNum
                         .Items.Add("Company Name Long")
                     End If
                 End If
-                ' As in the wizard, the header index is not limited to the length of the list.
-                .SelectedIndex = dRow("CompanyFormat")
+                ' As in the wizard, a stored 3 or 4 is shown as 2 when only three choices exist.
+                If .Items.Count = 3 AndAlso CInt(dRow("CompanyFormat")) > 2 Then
+                    .SelectedIndex = 2
+                Else
+                    .SelectedIndex = dRow("CompanyFormat")
+                End If
             End With
 
             ' The text box and combo box follow the check box as loaded, so an unchecked header
@@ -557,7 +564,7 @@ Public Class clsHDRFTRPageNum
                 m_ProfileManagerForm.FTRCheckBox.Checked = False
             End If
 
-            m_ProfileManagerForm.FTRTextBox.Text = dRow("InsText")
+            m_ProfileManagerForm.FTRTextBox.Text = dRow("InsText").ToString
 
             With m_ProfileManagerForm.FooterComboBox
                 .Items.Clear()

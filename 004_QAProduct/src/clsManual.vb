@@ -1351,7 +1351,7 @@ Public Class clsManual
                 Header.Show = HTRFTRShow.No
             End If
 
-            Header.Text = dtRow("InsText")
+            Header.Text = dtRow("InsText").ToString
 
             'Added for piracy
             If IsNewPiracy = True Then
@@ -1435,7 +1435,7 @@ Public Class clsManual
                 Footer.Show = HTRFTRShow.No
             End If
 
-            Footer.Text = dtRow("InsText")
+            Footer.Text = dtRow("InsText").ToString
 
             'Added for piracy
             If IsNewPiracy = True Then

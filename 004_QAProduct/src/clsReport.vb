@@ -1254,7 +1254,7 @@ Public Class clsReport
             Else
                 Header.Show = HTRFTRShow.No
             End If
-            Header.Text = CStr(DR.Item("InsText"))
+            Header.Text = DR.Item("InsText").ToString
             ' IsNewPiracy selects which object reports the product edition; the name lookups are
             ' the same in both branches.
             If IsNewPiracy Then
@@ -1335,7 +1335,7 @@ Public Class clsReport
             Else
                 Footer.Show = HTRFTRShow.No
             End If
-            Footer.Text = CStr(DR.Item("InsText"))
+            Footer.Text = DR.Item("InsText").ToString
             If IsNewPiracy Then
                 If m_MDIParent1Form.ActivationInst.MyProdInfo.CurProdEdition = clsActivation.ProductEdition.Consultant Or m_MDIParent1Form.ActivationInst.MyProdInfo.CurProdEdition = clsActivation.ProductEdition.ConsultantAuthor Then
                     Select Case CInt(DR.Item("CompanyFormat"))

@@ -33,8 +33,8 @@ Public Class frmReportGenWizard
     Private m_pForm As frmMain
     Private m_MDIParent1Form As MDIParent1
     ''' <summary>
-    ''' Header format index as loaded from the database; in the demo edition any later selection is
-    ''' reset to it.
+    ''' Header format index as loaded, after any clamping; in the demo edition any later selection
+    ''' is reset to it.
     ''' </summary>
     Private m_HComboBoxSelIndex As Integer
     ''' <summary>
@@ -266,11 +266,14 @@ Public Class frmReportGenWizard
                         .Items.Add("Company Name Long")
                     End If
                 End If
-                ' The header index is used as stored, so it must fit the list just built; 4 is
-                ' valid only with five entries. Otherwise SelectedIndex throws and the footer and
-                ' page number rows are not loaded.
-                .SelectedIndex = CInt(dr.Item("CompanyFormat"))
-                Me.m_HComboBoxSelIndex = CInt(dr.Item("CompanyFormat"))
+                ' As with the footer, a stored 3 or 4 is shown as 2 when only three entries exist.
+                If .Items.Count = 3 AndAlso CInt(dr.Item("CompanyFormat")) > 2 Then
+                    .SelectedIndex = 2
+                    Me.m_HComboBoxSelIndex = 2
+                Else
+                    .SelectedIndex = CInt(dr.Item("CompanyFormat"))
+                    Me.m_HComboBoxSelIndex = CInt(dr.Item("CompanyFormat"))
+                End If
             End With
             dr = dt.Rows(1)
             If CBool(dr.Item("InsChecked")) Then
@@ -295,9 +298,8 @@ m_MDIParent1Form.ActivationInst.MyProdInfo.CurProdEdition = BRADANOR_Product_Act
                         .Items.Add("- None -")
                         .Items.Add("Company Name Short")
                         .Items.Add("Company Name Long")
-                        ' Unlike the header, the footer clamps. A stored 3 or 4 from a five-entry
-                        ' list becomes 2 in the three-entry list, and 2 is then the index the demo
-                        ' edition reverts to.
+                        ' A stored 3 or 4 from a five-entry list becomes 2 in the three-entry list,
+                        ' and 2 is then the index the demo edition reverts to.
                         If CInt(dr.Item("CompanyFormat")) > 2 Then
                             .SelectedIndex = 2
                             Me.m_FComboBoxSelIndex = 2
