@@ -110,6 +110,7 @@ Public Class clsImportData
                         ' adapter's Update run the UPDATE command for it.
                         ds.Rows(0).Item("Answer") = m_ImportSheetsForm.pForm.TempTern.GetTerBuffer()
                         comm.CommandText = "UPDATE UserText SET Answer = @Answer WHERE NodeID = " & itm.ItemID
+                        comm.Parameters.Clear()
                         ' SourceColumn binds the parameter to the row's Answer value, so Update
                         ' fills it from the modified row instead of from an explicit value.
                         comm.Parameters.Add("@Answer", OleDb.OleDbType.Char).SourceColumn = "Answer"
@@ -230,6 +231,7 @@ Public Class clsImportData
                         ds.Rows(0).Item("Answer") = m_ImportSheetsForm.pForm.TempTern.GetTerBuffer()
                         'Step 3a: set parameter
                         comm.CommandText = "UPDATE UserText SET Answer = @Answer WHERE NodeID = " & itm.ItemID
+                        comm.Parameters.Clear()
                         ' The adapter fills this parameter from the modified row's Answer value
                         ' when Update runs.
                         comm.Parameters.Add("@Answer", OleDb.OleDbType.Char).SourceColumn = "Answer"
@@ -341,6 +343,7 @@ Public Class clsImportData
                         ds.Rows(0).Item("Answer") = m_ImportSheetsForm.pForm.TempTern.GetTerBuffer()
                         'Step 3a: set parameter
                         comm.CommandText = "UPDATE UserText SET Answer = @Answer WHERE NodeID = " & itm.ItemID
+                        comm.Parameters.Clear()
                         ' SourceColumn ties the parameter to the row's Answer value for the
                         ' adapter's Update.
                         comm.Parameters.Add("@Answer", OleDb.OleDbType.Char).SourceColumn = "Answer"
