@@ -158,6 +158,7 @@ Public Class clsManual
     Public Sub GenerateManual()
         m_ManualProg = New frmProgBar
         m_ManualProg.ShowDialog()
+        m_ManualProg.Dispose()
         m_ManualProg = Nothing
     End Sub
 
@@ -270,6 +271,7 @@ Public Class clsManual
             Dim NewDtTable As DataTable = Nothing
             ' An empty table makes Rows(0) below throw, and the Catch reports it.
             Me.GetFormattedDataTable(NewDtTable)
+            If NewDtTable Is Nothing Then Exit Sub
 
             ' When the first answered question is not titled "Title", a placeholder title row is
             ' put first so row 0 is always treated as the title. It has NodeID 9999, empty
@@ -530,8 +532,7 @@ Public Class clsManual
                         childresultb = DtCMDS2.Select("NodeID = " & TempRow2("NodeID"))
 
                         ' Takes the first UserText row for the node. A node with no UserText row
-                        ' throws here; the Catch shows the error, and the caller receives the rows
-                        ' added so far.
+                        ' throws here; the Catch shows the error, and the caller receives Nothing.
                         RowHolder = childresultb(0)
                         If IsDBNull(RowHolder("Answer")) = False AndAlso String.IsNullOrEmpty(RowHolder("Answer")) = False Then
                             m_MainForm.TempTern.Data = RowHolder("Answer")
@@ -560,6 +561,7 @@ Public Class clsManual
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error in GetFormattedDataTable", MessageBoxButtons.OK, _
             MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            NewDtTable = Nothing
         Finally
             If DtCMDS1 IsNot Nothing Then
                 DtCMDS1.Dispose()
