@@ -25,8 +25,8 @@ Public Class clsMerge
     Private ChartCol As System.Collections.Generic.Dictionary(Of String, String)
     ''' <summary>
     ''' Maps a GUID placeholder to the name of a saved text block, taken from a merge field ending
-    ''' in .rtf. It is created only in LoadTemplateAndMerge, so it is Nothing until the first
-    ''' template has loaded.
+    ''' in .rtf. Like ChartCol, it is recreated for every template and again before the final merge
+    ''' of toc.
     ''' </summary>
     Private RTFCol As System.Collections.Generic.Dictionary(Of String, String)
 
@@ -112,9 +112,9 @@ Public Class clsMerge
 
     ''' <summary>
     ''' Runs the whole merge in order: open the client workbook, build toc from the templates,
-    ''' restyle TickStyle, merge the fields left in toc, add its charts, then close Excel. The
-    ''' workbook must be open before the templates load because their merge callbacks read cells
-    ''' from it.
+    ''' restyle TickStyle, merge the fields left in toc, add its charts and text blocks, then close
+    ''' Excel. The workbook must be open before the templates load because their merge callbacks
+    ''' read cells from it.
     ''' </summary>
     Public Sub StartMerge()
         Try
@@ -145,9 +145,10 @@ Public Class clsMerge
             LoadMasterRTFTemplatesToTern()
             ModifiyTickStyle(toc)
 
-            ' Fresh dictionary for toc's own merge; otherwise it would still hold the last
+            ' Fresh dictionaries for toc's own merge; otherwise they would still hold the last
             ' template's placeholders, which were already resolved.
             ChartCol = New Dictionary(Of String, String)
+            RTFCol = New Dictionary(Of String, String)
 
             ' Fires toc_MergeData for every field still in toc; chart fields come back as GUID
             ' placeholders that AddChartsToToc resolves next.
@@ -160,6 +161,8 @@ Public Class clsMerge
             Else
                 AddChartsToToc(NewWB, toc)
             End If
+
+            DoInsertRTF(toc)
 
             ' Closes without saving, and sets the fields to Nothing so the Finally block skips a
             ' second Close on success; the interop application objects are only quit there.
@@ -481,7 +484,9 @@ Public Class clsMerge
                         ' deleted once the picture is inserted.
                         NewTmpImageFileName = Guid.NewGuid.ToString & ".bmp"
                         FullNewTmpImageFileName = TempPath & "\" & NewTmpImageFileName
-                        ChartImage.GetBitmap.Save(FullNewTmpImageFileName)
+                        Using ChartBitmap As System.Drawing.Bitmap = ChartImage.GetBitmap
+                            ChartBitmap.Save(FullNewTmpImageFileName)
+                        End Using
                         System.Threading.Thread.Sleep(10)
                         Tern1.TerInsertPictureFile(FullNewTmpImageFileName, True, 0, True)
                         System.Threading.Thread.Sleep(10)
