@@ -154,8 +154,12 @@ Public Class clsOnlineTemplate
     Private Sub m_wClient_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles m_wClient.DownloadFileCompleted
 
         Try
-            m_TemplateWizardForm.TotalNoOfCompletedTemplates = m_TemplateWizardForm.TotalNoOfCompletedTemplates + 1
-            m_DnLstVwItem.SubItems.Item(1).Text = "Completed"
+            If e.Error Is Nothing AndAlso Not e.Cancelled Then
+                m_TemplateWizardForm.TotalNoOfCompletedTemplates = m_TemplateWizardForm.TotalNoOfCompletedTemplates + 1
+                m_DnLstVwItem.SubItems.Item(1).Text = "Completed"
+            Else
+                m_DnLstVwItem.SubItems.Item(1).Text = "Failed"
+            End If
             m_Counter = m_Counter + 1
             If m_Counter < m_TotalDnTemplate Then
                 DownloadFile()
