@@ -13,7 +13,7 @@ Public Class clsPDF
 
             ' The StreamWriter constructor creates or overwrites the file, and any failure here
             ' goes straight to the Catch.
-            Dim Writer As System.IO.StreamWriter = New System.IO.StreamWriter(FullPath)
+            Using Writer As System.IO.StreamWriter = New System.IO.StreamWriter(FullPath)
             Writer.WriteLine("<html>")
             Writer.WriteLine("<head></head>")
             Writer.WriteLine("<body bottommargin=0 leftmargin=0 rightmargin=0 topmargin=0>")
@@ -26,6 +26,7 @@ Public Class clsPDF
             ' reads the complete markup.
             Writer.Flush()
             Writer.Close()
+            End Using
             GetPDFViewerHTMPath = FullPath
         Catch EX As Exception
             ' The error is shown in a message box and an empty string comes back, so callers must
@@ -39,7 +40,7 @@ Public Class clsPDF
         Try
             Dim FileName As String = System.Guid.NewGuid.ToString
             Dim FullPath As String = My.Computer.FileSystem.SpecialDirectories.Temp & "\" & FileName & ".htm"
-            Dim Writer As System.IO.StreamWriter = New System.IO.StreamWriter(FullPath)
+            Using Writer As System.IO.StreamWriter = New System.IO.StreamWriter(FullPath)
 
             Writer.WriteLine("<html>")
             Writer.WriteLine("<head></head>")
@@ -62,6 +63,7 @@ Public Class clsPDF
             Writer.WriteLine("</html>")
             Writer.Flush()
             Writer.Close()
+            End Using
             GetSWFViewerHTMPath = FullPath
         Catch EX As Exception
             MessageBox.Show(EX.Message, "", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
