@@ -149,9 +149,10 @@ Public Class clsRTF
 
                 'Extract Question and Answer Tern from the RTF
                 Dim dbConverter As New clsDBConversion(IMDFileInst.IMDFilePath)
-                ' The same split as in the modify branch. If it fails here, the new tree row has
-                ' already been added to dtTable and NodeID already holds its ID.
+                ' The same split as in the modify branch. If it fails here, the new tree row is
+                ' taken back out of dtTable before the error is reported.
                 If Not dbConverter.SplitRTFToTempTerns(m_RTFTemplPath + "\" + WSNameFromAvail + ".rtf", strDefaultQuesRTF, strDefaultAnsRTF) Then
+                    dtTable.Rows.Remove(TNodesDataRow)
                     Throw New System.Exception
                 End If
 
@@ -853,6 +854,7 @@ Public Class clsRTF
             ' Leading lines of the second page are skipped while TerGetLine returns less than 2.
             ' The copy starts at the first line that returns 2 or more.
             While m_ParentForm.TempTern.TerGetLine(EndPageLineIdx, LineStr, TernLevelArry) < 2
+                If (CurrFields.TotalLines - 1 <= EndPageLineIdx) Then Exit While
                 EndPageLineIdx = EndPageLineIdx + 1
             End While
             ' The last line's TerGetLine result supplies the end column of the selection, so the
