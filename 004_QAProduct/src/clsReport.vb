@@ -477,6 +477,11 @@ Public Class clsReport
             m_Timer1.Enabled = True
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error in GenerateTocHTML2", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+        Finally
+            If HSW IsNot Nothing Then
+                HSW.Close()
+                HSW = Nothing
+            End If
         End Try
 
 
