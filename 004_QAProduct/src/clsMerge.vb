@@ -750,13 +750,13 @@ Public Class clsMerge
             Range = Microsoft.VisualBasic.Right(sMergeField, Len(sMergeField) - InStr(sMergeField, "!"))
 
             ' R1C1 references become A1. For "R5C3", the text after the first C is "3", giving
-            ' "C"; then "C" plus "5C3" is "C5C3", which is cut before the C found from position 2,
-            ' giving "C5".
+            ' "C"; then "C" plus "5C3" is "C5C3", which is cut before the C found after the column
+            ' letters, giving "C5".
             If Range Like "R*C*" Then
                 GuidStr = Microsoft.VisualBasic.Right(Range, Len(Range) - InStr(Range, "C"))
                 newcolumn = ColumnToLetters(CInt(Val(GuidStr)))
                 Range = newcolumn & Microsoft.VisualBasic.Right(Range, Len(Range) - 1)
-                Range = Microsoft.VisualBasic.Left(Range, InStr(2, Range, "C") - 1)
+                Range = Microsoft.VisualBasic.Left(Range, InStr(Len(newcolumn) + 1, Range, "C") - 1)
             End If
 
             IsChartOrRTF = False

@@ -374,11 +374,11 @@ Public Class clsTMerge
 
             ' Converts an R1C1 reference to A1 form. For "R5C3" the key becomes "3", which gives
             ' the letter "C". Prefixing that letter to "5C3" yields "C5C3", and cutting at the
-            ' next "C" from position 2 leaves "C5".
+            ' next "C" after the column letters leaves "C5".
             If sColumnName Like "R*C*" Then
                 sKey = Right(sColumnName, Len(sColumnName) - InStr(sColumnName, "C"))
                 sColumnName = ColumnToLetters(Val(sKey)) & Right(sColumnName, Len(sColumnName) - 1)
-                sColumnName = Left(sColumnName, InStr(2, sColumnName, "C") - 1)
+                sColumnName = Left(sColumnName, InStr(Len(ColumnToLetters(Val(sKey))) + 1, sColumnName, "C") - 1)
             End If
             IsChartOrRTF = False
 
