@@ -34,6 +34,8 @@ Public Class clsSpellChecker
     ''' </summary>
     Private m_WordIndex As Integer
     Private m_CurIndex As Integer
+    Private m_Busy As Boolean
+    Private m_Again As Boolean
     Private m_LineText As String
     Private m_LineNo As Integer
     Private m_TotalLines As Integer
@@ -87,8 +89,8 @@ Public Class clsSpellChecker
     ''' <summary>
     ''' Moves to the next line and starts parsing it; after the last line it ends the pass.
     ''' IterateWordsInLine calls this when a line runs out of words, and it calls IterateWordsInLine
-    ''' again, so the walk keeps calling itself until a misspelled word needs the dialog or the text
-    ''' ends.
+    ''' again; that nested call only makes the running one loop once more, so the walk goes on
+    ''' without deepening the stack until a misspelled word needs the dialog or the text ends.
     ''' </summary>
     Public Sub SpellCheck()
         Dim lineInfo() As Integer
@@ -126,6 +128,13 @@ Public Class clsSpellChecker
     Private Sub IterateWordsInLine()
         Dim res, altCount, ix As Integer
         Dim wp As String
+        If m_Busy Then
+            m_Again = True
+            Exit Sub
+        End If
+        m_Busy = True
+        Do
+        m_Again = False
         Try
             ' A result of 0 or less means the line has no more words, and control goes to
             ' SpellCheck for the next line. The start column below is m_CurIndex minus the word
@@ -191,6 +200,8 @@ Public Class clsSpellChecker
             MessageBox.Show(ex.Message, "Error in IterateWordsInLine", MessageBoxButtons.OK, _
                         MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
+        Loop While m_Again
+        m_Busy = False
     End Sub
 
     Private Sub m_Timer1_Tick(ByVal sender As Object, _
@@ -616,6 +627,10 @@ Public Class clsTern
             Case 10
                 m_ParentForm.BoldToolStripButton.CheckState = CheckState.Checked
                 m_FontStyleForFontDiag = System.Drawing.FontStyle.Bold Or System.Drawing.FontStyle.Strikeout
+            Case 11
+                m_ParentForm.BoldToolStripButton.CheckState = CheckState.Checked
+                m_ParentForm.UnderlineToolStripButton.CheckState = CheckState.Checked
+                m_FontStyleForFontDiag = System.Drawing.FontStyle.Bold Or System.Drawing.FontStyle.Underline Or System.Drawing.FontStyle.Strikeout
             Case 7
                 m_ParentForm.BoldToolStripButton.CheckState = CheckState.Checked
                 m_ParentForm.ItalicToolStripButton.CheckState = CheckState.Checked
