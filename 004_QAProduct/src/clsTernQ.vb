@@ -306,6 +306,10 @@ Public Class clsTernQ
             Case 10 'BOLD | STRIKE
                 m_ParentForm.QBoldToolStripButton.CheckState = System.Windows.Forms.CheckState.Checked
                 m_FontStyleForFontDiag = System.Drawing.FontStyle.Bold Or System.Drawing.FontStyle.Strikeout
+            Case 11 'BOLD | UNDERLINE | STRIKE
+                m_ParentForm.QBoldToolStripButton.CheckState = System.Windows.Forms.CheckState.Checked
+                m_ParentForm.QUnderlineToolStripButton.CheckState = System.Windows.Forms.CheckState.Checked
+                m_FontStyleForFontDiag = System.Drawing.FontStyle.Bold Or System.Drawing.FontStyle.Underline Or System.Drawing.FontStyle.Strikeout
             Case 6 'BOLD | ITALIC
                 m_ParentForm.QBoldToolStripButton.CheckState = System.Windows.Forms.CheckState.Checked
                 m_ParentForm.QItalicToolStripButton.CheckState = System.Windows.Forms.CheckState.Checked
