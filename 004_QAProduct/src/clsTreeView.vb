@@ -1128,9 +1128,9 @@ Public Class clsTreeView
                 'the NodeOrder of the remaining records
                 If Not alModifiedRecords.Contains(drTrNode.Item("NodeID")) Then
                     ' Siblings not shown in the control are numbered one after another, in their
-                    ' stored relative order, starting from the value index holds when the loop
+                    ' stored relative order, starting one past the value index holds when the loop
                     ' above ends.
-                    stSQL = "UPDATE " & stTable & " SET NodeOrder = " & index & " WHERE NodeID = " & drTrNode.Item("NodeID")
+                    stSQL = "UPDATE " & stTable & " SET NodeOrder = " & index + 1 & " WHERE NodeID = " & drTrNode.Item("NodeID")
                     If m_ParentForm.IMDFileInst.SelProfileID > 0 Then stSQL = stSQL & " AND ProfileID = " & m_ParentForm.IMDFileInst.SelProfileID
                     m_ParentForm.IMDFileInst.DatabaseInst.ExecuteNonQuery(stSQL)
                     index += 1
@@ -1230,9 +1230,9 @@ Public Class clsTreeView
                 'by the above query. Then it is necessary to filter out the NodeOrder-modified ones before setting
                 'the NodeOrder of the remaining records
                 If Not alModifiedRecords.Contains(drTrNode.Item("NodeID")) Then
-                    ' Unshown siblings are numbered from index onward, skipping the NodeIDs
+                    ' Unshown siblings are numbered from index + 1 onward, skipping the NodeIDs
                     ' already set from the control.
-                    stSQL = "UPDATE " & stTable & " SET NodeOrder = " & index & " WHERE NodeID = " & drTrNode.Item("NodeID")
+                    stSQL = "UPDATE " & stTable & " SET NodeOrder = " & index + 1 & " WHERE NodeID = " & drTrNode.Item("NodeID")
                     If m_ParentForm.IMDFileInst.SelProfileID > 0 Then stSQL = stSQL & " AND ProfileID = " & m_ParentForm.IMDFileInst.SelProfileID
                     m_ParentForm.IMDFileInst.DatabaseInst.ExecuteNonQuery(stSQL)
                     index += 1
