@@ -504,7 +504,7 @@ Partial Public Class MDIParent1
                                     Select Case MessageBox.Show("Would you like to save the changes in Spread Sheets?", ProdTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                                         Case Windows.Forms.DialogResult.Yes
                                             EasyInterfaceForm.IMDFileInst.WorkSheetInst.SaveSpreadSheetFile()
-                                            m_FormMain.IsWorkbookModified = False
+                                            If EasyInterfaceForm.IMDFileInst.WorkSheetInst.LastSaveSucceeded Then m_FormMain.IsWorkbookModified = False
                                         Case Windows.Forms.DialogResult.No
                                     End Select
                                 End If

@@ -50,10 +50,10 @@ Partial Public Class MDIParent1
                     If AssumptionForm.TreeNodeInfo.NodeType.ToUpper = "WS" Then
                         If AssumptionForm.IsWorkbookModified Then
                             ' The spreadsheet is written only when the modified flag is set. The
-                            ' flag is then cleared so a later switch does not save unchanged data
-                            ' again.
+                            ' flag is then cleared, once stored, so a later switch does not save
+                            ' unchanged data again.
                             AssumptionForm.IMDFileInst.WorkSheetInst.SaveSpreadSheetFile()
-                            AssumptionForm.IsWorkbookModified = False
+                            If AssumptionForm.IMDFileInst.WorkSheetInst.LastSaveSucceeded Then AssumptionForm.IsWorkbookModified = False
                         End If
                     ElseIf AssumptionForm.TreeNodeInfo.NodeType.ToUpper = "RTF" Then
                         ' The Count test must come before Item(0), because indexing an empty

@@ -55,6 +55,10 @@ Public Class clsWorkSheet
     ''' same instance, no layout sheet is spared by name.
     ''' </summary>
     Private m_DefaultSheet1Name As String
+    ''' <summary>
+    ''' Set by the parameterless SaveSpreadSheetFile: True only when its database update ran.
+    ''' </summary>
+    Private m_LastSaveSucceeded As Boolean
 
     Public WriteOnly Property DatabaseInst() As clsDatabase
         Set(ByVal value As clsDatabase)
@@ -82,6 +86,12 @@ Public Class clsWorkSheet
     Public ReadOnly Property WorkbookView() As SpreadsheetGear.Windows.Forms.WorkbookView
         Get
             Return m_WorkbookView
+        End Get
+    End Property
+
+    Public ReadOnly Property LastSaveSucceeded() As Boolean
+        Get
+            Return m_LastSaveSucceeded
         End Get
     End Property
 
@@ -190,11 +200,12 @@ Public Class clsWorkSheet
     ''' <summary>
     ''' Writes the view's workbook to its file and then copies that file's bytes into the ExcelFile
     ''' column of the SpreadSheet row with ID 1. That single row holds the one stored workbook.
-    ''' Errors are shown in a message box and not rethrown, so callers cannot tell a failed save
+    ''' Errors are shown in a message box and not rethrown; LastSaveSucceeded tells a failed save
     ''' from a successful one.
     ''' </summary>
     Public Sub SaveSpreadSheetFile()    ' Save spreadsheet file to database
         Dim dbConn As OleDbConnection = Nothing
+        m_LastSaveSucceeded = False
         m_WorkbookView.GetLock()
         Try
             ' Save must run before the file is read. Otherwise the bytes stored in the database
@@ -202,7 +213,7 @@ Public Class clsWorkSheet
             m_WorkbookView.ActiveWorkbook.Save()
 
             Dim fStream As New FileStream(m_SpreadsheetFilePath, FileMode.Open, FileAccess.Read)
-            Dim xlsFile(fStream.Length) As Byte
+            Dim xlsFile(fStream.Length - 1) As Byte
             fStream.Read(xlsFile, 0, fStream.Length)
             fStream.Close()
             Dim cmd As OleDbCommand
@@ -220,6 +231,7 @@ Public Class clsWorkSheet
             ' ExecuteNonQuery or an earlier step threw while it was open.
             dbConn.Open()
             cmd.ExecuteNonQuery()
+            m_LastSaveSucceeded = True
             dbConn.Close()
 
         Catch ex As Exception
@@ -248,7 +260,7 @@ Public Class clsWorkSheet
             WorkbookView.ActiveWorkbook.Save()
 
             fStream = New FileStream(TempSpreadSheetFilePath, FileMode.Open, FileAccess.Read)
-            Dim xlsFile(fStream.Length) As Byte
+            Dim xlsFile(fStream.Length - 1) As Byte
             fStream.Read(xlsFile, 0, fStream.Length)
             fStream.Close()
 
@@ -293,6 +305,9 @@ Public Class clsWorkSheet
                 m_WorkbookView.ActiveWorksheet.Unprotect("9957")
             End If
             Dim workbookSet As SpreadsheetGear.IWorkbookSet = m_WorkbookView.ActiveWorkbookSet
+            If explorer IsNot Nothing Then
+                explorer.Dispose()
+            End If
             explorer = New SpreadsheetGear.Windows.Forms.RangeExplorer(workbookSet, categoryFlags)
             explorer.Text = Title
             ' ShowDialog blocks until the user closes the explorer, so the re-protect below runs
@@ -415,7 +430,9 @@ Public Class clsWorkSheet
             Next
 
             SaveSpreadSheetFile()
-            m_ParentForm.IsWorkbookModified = False
+            If m_LastSaveSucceeded Then
+                m_ParentForm.IsWorkbookModified = False
+            End If
         Catch ex As Exception
             MessageBox.Show(ex.Message & vbNewLine & "The program attempted to write on locked cells in [Options] worksheet", "Error in UpdateOptionsWS", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         Finally

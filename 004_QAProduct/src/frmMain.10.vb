@@ -65,7 +65,7 @@ Partial Public Class frmMain
                         Dim Res As DialogResult = MessageBox.Show("Would you like to save the changes in Spread Sheets?", MDIParentForm.ProdTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                         If Res = Windows.Forms.DialogResult.Yes Then
                             m_IMDFileInst.WorkSheetInst.SaveSpreadSheetFile()
-                            m_IsWorkbookModified = False
+                            If m_IMDFileInst.WorkSheetInst.LastSaveSucceeded Then m_IsWorkbookModified = False
                         End If
                     End If
                 ElseIf m_TreeNodeInfo.NodeType.ToUpper = "RTF" Then
@@ -124,7 +124,7 @@ Partial Public Class frmMain
                         Dim Res As DialogResult = MessageBox.Show("Would you like to save the changes in Spread Sheets before manual generation?", MDIParentForm.ProdTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                         If Res = Windows.Forms.DialogResult.Yes Then
                             m_IMDFileInst.WorkSheetInst.SaveSpreadSheetFile()
-                            m_IsWorkbookModified = False
+                            If m_IMDFileInst.WorkSheetInst.LastSaveSucceeded Then m_IsWorkbookModified = False
                         End If
                     End If
                 ElseIf m_TreeNodeInfo.NodeType.ToUpper = "RTF" Then
@@ -193,7 +193,7 @@ Partial Public Class frmMain
                     Dim Res As DialogResult = MessageBox.Show("Would you like to save the changes in Spread Sheets before manual generation?", MDIParentForm.ProdTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                     If Res = Windows.Forms.DialogResult.Yes Then
                         m_IMDFileInst.WorkSheetInst.SaveSpreadSheetFile()
-                        m_IsWorkbookModified = False
+                        If m_IMDFileInst.WorkSheetInst.LastSaveSucceeded Then m_IsWorkbookModified = False
                     End If
                 End If
             ElseIf m_TreeNodeInfo.NodeType.ToUpper = "RTF" Then

@@ -112,7 +112,7 @@ Partial Public Class frmMain
                                 ' does not save again.
                                 If m_IsWorkbookModified Then
                                     m_IMDFileInst.WorkSheetInst.SaveSpreadSheetFile()
-                                    m_IsWorkbookModified = False
+                                    If m_IMDFileInst.WorkSheetInst.LastSaveSucceeded Then m_IsWorkbookModified = False
                                 End If
                             ElseIf m_TreeNodeInfo.NodeType.ToUpper = "RTF" Then
                                 ' The rich-text save runs only when APanel's first control carries

@@ -43,9 +43,9 @@ Partial Public Class frmMain
                 If m_IsWorkbookModified Then
                     TmpPanel.Visible = True
                     m_IMDFileInst.WorkSheetInst.SaveSpreadSheetFile()
-                    ' The flag is cleared only after SaveSpreadSheetFile returns. If the save
-                    ' throws, the flag stays set and the workbook still counts as modified.
-                    m_IsWorkbookModified = False
+                    ' The flag is cleared only when SaveSpreadSheetFile stored the workbook. If the
+                    ' save fails, the flag stays set and the workbook still counts as modified.
+                    If m_IMDFileInst.WorkSheetInst.LastSaveSucceeded Then m_IsWorkbookModified = False
                 End If
             ElseIf m_TreeNodeInfo.NodeType.ToUpper = "RTF" Then
                 If APanel.Controls.Count > 0 Then
@@ -108,7 +108,7 @@ Partial Public Class frmMain
                             Result = MessageBox.Show("Would you like to save the changes in Spread Sheets?", MDIParentForm.ProdTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                             If Result = DialogResult.Yes Then
                                 m_IMDFileInst.WorkSheetInst.SaveSpreadSheetFile()
-                                m_IsWorkbookModified = False
+                                If m_IMDFileInst.WorkSheetInst.LastSaveSucceeded Then m_IsWorkbookModified = False
                             End If
                         End If
                     ElseIf m_TreeNodeInfo.NodeType.ToUpper = "RTF" Then
@@ -502,7 +502,7 @@ Partial Public Class frmMain
                         Result = MessageBox.Show("Would you like to save the changes in Spread Sheets before manual generation?", MDIParentForm.ProdTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                         If Result = DialogResult.Yes Then
                             m_IMDFileInst.WorkSheetInst.SaveSpreadSheetFile()
-                            m_IsWorkbookModified = False
+                            If m_IMDFileInst.WorkSheetInst.LastSaveSucceeded Then m_IsWorkbookModified = False
                         End If
                     End If
                 ElseIf m_TreeNodeInfo.NodeType.ToUpper = "RTF" Then
