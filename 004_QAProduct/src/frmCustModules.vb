@@ -24,8 +24,8 @@ Public Class frmCustModules
     End Sub
 
     ''' <summary>
-    ''' DialogResult is set to OK before saving. UpdateSettingsINI catches its own errors and only
-    ''' shows a message, so the caller still gets OK if the save failed.
+    ''' DialogResult is set to OK before saving. UpdateSettingsINI catches its own errors, shows a
+    ''' message and sets DialogResult to Cancel, so the caller gets Cancel if the save failed.
     ''' </summary>
     Private Sub OKButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKButton.Click
         Me.DialogResult = Windows.Forms.DialogResult.OK
@@ -138,6 +138,7 @@ Public Class frmCustModules
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error in UpdateSettingsINI", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Finally
             ' Deleting the copy in Finally keeps the decrypted settings off disk even when writing
             ' or encryption threw.
