@@ -72,9 +72,9 @@ Public Class frmCustTree
     ''' </summary>
     Private m_MDIParent1Form As MDIParent1
     ''' <summary>
-    ''' Becomes True once Timer1 fires after a change. btnOK_Click needs it True before it runs the
-    ''' profile update. The group and item reorder buttons never start the timer, so they never set
-    ''' it.
+    ''' Becomes True once Timer1 fires after a change. btnOK_Click needs it True, or Timer1 still
+    ''' running, before it runs the profile update. The group and item reorder buttons never start
+    ''' the timer, so they never set it.
     ''' </summary>
     Private m_TreeViewUpdated As Boolean
     ''' <summary>
@@ -399,10 +399,13 @@ Public Class frmCustTree
 
                 'Getting the highest node order in the available sheets group to insert items in this group.
                 dtRows = m_dtTable.Select("PNodeID =" & iWSID, "NodeOrder ASC")
-                ' Requires at least one sheet already in 'Available Sheets'. If it is empty,
-                ' dtRows(-1) throws and the removal stops before any row changes.
-                dtWSRow = dtRows(dtRows.GetUpperBound(0))
-                iNewNodeOrder = dtWSRow.Item("NodeOrder")
+                ' When 'Available Sheets' is empty, the returned sheets are numbered from 1.
+                If dtRows.GetLength(0) > 0 Then
+                    dtWSRow = dtRows(dtRows.GetUpperBound(0))
+                    iNewNodeOrder = dtWSRow.Item("NodeOrder")
+                Else
+                    iNewNodeOrder = 0
+                End If
 
                 'Items are removed from both, the treeview and the spreadsheets, and the tree definition tables
                 dtRows = m_dtTable.Select("PNodeID =" & iGroupID, "NodeOrder ASC")
@@ -471,6 +474,7 @@ Public Class frmCustTree
                     btnLeftArrow.Enabled = False
                     btnRightArrow.Enabled = False
                     SngleGrpListView.Enabled = False
+                    VeryHiddenCheckBox.Enabled = False
                     Label3.Text = ""
                 End If
             End If
@@ -776,14 +780,16 @@ Public Class frmCustTree
                     If m_IMDFileInst.DatabaseInst.CheckIfTableExists("Profile") And m_IMDFileInst.DatabaseInst.CheckIfTableExists("TreeNodesInst") Then
                         For iProfileIdx As Integer = 0 To m_ProfileDtTable.Rows.Count - 1
                             dtRow = m_ProfileDtTable.Rows(iProfileIdx)
-                            ' Takes dtRows(0) without a length check, so each profile is expected
-                            ' to have a TreeNodesInst row for this sheet. Hidden is cleared to
-                            ' DBNull, the opposite of the 2 set when the sheet was added.
+                            ' Profiles without a TreeNodesInst row for this sheet are skipped.
+                            ' Hidden is cleared to DBNull, the opposite of the 2 set when the
+                            ' sheet was added.
                             dtRows = m_dtTreeNodesInstTable.Select("NodeID = " & iNodeID & " AND ProfileID = " & dtRow.Item("ProfileID"))
-                            dtRow = dtRows(0)
-                            'Nodeorder value in treenodesinst is equal than nodeorder value in Treenodes
-                            dtRow.Item("NodeOrder") = iNewNodeOrder
-                            dtRow.Item("Hidden") = System.DBNull.Value
+                            If dtRows.GetLength(0) > 0 Then
+                                dtRow = dtRows(0)
+                                'Nodeorder value in treenodesinst is equal than nodeorder value in Treenodes
+                                dtRow.Item("NodeOrder") = iNewNodeOrder
+                                dtRow.Item("Hidden") = System.DBNull.Value
+                            End If
                         Next iProfileIdx
                     End If
 
@@ -964,9 +970,10 @@ Public Class frmCustTree
             ' still open.
             If Not m_AccessConnection.State = ConnectionState.Closed Then m_AccessConnection.Close()
 
-            ' Profiles are updated only when a profile is selected and Timer1 has fired after a
-            ' tree change. Group and item reordering alone never triggers it.
-            If m_IMDFileInst.SelProfileID > 0 And m_TreeViewUpdated Then
+            ' Profiles are updated only when a profile is selected and a tree change has started
+            ' Timer1, whether or not it has fired yet. Group and item reordering alone never
+            ' triggers it.
+            If m_IMDFileInst.SelProfileID > 0 And (m_TreeViewUpdated Or Timer1.Enabled) Then
                 'If the treeview has changed we check if those changes affect to profiles.
                 Dim Profileinst As New clsProfile
                 'Exports the selected profile
@@ -1275,7 +1282,8 @@ Public Class frmCustTree
 
     ''' <summary>
     ''' One-shot: the first tick after any edit turns the timer off and records that the tree
-    ''' changed, which btnOK_Click needs before it updates profiles.
+    ''' changed, which btnOK_Click checks, along with a still-running timer, before it updates
+    ''' profiles.
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         'This timer is activated by any change done in the tree defined here. When the timer is activated, the treeview
