@@ -1418,8 +1418,11 @@ Public Class frmEasyInterface
     ''' </summary>
     Private Sub ClearControlsinPanel1()
         While Panel1.Controls.Count > 1
-            Panel1.Controls.Remove(GetNonFrontPanelControl())
+            Dim removedControl As Control = GetNonFrontPanelControl()
+            Panel1.Controls.Remove(removedControl)
+            removedControl.Dispose()
         End While
+        VScrollBar1 = Nothing
     End Sub
 
     ''' <summary>
