@@ -427,12 +427,14 @@ Public Class frmExportSheets
                 TempDoc = WordAppOld.Documents.Add
 
 
-                WordAppOld.Left = 0
-                WordAppOld.Top = 0
-                WordAppOld.Width = 400
-                WordAppOld.Height = 150
-
-                WordAppOld.Quit()
+                Try
+                    WordAppOld.Left = 0
+                    WordAppOld.Top = 0
+                    WordAppOld.Width = 400
+                    WordAppOld.Height = 150
+                Finally
+                    WordAppOld.Quit()
+                End Try
             ElseIf excelVersion > 1 Then
                 Dim WordAppNew As New Word.Application
                 ' On version 3 file validation is skipped on this Word instance before it is

@@ -890,12 +890,14 @@ Public Class frmImportSheets
                 oWordApp = New Old.Word9.Interop.Application
                 oWordApp.Visible = True
                 oWordDoc = oWordApp.Documents().Add(template, NewTemplate, DocType, confirm)
-                oWordApp.Left = 0
-                oWordApp.Top = 0
-                oWordApp.Width = 400
-                oWordApp.Height = 150
-
-                oWordApp.Quit(confirm, confirm, confirm)
+                Try
+                    oWordApp.Left = 0
+                    oWordApp.Top = 0
+                    oWordApp.Width = 400
+                    oWordApp.Height = 150
+                Finally
+                    oWordApp.Quit(confirm, confirm, confirm)
+                End Try
             ElseIf excelVersion > 1 Then
                 wordApp = New Microsoft.Office.Interop.Word.Application
                 ' As in the Excel loader, FileValidation is changed only when excelVersion is
@@ -906,12 +908,14 @@ Public Class frmImportSheets
 
                 wordApp.Visible = True
                 worddoc = wordApp.Documents.Add(template, NewTemplate, DocType, confirm)
-                wordApp.Left = 0
-                wordApp.Top = 0
-                wordApp.Width = 400
-                wordApp.Height = 150
-
-                wordApp.Quit(confirm, confirm, confirm)
+                Try
+                    wordApp.Left = 0
+                    wordApp.Top = 0
+                    wordApp.Width = 400
+                    wordApp.Height = 150
+                Finally
+                    wordApp.Quit(confirm, confirm, confirm)
+                End Try
             End If
 
             WordAppInitialized = True
