@@ -349,7 +349,7 @@ Public Class frmImportSheets
         Catch ex As Exception
             ' Any exception, including a missing sheet or a bad cell value, is shown and turned
             ' into False. Timer2_Tick then resets the path and asks for another file.
-            MessageBox.Show(ex.Message, "Error in LoadWorksheetList2", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            MessageBox.Show(ex.Message, "Error in LoadWorksheetListNoExcel", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             Return False
         End Try
     End Function
@@ -394,8 +394,8 @@ Public Class frmImportSheets
                 End If
             End If
 
-            ' Starts a new Excel instance for this load. It is not closed here, and the next
-            ' Browse ends it along with every other EXCEL process.
+            ' Starts a new Excel instance for this load. It is closed and released when the
+            ' load ends.
             ExcelApp = New Microsoft.Office.Interop.Excel.Application
 
             ' FileValidation is set only when excelVersion is exactly 3. Other versions open the
@@ -529,6 +529,16 @@ Public Class frmImportSheets
             ' route.
             MessageBox.Show(ex.Message, "Error in LoadWorksheetList2", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             Return False
+        Finally
+            releaseObject(IndexTableWs)
+            If WorkBk IsNot Nothing Then
+                WorkBk.Close(SaveChanges:=False)
+                releaseObject(WorkBk)
+            End If
+            If ExcelApp IsNot Nothing Then
+                ExcelApp.Quit()
+                releaseObject(ExcelApp)
+            End If
         End Try
     End Function
 
@@ -575,8 +585,8 @@ Public Class frmImportSheets
                 End If
             End If
 
-            ' Starts an Excel instance through the old interop. It is left running after the load,
-            ' like the one in LoadWorksheetList2.
+            ' Starts an Excel instance through the old interop. It is closed and released when the
+            ' load ends, like the one in LoadWorksheetList2.
             ExcelApp = New Old.Excel9.Interop.Application
 
 
@@ -702,6 +712,16 @@ Public Class frmImportSheets
                                         MessageBoxIcon.Error, _
                                         MessageBoxDefaultButton.Button1)
             Return False
+        Finally
+            releaseObject(IndexTableWs)
+            If WorkBk IsNot Nothing Then
+                WorkBk.Close(SaveChanges:=False)
+                releaseObject(WorkBk)
+            End If
+            If ExcelApp IsNot Nothing Then
+                ExcelApp.Quit()
+                releaseObject(ExcelApp)
+            End If
         End Try
     End Function
 
@@ -741,7 +761,7 @@ Public Class frmImportSheets
             .FileName = ""
             If .ShowDialog = Windows.Forms.DialogResult.OK Then
                 Me.ImpFilePathTextBox.Text = .FileName
-                ' The grids stay hidden until Timer2_Tick reports a successful load of the new
+                ' The grids stay hidden until Timer2_Tick has loaded, or kept, the chosen
                 ' file.
                 Panel2.Visible = False
                 Timer2.Enabled = True
@@ -986,7 +1006,7 @@ Public Class frmImportSheets
     ''' <summary>
     ''' One-shot handler started by Browse. It loads the index when no file is loaded yet, or when
     ''' the chosen path differs from the loaded one. Choosing the path that is already loaded
-    ''' reloads nothing, and the grids stay hidden.
+    ''' reloads nothing and shows its grids again.
     ''' </summary>
     Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
         Dim LoadWorksheetListSuccess As Boolean
@@ -1019,7 +1039,7 @@ Public Class frmImportSheets
                 ' its own warning.
                 If LoadWorksheetListSuccess = False Then
                     ImpXlsFilePath = String.Empty
-                    TabControl1.SelectedIndex = TabControl1.SelectedIndex - 1
+                    TabControl1.SelectedIndex = 0
                     MessageBox.Show("Selected file is not exported by " & m_MDIParent1Form.ProdTitle & "." & Chr(13) & Chr(10) & "Please, select the file again.", m_MDIParent1Form.ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                 Else
                     Panel2.Visible = True
@@ -1040,11 +1060,13 @@ Public Class frmImportSheets
 
                 If LoadWorksheetListSuccess = False Then
                     ImpXlsFilePath = String.Empty
-                    TabControl1.SelectedIndex = TabControl1.SelectedIndex - 1
+                    TabControl1.SelectedIndex = 0
                     MessageBox.Show("Selected file is not exported by this product." & Chr(13) & Chr(10) & "Please, select the file again.", m_MDIParent1Form.ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                 Else
                     Panel2.Visible = True
                 End If
+            Else
+                Panel2.Visible = True
             End If
         End If
     End Sub
