@@ -542,8 +542,10 @@ Public Class frmMPWizard
                 m_WorkSheetInst.SaveSpreadSheetFile(m_WorkbookView1, m_TempSpreadSheetFilePath)
             Catch ex As Exception
                 ' Reaching this point means the save did not happen. The dialog still closes,
-                ' because NextButton_Click calls Close after this method returns.
+                ' because NextButton_Click calls Close after this method returns, but with Cancel
+                ' so the caller does not treat the values as saved.
                 MessageBox.Show(ex.Message, "Error in UpdateSpreadSheet", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+                Me.DialogResult = Windows.Forms.DialogResult.Cancel
             End Try
         Finally
             m_WorkbookView1.ReleaseLock()
@@ -591,8 +593,8 @@ Public Class frmMPWizard
         ' The button text, not the index, decides between finishing and advancing. Renaming
         ' "Finish" in SelectionChanged would therefore need the same change here.
         If NextButton.Text = "Finish" Then
-            ' DialogResult is set before the write, so the caller sees OK even when
-            ' UpdateSpreadSheet reports an error.
+            ' DialogResult is set before the write; UpdateSpreadSheet changes it to Cancel
+            ' when it reports an error.
             Me.DialogResult = Windows.Forms.DialogResult.OK
             UpdateSpreadSheet()
             ' Closing runs frmMPWizard_FormClosing, which deletes the file at
