@@ -417,11 +417,13 @@ Partial Public Class frmMain
    
 
     ''' <summary>
-    ''' Keeps the lower pane 40 pixels high whatever the window size: a height of 500 puts the
-    ''' splitter at 460.
+    ''' Keeps the lower pane 40 pixels high whenever the window is tall enough: a height of 500 puts
+    ''' the splitter at 460.
     ''' </summary>
     Private Sub SplitContainer1_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SplitContainer1.Resize
-        SplitContainer1.SplitterDistance = SplitContainer1.Height - 40
+        If SplitContainer1.Height - 40 >= SplitContainer1.Panel1MinSize Then
+            SplitContainer1.SplitterDistance = SplitContainer1.Height - 40
+        End If
     End Sub
 
 
@@ -512,6 +514,7 @@ Partial Public Class frmMain
         If nodeInfo.NodeType.ToUpper = "RTF" Then
             m_IMDFileInst.TreeViewInst.UpdateTreeNodeText(m_IMDFileInst.DatabaseInst, nodeInfo.NodeID, e.Label, _beforeLabelEdit)
         Else
+            e.Cancel = True
             MessageBox.Show("This item cannot be edited.", "" & MDIParentForm.ProdTitle & "", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
         End If
     End Sub
@@ -535,11 +538,12 @@ Partial Public Class frmMain
     ''' Decides what to prompt for from what the answer panel shows. It offers YesNo when
     ''' m_ClosedByFileOpen is set, so no Cancel is possible, and YesNoCancel otherwise. Cancel sets
     ''' e.Cancel and leaves before the spreadsheet file is deleted. The Finally block still runs on
-    ''' Cancel, so the user dictionary is reset even though the form stays open.
+    ''' Cancel, but the user dictionary is reset only when the form closes.
     ''' </summary>
     Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Dim visibleReport As Boolean
         Dim cCon As System.Windows.Forms.Control = Nothing
+        Dim saving As Boolean
         Try
             ' With no IMD instance there is nothing to save or delete, though the Finally block
             ' still runs.
@@ -594,7 +598,9 @@ Partial Public Class frmMain
                             Case DialogResult.Yes
                                 Dim objrtf As New clsRTF(m_IMDFileInst)
                                 objrtf.ParentForm = Me
+                                saving = True
                                 objrtf.SaveMRTFFromTernToBLOB("Title.rtf")
+                                saving = False
                             Case DialogResult.No
                             Case DialogResult.Cancel
                                 e.Cancel = True
@@ -612,7 +618,7 @@ Partial Public Class frmMain
             If visibleReport = False AndAlso m_TreeNodeInfo.NodeID <> 0 Then
                 If m_TreeNodeInfo.NodeType.ToUpper = "WS" Then
 
-                     ' For a worksheet node, both Yes, which saves the spreadsheet file, and No
+                     ' For a worksheet node, both Yes, once the spreadsheet file is stored, and No
                      ' clear m_IsWorkbookModified, so the prompt is not repeated.
                      If m_IsWorkbookModified = True Then
                         Dim MsgBoxStyleinst As MessageBoxButtons
@@ -627,8 +633,10 @@ Partial Public Class frmMain
                                 ' TmpPanel is shown during the save, and the Finally block hides
                                 ' it again.
                                 TmpPanel.Visible = True
+                                saving = True
                                 m_IMDFileInst.WorkSheetInst.SaveSpreadSheetFile()
-                                m_IsWorkbookModified = False
+                                saving = False
+                                If m_IMDFileInst.WorkSheetInst.LastSaveSucceeded Then m_IsWorkbookModified = False
                             Case DialogResult.No
                                 m_IsWorkbookModified = False
                             Case DialogResult.Cancel
@@ -660,7 +668,9 @@ Partial Public Class frmMain
                                         m_TempTern.Data = String.Empty
                                         Dim objrtf As New clsRTF(m_IMDFileInst)
                                         objrtf.ParentForm = Me
+                                        saving = True
                                         objrtf.SaveRTFFromTernToString(m_TreeNodeInfo.NodeID)
+                                        saving = False
                                     Case DialogResult.No
 
                                     Case DialogResult.Cancel
@@ -685,16 +695,19 @@ Partial Public Class frmMain
                 FileSystem.Kill(m_IMDFileInst.WorkSheetInst.SpreadsheetFilePath)
             End If
         Catch ex As Exception
-            ' After an error, only a message is shown; the form still closes unless e.Cancel was
-            ' set before the failure.
+            ' After an error, a message is shown; closing is cancelled if a save failed, and
+            ' otherwise the form still closes unless e.Cancel was set before the failure.
             MessageBox.Show(ex.Message, "Error in frmAssumption_FormClosing", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            If saving Then e.Cancel = True
         Finally
             TmpPanel.Visible = False
-            ' The spell checker's user dictionary is always reset. The dict35.u file in the
-            ' application folder is deleted only when m_isDictCleared is True.
-            m_st.StResetUserDict("", "")
-            If m_isDictCleared = True AndAlso File.Exists(Application.StartupPath & "\dict35.u") Then
-                FileSystem.Kill(Application.StartupPath & "\dict35.u")
+            ' The spell checker's user dictionary is reset only when closing goes ahead. The
+            ' dict35.u file in the application folder is deleted only when m_isDictCleared is True.
+            If Not e.Cancel Then
+                m_st.StResetUserDict("", "")
+                If m_isDictCleared = True AndAlso File.Exists(Application.StartupPath & "\dict35.u") Then
+                    FileSystem.Kill(Application.StartupPath & "\dict35.u")
+                End If
             End If
 
             cCon = Nothing
