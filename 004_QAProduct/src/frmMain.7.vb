@@ -247,8 +247,9 @@ Partial Public Class frmMain
                     End If
                     MessageBox.Show("Operation is not valid on locked cells.", MDIParentForm.ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message, "Error in PasteToolStripMenuItem_Click", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                 Finally
-                    ' Exceptions in the paste are caught without any message. Only the lock
+                    ' Exceptions in the paste are shown in a message. The lock
                     ' release here always happens.
                     WorkbookView1.ReleaseLock()
                 End Try
@@ -418,6 +419,7 @@ Partial Public Class frmMain
         If ImportXLSToMDB.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             Me.MDIParentForm.OpenSavedAsTemplateFile(m_IMDFileInst.IMDFilePath)
         End If
+        ImportXLSToMDB.Dispose()
         ImportXLSToMDB = Nothing
     End Sub
 
