@@ -169,7 +169,7 @@ Partial Public Class frmMain
             End If
         End If
 
-        ' After the flag changes, the answer editor's read-only state is recomputed when the RTF
+        ' After the flag changes, the question editor's read-only state is recomputed when the RTF
         ' tab shows an "RTF"-tagged control: editable only in author mode or while Edit Template
         ' is checked, read-only otherwise.
         If TabControl1.TabPages.Item("RTF").Selected Then
@@ -237,16 +237,16 @@ Partial Public Class frmMain
                 If Not m_TreeNodeInfo.NodeID = 0 Then
                     If m_TreeNodeInfo.NodeType.ToUpper = "WS" Then
                         If m_IsWorkbookModified Then
-                            ' The dialog offers Yes, No and Cancel, but only Yes is acted on;
-                            ' Cancel behaves like No and the caller still goes on.
-                            Dim reply As DialogResult = MessageBox.Show("Would you like to save the changes in Spread Sheets?", MDIParentForm.ProdTitle, MessageBoxButtons.YesNoCancel, _
+                            ' The dialog offers Yes and No; only Yes is acted on and the caller
+                            ' still goes on.
+                            Dim reply As DialogResult = MessageBox.Show("Would you like to save the changes in Spread Sheets?", MDIParentForm.ProdTitle, MessageBoxButtons.YesNo, _
                                                                         MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                             If reply = Windows.Forms.DialogResult.Yes Then
                                 ' TmpPanel stays visible while the save runs and is hidden again
                                 ' in the Finally block, on success or failure.
                                 TmpPanel.Visible = True
                                 m_IMDFileInst.WorkSheetInst.SaveSpreadSheetFile()
-                                m_IsWorkbookModified = False
+                                If m_IMDFileInst.WorkSheetInst.LastSaveSucceeded Then m_IsWorkbookModified = False
                             End If
                         End If
 
@@ -403,8 +403,8 @@ Partial Public Class frmMain
         End If
 
         ' Runs after either branch. It re-enables file, report and navigation commands on this
-        ' form and the MDI parent, including EditTemplateToolStripMenuItem, which the author
-        ' branch had just disabled.
+        ' form and the MDI parent; EditTemplateToolStripMenuItem is enabled only outside author
+        ' mode.
         NewToolStripMenuItem.Enabled = True
         OpenToolStripMenuItem.Enabled = True
         SaveAsToolStripMenuItem.Enabled = True
@@ -413,7 +413,7 @@ Partial Public Class frmMain
         NewToolStripButton.Enabled = True
         OpenToolStripButton.Enabled = True
         SampleTestToolStripMenuItem.Enabled = True
-        EditTemplateToolStripMenuItem.Enabled = True
+        EditTemplateToolStripMenuItem.Enabled = Not m_IsAuthorMode
         TreeAutoCollapseToolStripMenuItem.Enabled = True
         ShowHideTreeNodesToolStripMenuItem.Enabled = True
         GenerateReportToolStripMenuItem.Enabled = True
@@ -454,6 +454,7 @@ Partial Public Class frmMain
             m_MTern.Tag = "Report"
             RepInst.ViewPrevReports(frm)
         End If
+        frm.Dispose()
     End Sub
 
     Private Sub SelectAllToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SelectAllToolStripMenuItem.Click, SelectAllContextMenuItem.Click, QSelectAllContextMenuItem.Click
@@ -524,6 +525,7 @@ Partial Public Class frmMain
                     TernTyp.SetTerParaFmt(frm.ParaAlignment, True, True)
                     TernTyp.TerSetParaSpacing2(frm.SpaceBefore, frm.SpaceAfter, frm.SpaceBetween, frm.LineSpacing, True)
                 End If
+                frm.Dispose()
             End If
         End If
 
@@ -899,6 +901,7 @@ Partial Public Class frmMain
             If DlgRes = Windows.Forms.DialogResult.OK Then
                 TernTyp.TerInsertDrawObject(frm.TypeOfObject, -1, -1, -1, -1)
             End If
+            frm.Dispose()
         End If
 
         TernTyp = Nothing
