@@ -401,12 +401,13 @@ Public Class frmNewStyle
     End Sub
 
     ''' <summary>
-    ''' Runs whenever the selected entry changes, including when code sets SelectedIndex. It
+    ''' Runs whenever the selected entry changes, including when code sets SelectedIndex, and after
+    ''' each key in the list, so the space bar toggling the selected entry's box is seen too. It
     ''' enforces the edition limit on Question Text, then reconciles the entry's check box with the
     ''' part's Show flag, rebuilding the preview only when the two differ. Finally it switches the
     ''' right panel back to the preview.
     ''' </summary>
-    Private Sub InsSecCheckedListBox_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles InsSecCheckedListBox.SelectedValueChanged
+    Private Sub InsSecCheckedListBox_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles InsSecCheckedListBox.SelectedValueChanged, InsSecCheckedListBox.KeyUp
         Dim FontSets As clsFontSettings = Nothing
 
         ' A SelectedIndex of -1, which UpdateInsSecCheckedListBox sets briefly, is ignored.
