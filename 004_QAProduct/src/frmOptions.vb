@@ -17,6 +17,7 @@ Public Class frmOptions
     Private m_WorkSheetInst As clsWorkSheet
     Private m_pForm As frmMain
     Private m_MDIParent1Form As MDIParent1
+    Private m_SaveFailed As Boolean
 
 #Region "Property"
 
@@ -103,8 +104,10 @@ Public Class frmOptions
             Exit Sub
         End If
 
-        ' The save handles its own errors, so the dialog closes even when the save failed.
+        ' The save handles its own errors; the dialog stays open when the save failed.
+        m_SaveFailed = False
         Call SaveConDetailsToOptions()
+        If m_SaveFailed Then Exit Sub
 
         Me.Close()
     End Sub
@@ -166,13 +169,14 @@ Public Class frmOptions
             End With
 
             ' The file is saved only after every cell write succeeds. If a write or the save
-            ' throws, the modified flag on the main form is left unchanged.
+            ' fails, the modified flag on the main form is left unchanged.
             m_WorkSheetInst.SaveSpreadSheetFile()
 
             ' Set the flag that file has been modified as False
-            m_pForm.IsWorkbookModified = False
+            If m_WorkSheetInst.LastSaveSucceeded Then m_pForm.IsWorkbookModified = False
 
         Catch ex As Exception
+            m_SaveFailed = True
             MessageBox.Show(ex.Message, "Error in SaveConDetailsToOptions", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         Finally
             ' The Finally releases the lock on every path, so each GetLock is paired with a
