@@ -21,6 +21,11 @@ Public Class frmProfileManager
     Private m_IsFormLoaded As Boolean
 
     ''' <summary>
+    ''' Set on the first activation, so the page reset in the Activated handler runs only once.
+    ''' </summary>
+    Private m_IsFormActivated As Boolean
+
+    ''' <summary>
     ''' Owning main form. Every database call in this form goes through its
     ''' IMDFileInst.DatabaseInst, so it has to be assigned through pForm before the form is shown.
     ''' </summary>
@@ -157,15 +162,18 @@ Public Class frmProfileManager
 
     ''' <summary>
     ''' Runs on every activation, including when the user returns to the dialog from another window.
-    ''' Each time, the view is reset to the Profile page and the TreeView sub-page.
+    ''' Only on the first activation is the view reset to the Profile page and the TreeView sub-page.
     ''' </summary>
     Private Sub frmProfileManager_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Activated
-        ' Selecting page 2 first makes the move to page 0 a real change.
-        ' TabControl1_SelectionChanged then runs and sets the tool-strip button states even when
-        ' page 0 was already showing.
-        Me.TabControl1.SelectedIndex = 2
-        Me.TabControl1.SelectedIndex = 0
-        Me.TabControl2.SelectedIndex = 0
+        If Me.m_IsFormActivated = False Then
+            Me.m_IsFormActivated = True
+            ' Selecting page 2 first makes the move to page 0 a real change.
+            ' TabControl1_SelectionChanged then runs and sets the tool-strip button states even when
+            ' page 0 was already showing.
+            Me.TabControl1.SelectedIndex = 2
+            Me.TabControl1.SelectedIndex = 0
+            Me.TabControl2.SelectedIndex = 0
+        End If
     End Sub
 
     ''' <summary>
@@ -666,7 +674,7 @@ Public Class frmProfileManager
                 Dim Table As DataTable = Me.m_pForm.IMDFileInst.DatabaseInst.ExecuteReader("SELECT * FROM Profile WHERE ProfileID = " & Me.m_SelProfileID)
                 Me.DefaultCheckBox.Checked = CBool(Table.Rows(0)("DefaultProfile"))
                 Me.DefaultCheckBox.Enabled = True
-                Me.profileHiddenCheckBox.Checked = CBool(Table.Rows(0)("Hidden"))
+                Me.profileHiddenCheckBox.Checked = Not IsDBNull(Table.Rows(0)("Hidden")) AndAlso CBool(Table.Rows(0)("Hidden"))
                 ' A default profile cannot be hidden. DefaultCheckBox_Click clears Hidden when a
                 ' profile becomes default, and this line keeps the Hidden box locked for it.
                 Me.profileHiddenCheckBox.Enabled = Not Me.DefaultCheckBox.Checked
