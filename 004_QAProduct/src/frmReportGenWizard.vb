@@ -123,7 +123,6 @@ Public Class frmReportGenWizard
     ''' box checked shows the message and returns before anything is saved.
     ''' </summary>
     Private Sub GenRepButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GenRepButton.Click
-        Me.DialogResult = DialogResult.OK
         If (Me.HDRCheckBox.Checked AndAlso String.IsNullOrEmpty(Trim(Me.HDRTextBox.Text))) Then
             MessageBox.Show("Header text is blank." & vbNewLine & "Please, type for header." _
             , m_MDIParent1Form.ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
@@ -134,6 +133,7 @@ Public Class frmReportGenWizard
             , m_MDIParent1Form.ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
             Exit Sub
         End If
+        Me.DialogResult = DialogResult.OK
         'Save data in MDB
         SaveHDRFTRToINIConfig()
 
