@@ -1396,11 +1396,14 @@ Public Class frmReportGenWizard2
   End Sub
 
   ''' <summary>
-  ''' Keeps only the first style tab and selects it. The summary then shows Default; m_SelStyleInfo
-  ''' itself is not changed here.
+  ''' Keeps only the first style tab and selects it. The summary then shows Default, and
+  ''' m_SelStyleInfo and the style file path are set to the default choice.
   ''' </summary>
   Private Sub DefaultRadioButton_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DefaultRadioButton.CheckedChanged
     If DefaultRadioButton.Checked Then
+      m_SelStyleInfo.StyleTabTitle = "Default"
+      m_SelStyleInfo.StyleName = "Default"
+      m_SelStyleFilePath = String.Empty
 
       TabControl2.TabPages(0).Selected = True
       While TabControl2.TabPages.Count > 1
