@@ -209,7 +209,7 @@ Partial Class frmVerifyTemplAccKey
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.CancelButton = Me.CancelButton
+        MyBase.CancelButton = Me.CancelButton
         Me.ClientSize = New System.Drawing.Size(354, 145)
         Me.Controls.Add(Me.ToolStripContainer1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
