@@ -381,6 +381,28 @@ Public Class ConsultantNavigatorJobTests
     End Sub
 
     <Fact>
+    Public Sub ResourceManagerRefusesAFolderBesideTheInstallFolder()
+        Dim writer As frmMain = PlanWriter()
+        ' A folder next to the install folder, its name beginning with the install folder's name.
+        Dim beside As String = Application.StartupPath & " Backup"
+        Directory.CreateDirectory(beside)
+        m_Created.Add(beside)
+
+        Assert.Equal({"Consultant Navigator: Invalid Resource Folder!"},
+                     Run(AddressOf writer.ResourceManagerAdminToolStripMenuItem.PerformClick,
+                         DialogDriver.ClickLater("addButton"),
+                         Sub(f) f.BeginInvoke(New MethodInvoker(Sub()
+                                                                    DialogDriver.Find(Of Button)(f, "browseButton").PerformClick()
+                                                                    f.Close()
+                                                                    CloseLater(Of ResourceManagerForm)()
+                                                                End Sub)),
+                         Sub(f)
+                             Application.OpenForms.OfType(Of AddResourceForm)().Single().FolderBrowserDialog1.SelectedPath = beside
+                             ButtonCalled("OK")(f)
+                         End Sub))
+    End Sub
+
+    <Fact>
     Public Sub PriceManagerSellsAProfileInANewSaleItem()
         Dim writer As frmMain = PlanWriter()
 
@@ -399,6 +421,29 @@ Public Class ConsultantNavigatorJobTests
         Dim sold As DataTable = m_Plan.ExecuteReader("SELECT SaleItems.SaleItemID, PriceGroups.PriceGroupName, PriceGroups.Price FROM (SaleItems INNER JOIN PriceGroups ON SaleItems.PriceGroupID = PriceGroups.PriceGroupID) WHERE SaleItemName = 'Succession Pack'")
         Assert.Equal({"C", "150"}, {CStr(sold.Rows(0)(1)), CStr(sold.Rows(0)(2))})
         Assert.Equal({sold.Rows(0)(0)}, Column("SELECT SaleItemID FROM Profile WHERE ProfileID = 2"))
+    End Sub
+
+    <Fact>
+    Public Sub PriceManagerRefusesAFractionalPrice()
+        Dim writer As frmMain = PlanWriter()
+
+        Assert.Equal({"Consultant Navigator: The price must be a whole number of zero or more."},
+                     Run(AddressOf writer.PriceManagerAdminToolStripMenuItem.PerformClick,
+                         DialogDriver.ClickLater("addNewButton"),
+                         Sub(f)
+                             Dim modules As TreeControl = DialogDriver.Find(Of TreeControl)(f, "TreeControl1")
+                             modules.Nodes.Cast(Of Node)().Single(Function(n) n.Text = "Succession Planning").Checked = True
+                             DialogDriver.Find(Of Button)(f, "nextButton").PerformClick()
+                             DialogDriver.Find(Of TextBox)(f, "TextBox1").Text = "Succession Pack"
+                             DialogDriver.Find(Of TextBox)(f, "TextBox2").Text = "12.5"
+                             f.BeginInvoke(New MethodInvoker(Sub()
+                                                                 DialogDriver.Find(Of Button)(f, "nextButton").PerformClick()
+                                                                 f.Close()
+                                                                 CloseLater(Of PriceManagerForm)()
+                                                             End Sub))
+                         End Sub))
+
+        Assert.Empty(m_Plan.ExecuteReader("SELECT * FROM SaleItems WHERE SaleItemName = 'Succession Pack'").Rows)
     End Sub
 
     <Fact>
