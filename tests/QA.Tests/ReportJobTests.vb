@@ -186,6 +186,24 @@ Public Class ReportJobTests
     End Sub
 
     <Fact>
+    Public Sub HeaderFooterWizardOpensAProfileWhoseFooterWasCopiedWithoutText()
+        ' The footer is off with no text when the plan's profile gets its copy of the rows.
+        Plan().ExecuteNonQuery("UPDATE HDRFTRPgNum SET InsChecked = 0, InsText = '' WHERE ID = 2")
+        Plan().ExecuteNonQuery("CREATE TABLE [Profile] (ProfileID INTEGER NOT NULL PRIMARY KEY, ProfileName TEXT(50), ProfileOrder INTEGER, DefaultProfile BIT)")
+        Plan().ExecuteNonQuery("INSERT INTO Profile VALUES (1, 'Auditors', 1, 1)")
+        Plan().ExecuteNonQuery("CREATE TABLE [MasterRTFContentInst] (FileID INTEGER NOT NULL, FileOrder INTEGER, Included BIT, Hidden INTEGER, ProfileID INTEGER NOT NULL, PRIMARY KEY (FileID, ProfileID))")
+        m_Main.IMDFileInst.SelProfileID = 1
+        Dim loaded As New List(Of String)
+        ClickWith(m_Main.HeaderFooterToolStripMenuItem, Wizard(Sub(wiz)
+                                                                   loaded.AddRange({wiz.HDRTextBox.Text, wiz.FTRTextBox.Text, wiz.PgNumCheckBox.Checked.ToString()})
+                                                                   ' The copy is checked; a checked footer needs text.
+                                                                   wiz.FTRCheckBox.Checked = False
+                                                               End Sub))
+        Assert.Empty(m_Messages)
+        Assert.Equal({"Information Memorandum Prepared For:", "", "True"}, loaded)
+    End Sub
+
+    <Fact>
     Public Sub HeaderWizardKeepsItselfOpenWhenTheHeaderIsOnButBlank()
         Dim wizardStillOpen As Boolean
         ClickWith(m_Main.HeaderFooterToolStripMenuItem, Wizard(Sub(wiz) wiz.HDRTextBox.Text = "   "),
