@@ -180,6 +180,24 @@ Public Class AuthoringJobTests
     End Sub
 
     <Fact>
+    Public Sub UpGivesAQuestionHiddenFromTheTreeAnOrderAfterTheShownOnes()
+        EnterAuthorMode()
+        m_Main.TreeControl1.SelectedNode = TreeNode("Company Overview")
+        m_Main.NewQuestionToolStripMenuItem.PerformClick()
+        ' Background is hidden, so the group shows Products and Services and the new question.
+        m_Plan.DatabaseInst.ExecuteNonQuery("UPDATE TreeNodes SET Hidden = 1 WHERE NodeID = 3")
+        m_Main.RefreshTreeView()
+        Dim group As Node = TreeNode("Company Overview")
+        Dim added As Node = group.Nodes(group.Nodes.Count - 1)
+        Dim addedID As Integer = CType(added.Tag, clsTreeView.TNodeInfo).NodeID
+
+        m_Main.TreeControl1.SelectedNode = added
+        m_Main.UpToolStripMenuItem.PerformClick()
+
+        Assert.Equal({1, 2, 3}, {addedID, 4, 3}.Select(Function(id) CInt(TreeNodeRow(id)("NodeOrder"))))
+    End Sub
+
+    <Fact>
     Public Sub SampleTextAllowedForATickedQuestionOnly()
         EnterAuthorMode()
         Using driver As New DialogDriver(Sub(f)
@@ -221,6 +239,24 @@ Public Class AuthoringJobTests
         Assert.Equal("Group", group("NodeType"))
         Assert.Equal(Of Object)(0, group("PNodeID"))
         Assert.Equal(Of Object)(5, group("NodeOrder"))
+    End Sub
+
+    <Fact>
+    Public Sub NewGroupFromTreeViewAdministrationReachesTheProfileWhenOKComesAtOnce()
+        ' The plan on its one profile, whose copy of the tree the Profile Manager made.
+        m_Plan.DatabaseInst.ExecuteNonQuery("CREATE TABLE [Profile] (ProfileID INTEGER NOT NULL PRIMARY KEY, ProfileName TEXT(50), ProfileOrder INTEGER, DefaultProfile BIT)")
+        m_Plan.DatabaseInst.ExecuteNonQuery("INSERT INTO Profile VALUES (1, 'Auditors', 1, 1)")
+        m_Plan.DatabaseInst.ExecuteNonQuery("CREATE TABLE [TreeNodesInst] (NodeID INTEGER NOT NULL, NodeOrder INTEGER, Hidden INTEGER, ProfileID INTEGER NOT NULL, PRIMARY KEY (NodeID, ProfileID))")
+        m_Plan.DatabaseInst.ExecuteNonQuery("INSERT INTO TreeNodesInst SELECT NodeID, NodeOrder, Hidden, 1 FROM TreeNodes")
+        m_Plan.SelProfileID = 1
+        EnterAuthorMode()
+        Using driver As New DialogDriver(Sub(f)
+                                             DialogDriver.Click("btnAdd")(f)
+                                             DialogDriver.Click("btnOK")(f)
+                                         End Sub)
+            RunUntilAnswered(driver, AddressOf m_Main.TreeViewAdminToolStripMenuItem.PerformClick)
+        End Using
+        Assert.Equal(1, m_Plan.DatabaseInst.ExecuteReader("SELECT * FROM TreeNodesInst WHERE NodeID = 10 AND ProfileID = 1").Rows.Count)
     End Sub
 
     <Fact>
