@@ -268,6 +268,20 @@ Public Class PlanFileJobTests
     End Sub
 
     <Fact>
+    Public Sub SavedWorksheetIsStoredInThePlanAsTheWorkbookFileByteForByte()
+        Dim plan As String = OpenedPlan("Plan.qaf")
+        Dim main As frmMain = WritingIn("Budget", "")
+        main.WorkbookView1.ActiveWorksheet.Cells("B2").Value = 1200
+        main.IsWorkbookModified = True
+
+        main.SaveToolStripMenuItem.PerformClick()
+
+        Dim xlsPath As String = Nothing
+        Assert.True(New clsDatabase(plan, "", "").ReadXLSFromAccessAsBLOB(xlsPath, Nothing))
+        Assert.Equal(File.ReadAllBytes(main.IMDFileInst.WorkSheetInst.SpreadsheetFilePath), File.ReadAllBytes(xlsPath))
+    End Sub
+
+    <Fact>
     Public Sub EachViewShowsTheMenusAndToolbarItMergesAndCloseAllLeavesTheEmptyShell()
         OpenedPlan("Plan.qaf")
         Dim main As frmMain = WritingIn("Background", "")
