@@ -392,6 +392,19 @@ Public Class NavigationJobTests
     End Sub
 
     <Fact>
+    Public Sub PlanWriterSplitLowerThanItsBottomPaneStaysUsable()
+        Dim writer As frmMain = OpenPlanWriter()
+
+        ' As when the window is made very low: the split area is less than 40 pixels high.
+        writer.SplitContainer1.Height = 30
+        Pump()
+        writer.SplitContainer1.Height = 500
+        Pump()
+
+        Assert.Empty(m_Unexpected)
+    End Sub
+
+    <Fact>
     Public Sub ModuleViewerListsTheModulesResourcesAndOpensTheFirstPage()
         Dim moduleDir As String = Path.Combine(Application.StartupPath, "TraRes", "Module1")
         Dim added As String() = {Path.Combine(moduleDir, "Intro.htm"), Path.Combine(moduleDir, "readme.txt"), Path.Combine(moduleDir, "Lessons", "Lesson 1.wmv"), Path.Combine(moduleDir, "Intro_files", "style.htm")}
