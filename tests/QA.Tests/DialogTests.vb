@@ -225,6 +225,31 @@ Public Class DialogTests
     End Sub
 
     <Fact>
+    Public Sub PlanStyleSavesThePartTickedOnItsSelectedEntry()
+        ' A style whose Section part is not shown.
+        Dim styleFile As String = Path.Combine(m_Folder, "Normal.sty")
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Styles_Fly", "Plain", "Normal.sty"), styleFile)
+        Dim parent As New MDIParent1("NPSettings_QA.ini")
+        Using driver As New DialogDriver(Sub(f) DialogDriver.AllControls(f).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Yes").PerformClick()),
+              dlg As New frmNewStyle
+            dlg.MDIParent1Form = parent
+            dlg.StyleFilePath = styleFile
+            dlg.Show()
+            ' The space bar ticks the box of Section, the entry selected on opening.
+            Dim parts As CheckedListBox = DialogDriver.Find(Of CheckedListBox)(dlg, "InsSecCheckedListBox")
+            parts.Focus()
+            DialogDriver.SendMessageTo(parts, &H100, wParam:=Keys.Space)
+            DialogDriver.SendMessageTo(parts, &H102, wParam:=AscW(" "c))
+            DialogDriver.SendMessageTo(parts, &H101, wParam:=Keys.Space)
+            Application.DoEvents()
+            Assert.True(parts.GetItemChecked(0))
+            RunUntilAnswered(driver, Sub() DialogDriver.Find(Of Button)(dlg, "SaveButton").PerformClick())
+        End Using
+        parent.Dispose()
+        Assert.Equal("True", New PiracyDotNET.INIAccess().INIRead(styleFile, "Section", "Show", ""))
+    End Sub
+
+    <Fact>
     Public Sub PreviousReportsSortBySizeAsNumbersAndClickingAgainReverses()
         Dim reportDir As String = Path.Combine(Application.StartupPath, "TempGenReport")
         Directory.CreateDirectory(reportDir)
