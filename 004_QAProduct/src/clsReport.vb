@@ -477,6 +477,11 @@ Public Class clsReport
             m_Timer1.Enabled = True
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error in GenerateTocHTML2", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+        Finally
+            If HSW IsNot Nothing Then
+                HSW.Close()
+                HSW = Nothing
+            End If
         End Try
 
 
@@ -1254,7 +1259,7 @@ Public Class clsReport
             Else
                 Header.Show = HTRFTRShow.No
             End If
-            Header.Text = CStr(DR.Item("InsText"))
+            Header.Text = DR.Item("InsText").ToString
             ' IsNewPiracy selects which object reports the product edition; the name lookups are
             ' the same in both branches.
             If IsNewPiracy Then
@@ -1335,7 +1340,7 @@ Public Class clsReport
             Else
                 Footer.Show = HTRFTRShow.No
             End If
-            Footer.Text = CStr(DR.Item("InsText"))
+            Footer.Text = DR.Item("InsText").ToString
             If IsNewPiracy Then
                 If m_MDIParent1Form.ActivationInst.MyProdInfo.CurProdEdition = clsActivation.ProductEdition.Consultant Or m_MDIParent1Form.ActivationInst.MyProdInfo.CurProdEdition = clsActivation.ProductEdition.ConsultantAuthor Then
                     Select Case CInt(DR.Item("CompanyFormat"))

@@ -43,9 +43,9 @@ Partial Public Class frmMain
                 If m_IsWorkbookModified Then
                     TmpPanel.Visible = True
                     m_IMDFileInst.WorkSheetInst.SaveSpreadSheetFile()
-                    ' The flag is cleared only after SaveSpreadSheetFile returns. If the save
-                    ' throws, the flag stays set and the workbook still counts as modified.
-                    m_IsWorkbookModified = False
+                    ' The flag is cleared only when SaveSpreadSheetFile stored the workbook. If the
+                    ' save fails, the flag stays set and the workbook still counts as modified.
+                    If m_IMDFileInst.WorkSheetInst.LastSaveSucceeded Then m_IsWorkbookModified = False
                 End If
             ElseIf m_TreeNodeInfo.NodeType.ToUpper = "RTF" Then
                 If APanel.Controls.Count > 0 Then
@@ -108,7 +108,7 @@ Partial Public Class frmMain
                             Result = MessageBox.Show("Would you like to save the changes in Spread Sheets?", MDIParentForm.ProdTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                             If Result = DialogResult.Yes Then
                                 m_IMDFileInst.WorkSheetInst.SaveSpreadSheetFile()
-                                m_IsWorkbookModified = False
+                                If m_IMDFileInst.WorkSheetInst.LastSaveSucceeded Then m_IsWorkbookModified = False
                             End If
                         End If
                     ElseIf m_TreeNodeInfo.NodeType.ToUpper = "RTF" Then
@@ -247,8 +247,9 @@ Partial Public Class frmMain
                     End If
                     MessageBox.Show("Operation is not valid on locked cells.", MDIParentForm.ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message, "Error in PasteToolStripMenuItem_Click", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                 Finally
-                    ' Exceptions in the paste are caught without any message. Only the lock
+                    ' Exceptions in the paste are shown in a message. The lock
                     ' release here always happens.
                     WorkbookView1.ReleaseLock()
                 End Try
@@ -418,6 +419,7 @@ Partial Public Class frmMain
         If ImportXLSToMDB.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             Me.MDIParentForm.OpenSavedAsTemplateFile(m_IMDFileInst.IMDFilePath)
         End If
+        ImportXLSToMDB.Dispose()
         ImportXLSToMDB = Nothing
     End Sub
 
@@ -502,7 +504,7 @@ Partial Public Class frmMain
                         Result = MessageBox.Show("Would you like to save the changes in Spread Sheets before manual generation?", MDIParentForm.ProdTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                         If Result = DialogResult.Yes Then
                             m_IMDFileInst.WorkSheetInst.SaveSpreadSheetFile()
-                            m_IsWorkbookModified = False
+                            If m_IMDFileInst.WorkSheetInst.LastSaveSucceeded Then m_IsWorkbookModified = False
                         End If
                     End If
                 ElseIf m_TreeNodeInfo.NodeType.ToUpper = "RTF" Then
