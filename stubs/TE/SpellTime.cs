@@ -114,9 +114,9 @@ namespace SubSystems.ST
         }
 
         // reloads the user dictionary from its file (or from the one named)
-        public void StResetUserDict(string a, string b)
+        public void StResetUserDict(string userDictFile, string notKept)
         {
-            LoadUserWords(string.IsNullOrEmpty(a) ? userPath : tc.MapPath(a));
+            LoadUserWords(string.IsNullOrEmpty(userDictFile) ? userPath : tc.MapPath(userDictFile));
         }
 
         // the editor's own spell check: each wrong word is selected and offered for change
