@@ -700,10 +700,10 @@ CleanupAndExit:
     ''' Reopens the new/open dialog on the tab the assumption form asks for.
     ''' </summary>
     Private Sub AssumptionForm_LaunchOpenNewForm(ByVal InitTabPageIndex As Integer) Handles AssumptionForm.LaunchOpenNewForm
-        ShowNewOpenPlan(InitTabPageIndex) 'this is to enable the user to recreate the plan (WP00122)
+        ShowNewOpenPlan(InitTabPageIndex) 'this is to enable the user to recreate the plan
     End Sub
 
-    'WP00082: define resize event for the form panel
+    'define resize event for the form panel
     Private Sub TmpMainPanel_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TmpMainPanel.Resize
         ' Centres the progress panel and the picture on the panel. Under Option Strict Off the
         ' Double from / is converted to Integer with banker's rounding: a width of 801 with a

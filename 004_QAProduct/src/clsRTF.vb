@@ -872,7 +872,7 @@ Public Class clsRTF
     End Function
 
     Private Sub SplitRTFToLayers(ByVal TempRTFFilePath As String, Optional ByVal IsFromDefaultRTFCon As Boolean = False)
-        'Start Split the ms word document with multiple level single level (PBI: RTS: NPRD: 37)
+        'Start Split the ms word document with multiple level single level
         Dim TotalPages As Integer
         Dim CurrFields As tc.StrTerField
         Dim ActLineNum As Integer
@@ -927,7 +927,7 @@ Public Class clsRTF
             m_ParentForm.MTern.SetTerCursorPos(0, 0, True)
             m_ParentForm.MTern.TerSetModify(False)
         End If
-        'End of Splitting the ms word document with multiple level into single level (PBI: RTS: NPRD: 37)
+        'End of Splitting the ms word document with multiple level into single level
     End Sub
 
     ''' <summary>
