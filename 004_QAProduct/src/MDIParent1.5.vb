@@ -220,7 +220,7 @@ Partial Public Class MDIParent1
             End If
             ' Empty slots and paths that no longer exist on disk are skipped, so the list box
             ' holds between 0 and 5 valid paths, in their original order.
-            For i As Integer = 1 To 5
+            For i As Integer = 1 To TotalNoOfRecentFiles
                 szRecentFile = INIAcc.INIRead(Decrypted_FileDir & "\" & rndSettingsFileName & ".ini", "Recent Files", "File " & i.ToString, "")
                 If String.IsNullOrEmpty(szRecentFile) = False Then
                     If System.IO.File.Exists(szRecentFile) = True Then
@@ -231,7 +231,7 @@ Partial Public Class MDIParent1
             ' Example: File 1 exists, File 2 is missing and File 3 exists. They are written back
             ' as File 1 = old 1, File 2 = old 3, and Files 3 to 5 empty. Every slot is rewritten,
             ' so old entries never remain past the end of the list.
-            For i As Integer = 1 To 5
+            For i As Integer = 1 To TotalNoOfRecentFiles
                 If i <= RecentFilesListBox.Items.Count Then
                     szRecentFile = RecentFilesListBox.Items.Item(i - 1)
                 Else

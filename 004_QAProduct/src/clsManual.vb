@@ -829,8 +829,8 @@ Public Class clsManual
                         ' A ForeColor equal to &H80000012 is not converted; the color is built
                         ' from 0 instead. A BackColor equal to &H80000005 leaves the background
                         ' unset.
-                        If Sets.ForeColor = &H80000012 Then
-                            Tern1.SetTerColor(Color.FromArgb(GetRGB(0, 1), GetRGB(0, 2), GetRGB(0, 3)), True)
+                        If Sets.ForeColor = vbButtonText Then
+                            Tern1.SetTerColor(Color.FromArgb(GetRGB(vbBlack, 1), GetRGB(vbBlack, 2), GetRGB(vbBlack, 3)), True)
                         Else
                             Tern1.SetTerColor(Color.FromArgb(GetRGB(Sets.ForeColor, 1), GetRGB(Sets.ForeColor, 2), GetRGB(Sets.ForeColor, 3)), True)
                         End If
@@ -869,8 +869,8 @@ Public Class clsManual
                     m_MainForm.TempTern.SetTerPointSize(Sets.SIZE, True)
                     m_MainForm.TempTern.SetTerCharStyle(r, True)
 
-                    If Sets.ForeColor = &H80000012 Then
-                        m_MainForm.TempTern.SetTerColor(Color.FromArgb(GetRGB(0, 1), GetRGB(0, 2), GetRGB(0, 3)), True)
+                    If Sets.ForeColor = vbButtonText Then
+                        m_MainForm.TempTern.SetTerColor(Color.FromArgb(GetRGB(vbBlack, 1), GetRGB(vbBlack, 2), GetRGB(vbBlack, 3)), True)
                     Else
                         m_MainForm.TempTern.SetTerColor(Color.FromArgb(GetRGB(Sets.ForeColor, 1), GetRGB(Sets.ForeColor, 2), GetRGB(Sets.ForeColor, 3)), True)
                     End If
@@ -1015,8 +1015,8 @@ Public Class clsManual
         Tern1.SetTerPointSize(PlanSet.TOC.SIZE, True)
         Tern1.SetTerCharStyle(lb, True)
 
-        If PlanSet.TOC.ForeColor = &H80000012 Then
-            Tern1.SetTerColor(Color.FromArgb(GetRGB(0, 1), GetRGB(0, 2), GetRGB(0, 3)), True)
+        If PlanSet.TOC.ForeColor = vbButtonText Then
+            Tern1.SetTerColor(Color.FromArgb(GetRGB(vbBlack, 1), GetRGB(vbBlack, 2), GetRGB(vbBlack, 3)), True)
         Else
             Tern1.SetTerColor(Color.FromArgb(GetRGB(PlanSet.TOC.ForeColor, 1), GetRGB(PlanSet.TOC.ForeColor, 2), GetRGB(PlanSet.TOC.ForeColor, 3)), True)
         End If
@@ -1574,8 +1574,8 @@ Public Class clsManual
 
             ' Though named bgcolor, this holds the text color for the menu body. The font size is
             ' written as TOC.SIZE in px.
-            If PlanSet.TOC.ForeColor = &H80000012 Then  '&H80000012 in ArgbColor
-                bgcolor = Color.FromArgb(GetRGB(0, 1), GetRGB(0, 2), GetRGB(0, 3))
+            If PlanSet.TOC.ForeColor = vbButtonText Then  '&H80000012 in ArgbColor
+                bgcolor = Color.FromArgb(GetRGB(vbBlack, 1), GetRGB(vbBlack, 2), GetRGB(vbBlack, 3))
             Else
                 bgcolor = Color.FromArgb(GetRGB(PlanSet.TOC.ForeColor, 1), GetRGB(PlanSet.TOC.ForeColor, 2), GetRGB(PlanSet.TOC.ForeColor, 3))
             End If

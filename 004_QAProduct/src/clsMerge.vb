@@ -469,7 +469,7 @@ Public Class clsMerge
                     If SearchIndex > -1 Then
                         ' The span from SearchIndex to SearchIndex + key length - 1 covers exactly
                         ' the placeholder's characters, so the picture goes where the GUID was.
-                        Tern1.TerSearchReplace2(String.Empty, String.Empty, 4, SearchIndex, SearchIndex + ChartKey.Length - 1)
+                        Tern1.TerSearchReplace2(String.Empty, String.Empty, TerConst.TER_REPL_REPLACE, SearchIndex, SearchIndex + ChartKey.Length - 1)
                         DictValue = ChartCol(ChartKey)
                         ' SheetName is the text before the first "!", and ChartName is the text
                         ' after the first "]" with the sheet name removed and trimmed;
@@ -523,7 +523,7 @@ Public Class clsMerge
             For Each ChartKey In ChartCol.Keys
                 SearchIndex = Tern1.TerSearchReplace2(ChartKey, "", 35, SearchIndex, 0)
                 If SearchIndex > -1 Then
-                    Tern1.TerSearchReplace2(String.Empty, String.Empty, 4, SearchIndex, SearchIndex + ChartKey.Length - 1)
+                    Tern1.TerSearchReplace2(String.Empty, String.Empty, TerConst.TER_REPL_REPLACE, SearchIndex, SearchIndex + ChartKey.Length - 1)
                     DictValue = ChartCol(ChartKey)
                     SheetName = Microsoft.VisualBasic.Left(DictValue, InStr(DictValue, "!") - 1)
                     ChartName = Microsoft.VisualBasic.Right(DictValue, Len(DictValue) - InStr(DictValue, "]"))
@@ -562,7 +562,7 @@ Public Class clsMerge
             For Each ChartKey In ChartCol.Keys
                 SearchIndex = Tern1.TerSearchReplace2(ChartKey, "", 35, SearchIndex, 0)
                 If SearchIndex > -1 Then
-                    Tern1.TerSearchReplace2(String.Empty, String.Empty, 4, SearchIndex, SearchIndex + ChartKey.Length - 1)
+                    Tern1.TerSearchReplace2(String.Empty, String.Empty, TerConst.TER_REPL_REPLACE, SearchIndex, SearchIndex + ChartKey.Length - 1)
                     DictValue = ChartCol(ChartKey)
                     SheetName = Microsoft.VisualBasic.Left(DictValue, InStr(DictValue, "!") - 1)
                     ChartName = Microsoft.VisualBasic.Right(DictValue, Len(DictValue) - InStr(DictValue, "]"))
@@ -603,7 +603,7 @@ Public Class clsMerge
             For Each DictKey In RTFCol.Keys
                 SearchIndex = Tern1.TerSearchReplace2(DictKey, "", 35, SearchIndex, 0)
                 If SearchIndex > -1 Then
-                    Tern1.TerSearchReplace2(String.Empty, NoGuid, 4, SearchIndex, SearchIndex + DictKey.Length - 1)
+                    Tern1.TerSearchReplace2(String.Empty, NoGuid, TerConst.TER_REPL_REPLACE, SearchIndex, SearchIndex + DictKey.Length - 1)
                     DictValue = RTFCol.Item(DictKey)
                     ' Single quotes are doubled so the name fits in the SQL literal; O'Brien
                     ' becomes O''Brien.
@@ -705,9 +705,7 @@ Public Class clsMerge
     ''' </summary>
     Private Function CountOccurencies(ByVal source As String, _
                          ByVal search As String) As Integer
-        Dim total As Integer
-        total = Len(Replace(source, search, search & "*")) - Len(source)
-        Return total
+        Return Len(Replace(source, search, search & "*")) - Len(source)
     End Function
 
     ''' <summary>

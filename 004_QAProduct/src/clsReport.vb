@@ -630,9 +630,9 @@ Public Class clsReport
 
             ' GetRGB is called with 1, 2 and 3 to give the three arguments of Color.FromArgb. For
             ' the prevailing-black value, it reads them from 0.
-            If Sets.ForeColor = -2147483630 Then
+            If Sets.ForeColor = vbButtonText Then
                 'This indicates prevailing black color.
-                m_ParentForm.MTern.SetTerColor(Color.FromArgb(GetRGB(0, 1), GetRGB(0, 2), GetRGB(0, 3)), True)
+                m_ParentForm.MTern.SetTerColor(Color.FromArgb(GetRGB(vbBlack, 1), GetRGB(vbBlack, 2), GetRGB(vbBlack, 3)), True)
             Else
                 m_ParentForm.MTern.SetTerColor(Color.FromArgb(GetRGB(Sets.ForeColor, 1), GetRGB(Sets.ForeColor, 2), GetRGB(Sets.ForeColor, 3)), True)
             End If
@@ -689,9 +689,9 @@ Public Class clsReport
                 m_ParentForm.MTern.SetTerCharStyle(CharAttributes, True, True)
 
 
-                If PlanHDSet.TOC.ForeColor = -2147483630 Then
+                If PlanHDSet.TOC.ForeColor = vbButtonText Then
                     'This indicates prevailing black color.
-                    m_ParentForm.MTern.SetTerColor(Color.FromArgb(GetRGB(0, 1), GetRGB(0, 2), GetRGB(0, 3)), True)
+                    m_ParentForm.MTern.SetTerColor(Color.FromArgb(GetRGB(vbBlack, 1), GetRGB(vbBlack, 2), GetRGB(vbBlack, 3)), True)
                 Else
                     m_ParentForm.MTern.SetTerColor(Color.FromArgb(GetRGB(PlanHDSet.TOC.ForeColor, 1), _
                                GetRGB(PlanHDSet.TOC.ForeColor, 2), _
@@ -963,8 +963,8 @@ Public Class clsReport
             m_ParentForm.MTern.SetTerCharStyle(CharAttributes, True, True)
 
 
-            If PlanHDSet.TOC_Heading.ForeColor = -2147483630 Then
-                m_ParentForm.MTern.SetTerColor(Color.FromArgb(GetRGB(0, 1), GetRGB(0, 2), GetRGB(0, 3)), True)
+            If PlanHDSet.TOC_Heading.ForeColor = vbButtonText Then
+                m_ParentForm.MTern.SetTerColor(Color.FromArgb(GetRGB(vbBlack, 1), GetRGB(vbBlack, 2), GetRGB(vbBlack, 3)), True)
                 'This indicates prevailing black color.
             Else
                 m_ParentForm.MTern.SetTerColor(Color.FromArgb(GetRGB(PlanHDSet.TOC_Heading.ForeColor, 1), _

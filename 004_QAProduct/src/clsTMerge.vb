@@ -233,7 +233,7 @@ Public Class clsTMerge
                 If searchResult > -1 Then
                     ' Replaces the span from the hit through its last character (hit + key length
                     ' - 1) with the empty Placeholder, which deletes the GUID text.
-                    toc.TerSearchReplace2("", Placeholder, 4, searchResult, searchResult + Key.Length - 1)
+                    toc.TerSearchReplace2("", Placeholder, TerConst.TER_REPL_REPLACE, searchResult, searchResult + Key.Length - 1)
                     ChartName = ChartCol.Item(Key)
                     ' Every stored chart field contains a "!", because toc_MergeData passes only
                     ' such names on. Example: "Data![Book1.xls]Data Chart 1" gives sheet "Data".
@@ -269,7 +269,7 @@ Public Class clsTMerge
             For Each Key In ChartCol.Keys
                 searchResult = toc.TerSearchReplace2(Key, "", 35, searchResult, 0)
                 If searchResult > -1 Then
-                    toc.TerSearchReplace2("", Placeholder, 4, searchResult, searchResult + Key.Length - 1)
+                    toc.TerSearchReplace2("", Placeholder, TerConst.TER_REPL_REPLACE, searchResult, searchResult + Key.Length - 1)
                     ChartName = ChartCol.Item(Key)
                     WorkSheetName = Left(ChartName, InStr(ChartName, "!") - 1)
                     ChartName = Right(ChartName, Len(ChartName) - InStr(ChartName, "]"))

@@ -245,7 +245,7 @@ Public Class clsSpellChecker
                 ' Surrounding spaces are trimmed first, so a box holding only spaces counts as
                 ' empty and nothing is replaced.
                 If (Not String.IsNullOrEmpty(wp)) Then
-                    m_MainForm.MTern.TerSearchReplace2(String.Empty, wp, 4, m_StartPos, m_StartPos + m_CurWord.Length - 1)
+                    m_MainForm.MTern.TerSearchReplace2(String.Empty, wp, TerConst.TER_REPL_REPLACE, m_StartPos, m_StartPos + m_CurWord.Length - 1)
                     m_CurIndex = m_CurIndex + wp.Length - m_CurWord.Length
                     m_MainForm.MTern.TerGetLine(m_LineNo, m_LineText, Nothing)
                     IterateWordsInLine()
@@ -261,7 +261,7 @@ Public Class clsSpellChecker
                         m_ChangeAllCol.Add(m_CurWord, wp)
                     End If
 
-                    m_MainForm.MTern.TerSearchReplace2(String.Empty, wp, 4, m_StartPos, m_StartPos + m_CurWord.Length - 1)
+                    m_MainForm.MTern.TerSearchReplace2(String.Empty, wp, TerConst.TER_REPL_REPLACE, m_StartPos, m_StartPos + m_CurWord.Length - 1)
                     m_CurIndex = m_CurIndex + wp.Length - m_CurWord.Length
                     m_MainForm.MTern.TerGetLine(m_LineNo, m_LineText, Nothing)
                     IterateWordsInLine()

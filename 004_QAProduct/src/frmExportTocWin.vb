@@ -1,11 +1,11 @@
 ''' <summary>
 ''' Asks for the format of an export of the generated report. The caller sets pForm, shows the
-''' dialog and, after OK, reads ExpFileType: 1 = RTF, 2 = HTML, 3 = PDF.
+''' dialog and, after OK, reads ExpFileType, an ExportFileSelection value.
 ''' </summary>
 Public Class frmExportTocWin
 
     Private m_pForm As frmMain
-    Private m_ExpFileType As Integer = 1
+    Private m_ExpFileType As Integer = ExportFileSelection.RTF
 
     Public WriteOnly Property pForm() As frmMain
         Set(ByVal value As frmMain)
@@ -25,11 +25,11 @@ Public Class frmExportTocWin
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         If RTFRadioButton.Checked Then
-            m_ExpFileType = 1
+            m_ExpFileType = ExportFileSelection.RTF
         ElseIf HTMLRadioButton.Checked Then
-            m_ExpFileType = 2
+            m_ExpFileType = ExportFileSelection.HTML
         Else
-            m_ExpFileType = 3
+            m_ExpFileType = ExportFileSelection.PDF
         End If
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()

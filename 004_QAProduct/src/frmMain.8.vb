@@ -84,7 +84,7 @@ Partial Public Class frmMain
                 SaveFileDialog1.Title = "Export Plan..."
                 SaveFileDialog1.InitialDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments
                 Select Case ExportOption.ExpFileType
-                    Case 1
+                    Case ExportFileSelection.RTF
                         '07-12-2010
                         If APanel.Controls.Count > 0 Then
                             APanelCtrl = CType(APanel.Controls.Item(0), Control)
@@ -94,7 +94,7 @@ Partial Public Class frmMain
                         End If
                         '07-12-2010
                         SaveFileDialog1.Filter = "RTF files (*.rtf)|*.rtf|All files (*.*)|*.*"
-                    Case 2
+                    Case ExportFileSelection.HTML
                         '07/13/2013
                         If Me.UsingMasterRTFToolStripMenuItem.CheckState = CheckState.Checked Then
                             If Me.FolderBrowserDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
@@ -109,14 +109,14 @@ Partial Public Class frmMain
                             m_MTern.TerSetOutputFormat(4)
                             SaveFileDialog1.Filter = "HTML files (*.htm)|*.html;*.htm|All files (*.*)|*.*"
                         End If
-                    Case 3
+                    Case ExportFileSelection.PDF
                         SaveFileDialog1.Filter = "PDF files (*.pdf)|*.pdf|All files (*.*)|*.*"
                 End Select
                 ' Each branch checks again that the report editor is loaded, because the panel
                 ' content is read again here and not carried over from the first Select.
                 If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
                     Select Case ExportOption.ExpFileType
-                        Case 1
+                        Case ExportFileSelection.RTF
                             If APanel.Controls.Count > 0 Then
                                 APanelCtrl = CType(APanel.Controls.Item(0), Control)
                                 If APanelCtrl.Tag = "Report" Then
@@ -131,7 +131,7 @@ Partial Public Class frmMain
                             End If
                         ' Same save call as the RTF case; the file comes out as HTML only because
                         ' the output format was switched before the dialog.
-                        Case 2
+                        Case ExportFileSelection.HTML
                             If APanel.Controls.Count > 0 Then
                                 APanelCtrl = CType(APanel.Controls.Item(0), Control)
                                 If APanelCtrl.Tag = "Report" Then
@@ -142,7 +142,7 @@ Partial Public Class frmMain
                                     End If
                                 End If
                             End If
-                        Case 3
+                        Case ExportFileSelection.PDF
                             If APanel.Controls.Count > 0 Then
                                 APanelCtrl = CType(APanel.Controls.Item(0), Control)
                                 If APanelCtrl.Tag = "Report" Then

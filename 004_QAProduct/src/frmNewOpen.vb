@@ -234,7 +234,7 @@ Public Class frmNewOpen
                 Throw New Exception("File Decryption failed!")
             End If
 
-            For X = 1 To 5
+            For X = 1 To TotalNoOfRecentFiles
                 tmpFileName = INIAcc.INIRead(Decrypted_FileDir & "\" & TempIniFileName & ".ini", "Recent Files", "File " + X.ToString(), "")
 
                 If Not String.IsNullOrEmpty(tmpFileName) Then
