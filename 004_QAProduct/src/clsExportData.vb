@@ -282,7 +282,7 @@ Public Class clsExportData
                     strSheetName = NodeName
                     xlRange = xlTocSheet1.Cells(xlTocCountIndex, 2)
                     xlRange.Value = NodeName
-                    xlTocCountIndex = CInt(xlTocCountIndex + 1)
+                    xlTocCountIndex = xlTocCountIndex + 1
                 End If
 
                 If NodeInfo.NodeType.ToUpper() = "RTF" Then 'For all Rtf 
@@ -301,7 +301,7 @@ Public Class clsExportData
                 ' text.
                 xlTocSheet1.Hyperlinks.Add(xlRange, "", "'" & NewSheetName & "'!A1", "", ErrStr)
 
-                xlTocCountIndex = CInt(xlTocCountIndex + 1)
+                xlTocCountIndex = xlTocCountIndex + 1
 
                 If NodeInfo.NodeType.ToUpper() = "WS" Then 'For all other worksheets
                     ' Worksheets(NewSheetName) needs a surviving sheet with exactly this name. The
@@ -318,7 +318,7 @@ Public Class clsExportData
                     If xlRange.Value IsNot Nothing Then
                         OutValue = xlRange.Text
                         xlRange.Value = String.Empty
-                        StuffToCut = OutValue.Split(CStr(":").ToCharArray())
+                        StuffToCut = OutValue.Split(":".ToCharArray())
                         If StuffToCut.GetLength(0) = 2 Then
                             'Column to hide
                             xlRange = xlSheet.Range(OutValue)
@@ -334,7 +334,7 @@ Public Class clsExportData
                     If xlRange.Value IsNot Nothing Then
                         OutValue = xlRange.Text
                         xlRange.Value = String.Empty
-                        StuffToCut = OutValue.Split(CStr(":").ToCharArray())
+                        StuffToCut = OutValue.Split(":".ToCharArray())
                         If StuffToCut.GetLength(0) = 2 Then
                             'Column to hide
                             xlRange = xlSheet.Range(OutValue)
@@ -353,7 +353,7 @@ Public Class clsExportData
                     If xlRange.Value IsNot Nothing Then
                         OutValue = xlRange.Text
                         xlRange.Value = String.Empty
-                        StuffToCut = OutValue.Split(CStr(":").ToCharArray())
+                        StuffToCut = OutValue.Split(":".ToCharArray())
                         If StuffToCut.GetLength(0) = 2 Then
                             'Row to hide
                             xlRange = xlSheet.Range(OutValue)
@@ -494,7 +494,7 @@ Public Class clsExportData
                 ' xlTocIndex is never set before the loop, so it starts at 0 and the first item's
                 ' index row is 1. It advances once per item whatever the type, so index row n
                 ' matches list item n.
-                xlTocIndex = CInt(xlTocIndex + 1)
+                xlTocIndex = xlTocIndex + 1
 
                 'Here we start filling the index table
                 xlRange = xlIndexTable.Cells(xlTocIndex, 1)
@@ -770,7 +770,7 @@ Public Class clsExportData
                     strSheetName = NodeName
                     xlRange = xlTocSheet1.Cells(xlTocCountIndex, 2)
                     xlRange.Value = NodeName
-                    xlTocCountIndex = CInt(xlTocCountIndex + 1)
+                    xlTocCountIndex = xlTocCountIndex + 1
                 End If
 
                 If NodeInfo.NodeType.ToUpper() = "RTF" Then 'For all Rtf 
@@ -787,7 +787,7 @@ Public Class clsExportData
                 ' The quoted sheet name keeps references valid for names with spaces.
                 xlTocSheet1.Hyperlinks.Add(xlRange, "", "'" & NewSheetName & "'!A1", "", ErrStr)
 
-                xlTocCountIndex = CInt(xlTocCountIndex + 1)
+                xlTocCountIndex = xlTocCountIndex + 1
 
                 If NodeInfo.NodeType.ToUpper() = "WS" Then 'For all other worksheets
                     ' The sheet must still exist under this exact name after
@@ -803,7 +803,7 @@ Public Class clsExportData
                     If xlRange.Value IsNot Nothing Then
                         OutValue = xlRange.Text
                         xlRange.Value = String.Empty
-                        StuffToCut = OutValue.Split(CStr(":").ToCharArray())
+                        StuffToCut = OutValue.Split(":".ToCharArray())
                         If StuffToCut.GetLength(0) = 2 Then
                             'Column to hide
 
@@ -817,7 +817,7 @@ Public Class clsExportData
                     If xlRange.Value IsNot Nothing Then
                         OutValue = xlRange.Text
                         xlRange.Value = String.Empty
-                        StuffToCut = OutValue.Split(CStr(":").ToCharArray())
+                        StuffToCut = OutValue.Split(":".ToCharArray())
                         If StuffToCut.GetLength(0) = 2 Then
                             'Column to hide
                             xlRange = xlSheet.Range(StuffToCut.GetValue(0), StuffToCut.GetValue(1))
@@ -837,7 +837,7 @@ Public Class clsExportData
                     If xlRange.Value IsNot Nothing Then
                         OutValue = xlRange.Text
                         xlRange.Value = String.Empty
-                        StuffToCut = OutValue.Split(CStr(":").ToCharArray())
+                        StuffToCut = OutValue.Split(":".ToCharArray())
                         If StuffToCut.GetLength(0) = 2 Then
                             'Row to hide
                             xlRange = xlSheet.Range(StuffToCut.GetValue(0), StuffToCut.GetValue(1))
@@ -1007,7 +1007,7 @@ Public Class clsExportData
 
                 ' The index row counter starts at 0 and advances once per item, so item n lands in
                 ' row n of the index.
-                xlTocIndex = CInt(xlTocIndex + 1)
+                xlTocIndex = xlTocIndex + 1
 
                 'Here we start filling the index table
                 xlRange = xlIndexTable.Cells(xlTocIndex, 1)
@@ -1267,7 +1267,7 @@ Public Class clsExportData
                     strSheetName = NodeName
                     xlRange = xlTocSheet1.Cells(xlTocCountIndex, 2)
                     xlRange.Value = NodeName
-                    xlTocCountIndex = CInt(xlTocCountIndex + 1)
+                    xlTocCountIndex = xlTocCountIndex + 1
                 End If
 
                 If NodeInfo.NodeType.ToUpper() = "RTF" Then 'For all Rtf 
@@ -1283,7 +1283,7 @@ Public Class clsExportData
                 xlRange.Value = ErrStr
                 xlTocSheet1.Hyperlinks.Add(xlRange, "", "'" & NewSheetName & "'!A1", "", ErrStr)
 
-                xlTocCountIndex = CInt(xlTocCountIndex + 1)
+                xlTocCountIndex = xlTocCountIndex + 1
 
                 If NodeInfo.NodeType.ToUpper() = "WS" Then 'For all other worksheets
                     xlSheet = xlWorkBook.Worksheets(NewSheetName)
@@ -1295,7 +1295,7 @@ Public Class clsExportData
                     If xlRange.Value IsNot Nothing Then
                         OutValue = xlRange.Text
                         xlRange.Value = String.Empty
-                        StuffToCut = OutValue.Split(CStr(":").ToCharArray())
+                        StuffToCut = OutValue.Split(":".ToCharArray())
                         If StuffToCut.GetLength(0) = 2 Then
                             'Column to hide
 
@@ -1309,7 +1309,7 @@ Public Class clsExportData
                     If xlRange.Value IsNot Nothing Then
                         OutValue = xlRange.Text
                         xlRange.Value = String.Empty
-                        StuffToCut = OutValue.Split(CStr(":").ToCharArray())
+                        StuffToCut = OutValue.Split(":".ToCharArray())
                         If StuffToCut.GetLength(0) = 2 Then
                             'Column to hide
                             xlRange = xlSheet.Range(StuffToCut.GetValue(0), StuffToCut.GetValue(1))
@@ -1326,7 +1326,7 @@ Public Class clsExportData
                     If xlRange.Value IsNot Nothing Then
                         OutValue = xlRange.Text
                         xlRange.Value = String.Empty
-                        StuffToCut = OutValue.Split(CStr(":").ToCharArray())
+                        StuffToCut = OutValue.Split(":".ToCharArray())
                         If StuffToCut.GetLength(0) = 2 Then
                             'Row to hide
                             xlRange = xlSheet.Range(StuffToCut.GetValue(0), StuffToCut.GetValue(1))
@@ -1465,7 +1465,7 @@ Public Class clsExportData
                 End If
 
                 ' Index row n receives list item n, as in the other two methods.
-                xlTocIndex = CInt(xlTocIndex + 1)
+                xlTocIndex = xlTocIndex + 1
 
                 'Here we start filling the index table
                 xlRange = xlIndexTable.Cells(xlTocIndex, 1)

@@ -52,7 +52,7 @@ Public Class clsHDRFTRPageNum
             m_ProfileManagerForm = Value
             ' pForm must be a Form whose MdiParent is an MDIParent1, or the cast throws here
             ' inside the setter.
-            m_MDIParent1Form = CType(CType(m_ProfileManagerForm.pForm, Form).MdiParent, MDIParent1)
+            m_MDIParent1Form = CType(m_ProfileManagerForm.pForm.MdiParent, MDIParent1)
             ' The database object comes from the profile manager's pForm, not from the profile
             ' manager itself.
             m_IMDFileInst = m_ProfileManagerForm.pForm.IMDFileInst
@@ -64,7 +64,7 @@ Public Class clsHDRFTRPageNum
             m_ReportGenWizard2Form = Value
             ' The MDI parent is found the same way as for the profile manager, through the
             ' wizard's pForm.
-            m_MDIParent1Form = CType(CType(m_ReportGenWizard2Form.pForm, Form).MdiParent, MDIParent1)
+            m_MDIParent1Form = CType(m_ReportGenWizard2Form.pForm.MdiParent, MDIParent1)
             ' Unlike the profile manager setter, the database object is taken from the wizard form
             ' directly.
             m_IMDFileInst = m_ReportGenWizard2Form.IMDFileInst

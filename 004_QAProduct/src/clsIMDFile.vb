@@ -224,8 +224,8 @@ Public Class clsIMDFile
             lstView = New ListView
 
             For i = 0 To WSheets.Count - 1
-                If CType(WSheets.Item(i), IWorksheet).Visible = SheetVisibility.Visible Then
-                    wsheetName = CType(WSheets.Item(i), IWorksheet).Name
+                If WSheets.Item(i).Visible = SheetVisibility.Visible Then
+                    wsheetName = WSheets.Item(i).Name
                     bFoundWS = False
                     For j = 0 To dtTable.Rows.Count - 1
                         ttdDataRow = dtTable.Rows(j)
@@ -288,8 +288,8 @@ Public Class clsIMDFile
                     bFoundWS = False
 
                     For j = 0 To WSheets.Count - 1
-                        If CType(WSheets.Item(j), IWorksheet).Visible = SheetVisibility.Visible Then
-                            wsheetName = CType(WSheets.Item(j), IWorksheet).Name
+                        If WSheets.Item(j).Visible = SheetVisibility.Visible Then
+                            wsheetName = WSheets.Item(j).Name
                             If wsheetName.ToUpper = nodeName.ToUpper Then
                                 bFoundWS = True
                                 Exit For

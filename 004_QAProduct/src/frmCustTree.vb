@@ -709,7 +709,7 @@ Public Class frmCustTree
                         lvItem.Tag = iNewNodeID
                     Else
                         For i = 0 To SngleGrpListView.Items.Count - 1
-                            lvItem = CType(SngleGrpListView.Items.Item(i), ListViewItem)
+                            lvItem = SngleGrpListView.Items.Item(i)
                             If lvItem.Tag = iNewNodeID Then
                                 Exit For
                             End If
@@ -720,7 +720,7 @@ Public Class frmCustTree
                     lvItem.Selected = True
 
                 Else
-                    MessageBox.Show("This RTF file cannot be inserted to the current group" & vbNewLine & "because it already belongs to other group.", CType(m_MDIParent1Form, MDIParent1).ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
+                    MessageBox.Show("This RTF file cannot be inserted to the current group" & vbNewLine & "because it already belongs to other group.", m_MDIParent1Form.ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                 End If
 
             End If
@@ -1133,7 +1133,7 @@ Public Class frmCustTree
                 ' table.
                 If String.IsNullOrEmpty(sSheetName) Then
                     DatGrdViewGroups.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = dtRow("NodeName")
-                    MessageBox.Show("Group name cannot be blank.", CType(m_MDIParent1Form, MDIParent1).ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+                    MessageBox.Show("Group name cannot be blank.", m_MDIParent1Form.ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                 Else
                     'If the name has been changed, the name is changed in the nodes table and in the group title
                     dtRow("NodeName") = sSheetName
@@ -1153,7 +1153,7 @@ Public Class frmCustTree
                     ' by the previous GrpFilterID and a message is shown.
                     If Not IsNumeric(DatGrdViewGroups.Rows(e.RowIndex).Cells(e.ColumnIndex).Value) Then
                         DatGrdViewGroups.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = dtRow("GrpFilterID")
-                        MessageBox.Show("Group Filter ID must be numeric.", CType(m_MDIParent1Form, MDIParent1).ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+                        MessageBox.Show("Group Filter ID must be numeric.", m_MDIParent1Form.ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                         Exit Sub
                     End If
                 End If
@@ -1321,7 +1321,7 @@ Public Class frmCustTree
 
                 If String.IsNullOrEmpty(sButtonName) Then
                     DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = dtRow("ButtonName")
-                    MessageBox.Show("Button name cannot be blank.", CType(m_MDIParent1Form, MDIParent1).ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+                    MessageBox.Show("Button name cannot be blank.", m_MDIParent1Form.ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                 Else
                     'If the name has been changed, the button name is updated in the table
                     dtRow("ButtonName") = sButtonName
@@ -1336,7 +1336,7 @@ Public Class frmCustTree
                 If Not DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Value Is Nothing Then
                     If Not IsNumeric(DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Value) Then
                         DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = dtRow("GrpFilterID")
-                        MessageBox.Show("Group Filter ID must be numeric.", CType(m_MDIParent1Form, MDIParent1).ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+                        MessageBox.Show("Group Filter ID must be numeric.", m_MDIParent1Form.ProdTitle, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                         Exit Sub
                     End If
                 End If

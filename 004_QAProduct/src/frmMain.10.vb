@@ -74,7 +74,7 @@ Partial Public Class frmMain
                     ' does not short-circuit, so TerIsModified is called on both editors every
                     ' time.
                     If APanel.Controls.Count > 0 Then
-                        If CType(m_MTern, Control).Tag = "RTF" Then
+                        If m_MTern.Tag = "RTF" Then
                             If m_MTern.TerIsModified() = True Or m_QTern.TerIsModified() = True Then
                                 Dim Res As DialogResult = MessageBox.Show("Would you like to save the changes?", MDIParentForm.ProdTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                                 If Res = Windows.Forms.DialogResult.Yes Then
@@ -129,7 +129,7 @@ Partial Public Class frmMain
                     End If
                 ElseIf m_TreeNodeInfo.NodeType.ToUpper = "RTF" Then
                     If APanel.Controls.Count > 0 Then
-                        If CType(m_MTern, Control).Tag = "RTF" Then
+                        If m_MTern.Tag = "RTF" Then
                             If m_MTern.TerIsModified() = True Or m_QTern.TerIsModified() = True Then
                                 Dim Res As DialogResult = MessageBox.Show("Would you like to save the changes?", MDIParentForm.ProdTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                                 If Res = Windows.Forms.DialogResult.Yes Then
@@ -198,7 +198,7 @@ Partial Public Class frmMain
                 End If
             ElseIf m_TreeNodeInfo.NodeType.ToUpper = "RTF" Then
                 If APanel.Controls.Count > 0 Then
-                    If CType(m_MTern, Control).Tag = "RTF" Then
+                    If m_MTern.Tag = "RTF" Then
                         If m_MTern.TerIsModified() = True Or m_QTern.TerIsModified() = True Then
                             Dim Res As DialogResult = MessageBox.Show("Would you like to save the changes?", MDIParentForm.ProdTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                             If Res = Windows.Forms.DialogResult.Yes Then
@@ -685,9 +685,9 @@ Partial Public Class frmMain
         If TabControl1.SelectedIndex = 1 Then
             If APanel.Controls.Count > 0 Then
                 CType(m_MTern, Control).Focus()
-                If CType(m_MTern, Control).Focused Then
+                If m_MTern.Focused Then
                     FrmPgSetup = New frmPageSetup
-                    If CType(m_MTern, Control).Tag = "RTF" Then
+                    If m_MTern.Tag = "RTF" Then
                         FrmPgSetup.HideMargins = True
                     End If
                     FrmPgSetup.MainForm = Me

@@ -195,7 +195,7 @@ Partial Public Class frmMain
                             If APanel.Controls.Count = 0 Then
                                 m_MTern = m_TernInst.CreateTern()
 
-                                APanel.Controls.Add(CType(m_MTern, Control))
+                                APanel.Controls.Add(m_MTern)
 
                                 ' Author mode or template editing gives the new editor a yellow
                                 ' background. Pages loaded outside those modes set their own color
@@ -217,7 +217,7 @@ Partial Public Class frmMain
                             ' check recognises it on the next switch.
                             m_MTern.Data = String.Empty
                             'For rich text
-                            CType(m_MTern, Control).Tag = "RTF"
+                            m_MTern.Tag = "RTF"
                             m_MTern.ReadOnlyMode = False
                             m_TempTern.Data = String.Empty
 

@@ -87,7 +87,7 @@ Partial Public Class frmMain
                     Case ExportFileSelection.RTF
                         '07-12-2010
                         If APanel.Controls.Count > 0 Then
-                            APanelCtrl = CType(APanel.Controls.Item(0), Control)
+                            APanelCtrl = APanel.Controls.Item(0)
                             If APanelCtrl.Tag = "Report" Then
                                 m_MTern.TerSetOutputFormat(2)
                             End If
@@ -118,7 +118,7 @@ Partial Public Class frmMain
                     Select Case ExportOption.ExpFileType
                         Case ExportFileSelection.RTF
                             If APanel.Controls.Count > 0 Then
-                                APanelCtrl = CType(APanel.Controls.Item(0), Control)
+                                APanelCtrl = APanel.Controls.Item(0)
                                 If APanelCtrl.Tag = "Report" Then
                                     '04-05-10
                                     If m_MTern.SaveTerFile(SaveFileDialog1.FileName) Then
@@ -133,7 +133,7 @@ Partial Public Class frmMain
                         ' the output format was switched before the dialog.
                         Case ExportFileSelection.HTML
                             If APanel.Controls.Count > 0 Then
-                                APanelCtrl = CType(APanel.Controls.Item(0), Control)
+                                APanelCtrl = APanel.Controls.Item(0)
                                 If APanelCtrl.Tag = "Report" Then
                                     If m_MTern.SaveTerFile(SaveFileDialog1.FileName) Then
                                         If System.IO.File.Exists(SaveFileDialog1.FileName) Then
@@ -144,7 +144,7 @@ Partial Public Class frmMain
                             End If
                         Case ExportFileSelection.PDF
                             If APanel.Controls.Count > 0 Then
-                                APanelCtrl = CType(APanel.Controls.Item(0), Control)
+                                APanelCtrl = APanel.Controls.Item(0)
                                 If APanelCtrl.Tag = "Report" Then
                                     ' PDF export goes through printing, so SaveReportAsPDF returns
                                     ' only after a fixed wait, and the existence check guards
