@@ -428,10 +428,10 @@ Public Class frmExportSheets
 
 
                 Try
-                    WordAppOld.Left = 0
-                    WordAppOld.Top = 0
-                    WordAppOld.Width = 400
-                    WordAppOld.Height = 150
+                    WordAppOld.Left = WordAppLeft
+                    WordAppOld.Top = WordAppTop
+                    WordAppOld.Width = WordAppWidth
+                    WordAppOld.Height = WordAppHeight
                 Finally
                     WordAppOld.Quit()
                 End Try
@@ -448,10 +448,10 @@ Public Class frmExportSheets
                 TempDoc = WordAppNew.Documents.Add
 
                 WordAppNew.WindowState = Word.WdWindowState.wdWindowStateNormal
-                WordAppNew.Left = 0
-                WordAppNew.Top = 0
-                WordAppNew.Width = 400
-                WordAppNew.Height = 150
+                WordAppNew.Left = WordAppLeft
+                WordAppNew.Top = WordAppTop
+                WordAppNew.Width = WordAppWidth
+                WordAppNew.Height = WordAppHeight
 
                 WordAppNew.Quit()
             End If

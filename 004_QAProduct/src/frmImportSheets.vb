@@ -911,10 +911,10 @@ Public Class frmImportSheets
                 oWordApp.Visible = True
                 oWordDoc = oWordApp.Documents().Add(template, NewTemplate, DocType, confirm)
                 Try
-                    oWordApp.Left = 0
-                    oWordApp.Top = 0
-                    oWordApp.Width = 400
-                    oWordApp.Height = 150
+                    oWordApp.Left = WordAppLeft
+                    oWordApp.Top = WordAppTop
+                    oWordApp.Width = WordAppWidth
+                    oWordApp.Height = WordAppHeight
                 Finally
                     oWordApp.Quit(confirm, confirm, confirm)
                 End Try
@@ -929,10 +929,10 @@ Public Class frmImportSheets
                 wordApp.Visible = True
                 worddoc = wordApp.Documents.Add(template, NewTemplate, DocType, confirm)
                 Try
-                    wordApp.Left = 0
-                    wordApp.Top = 0
-                    wordApp.Width = 400
-                    wordApp.Height = 150
+                    wordApp.Left = WordAppLeft
+                    wordApp.Top = WordAppTop
+                    wordApp.Width = WordAppWidth
+                    wordApp.Height = WordAppHeight
                 Finally
                     wordApp.Quit(confirm, confirm, confirm)
                 End Try
