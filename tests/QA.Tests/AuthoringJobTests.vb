@@ -227,6 +227,16 @@ Public Class AuthoringJobTests
 
     <Fact>
     Public Sub NewGroupFromTreeViewAdministrationIsStoredAfterTheLastGroup()
+        AddGroupInTreeViewAdministration()
+        Dim group As DataRow = m_Plan.DatabaseInst.ExecuteReader("SELECT * FROM TreeNodes WHERE NodeID = 10").Rows(0)
+        Assert.Equal("NoName", group("NodeName"))
+        Assert.Equal("Group", group("NodeType"))
+        Assert.Equal(Of Object)(0, group("PNodeID"))
+        Assert.Equal(Of Object)(5, group("NodeOrder"))
+    End Sub
+
+    ' In author mode, Tree View Administration's Add, then OK.
+    Private Sub AddGroupInTreeViewAdministration()
         EnterAuthorMode()
         Using driver As New DialogDriver(Sub(f)
                                              DialogDriver.Click("btnAdd")(f)
@@ -234,11 +244,6 @@ Public Class AuthoringJobTests
                                          End Sub)
             RunUntilAnswered(driver, AddressOf m_Main.TreeViewAdminToolStripMenuItem.PerformClick)
         End Using
-        Dim group As DataRow = m_Plan.DatabaseInst.ExecuteReader("SELECT * FROM TreeNodes WHERE NodeID = 10").Rows(0)
-        Assert.Equal("NoName", group("NodeName"))
-        Assert.Equal("Group", group("NodeType"))
-        Assert.Equal(Of Object)(0, group("PNodeID"))
-        Assert.Equal(Of Object)(5, group("NodeOrder"))
     End Sub
 
     <Fact>
@@ -249,13 +254,7 @@ Public Class AuthoringJobTests
         m_Plan.DatabaseInst.ExecuteNonQuery("CREATE TABLE [TreeNodesInst] (NodeID INTEGER NOT NULL, NodeOrder INTEGER, Hidden INTEGER, ProfileID INTEGER NOT NULL, PRIMARY KEY (NodeID, ProfileID))")
         m_Plan.DatabaseInst.ExecuteNonQuery("INSERT INTO TreeNodesInst SELECT NodeID, NodeOrder, Hidden, 1 FROM TreeNodes")
         m_Plan.SelProfileID = 1
-        EnterAuthorMode()
-        Using driver As New DialogDriver(Sub(f)
-                                             DialogDriver.Click("btnAdd")(f)
-                                             DialogDriver.Click("btnOK")(f)
-                                         End Sub)
-            RunUntilAnswered(driver, AddressOf m_Main.TreeViewAdminToolStripMenuItem.PerformClick)
-        End Using
+        AddGroupInTreeViewAdministration()
         Assert.Equal(1, m_Plan.DatabaseInst.ExecuteReader("SELECT * FROM TreeNodesInst WHERE NodeID = 10 AND ProfileID = 1").Rows.Count)
     End Sub
 
@@ -334,13 +333,7 @@ Public Class AuthoringJobTests
         GetType(MDIParent1).GetField("_AssumptionForm", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(m_Parent, m_Main)
         GetType(MDIParent1).GetField("m_SelProfileID", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(m_Parent, -1)
         m_Parent.AssumptionToolStripButton.CheckState = CheckState.Checked
-        EnterAuthorMode()
-        Using driver As New DialogDriver(Sub(f)
-                                             DialogDriver.Click("btnAdd")(f)
-                                             DialogDriver.Click("btnOK")(f)
-                                         End Sub)
-            RunUntilAnswered(driver, AddressOf m_Main.TreeViewAdminToolStripMenuItem.PerformClick)
-        End Using
+        AddGroupInTreeViewAdministration()
         Assert.Equal({"Company Overview", "Quality Policy", "Financials", "NoName"}, m_Main.TreeControl1.Nodes.Cast(Of Node)().Select(Function(n) n.Text))
     End Sub
 

@@ -365,19 +365,9 @@ Public Class ConsultantNavigatorJobTests
     Public Sub ResourceManagerRefusesAFolderAlreadyAdded()
         Dim writer As frmMain = PlanWriter()
 
+        ' The template's own Marketing Kit folder, chosen again.
         Assert.Equal({"Consultant Navigator: This folder is already added." & vbCrLf & "Please try again."},
-                     Run(AddressOf writer.ResourceManagerAdminToolStripMenuItem.PerformClick,
-                         DialogDriver.ClickLater("addButton"),
-                         Sub(f) f.BeginInvoke(New MethodInvoker(Sub()
-                                                                    DialogDriver.Find(Of Button)(f, "browseButton").PerformClick()
-                                                                    f.Close()
-                                                                    CloseLater(Of ResourceManagerForm)()
-                                                                End Sub)),
-                         Sub(f)
-                             ' The template's own Marketing Kit folder, chosen again.
-                             Application.OpenForms.OfType(Of AddResourceForm)().Single().FolderBrowserDialog1.SelectedPath = Path.Combine(Application.StartupPath, "Resources", "Marketing")
-                             ButtonCalled("OK")(f)
-                         End Sub))
+                     ResourceFolderChosen(writer, Path.Combine(Application.StartupPath, "Resources", "Marketing")))
     End Sub
 
     <Fact>
@@ -389,18 +379,23 @@ Public Class ConsultantNavigatorJobTests
         m_Created.Add(beside)
 
         Assert.Equal({"Consultant Navigator: Invalid Resource Folder!"},
-                     Run(AddressOf writer.ResourceManagerAdminToolStripMenuItem.PerformClick,
-                         DialogDriver.ClickLater("addButton"),
-                         Sub(f) f.BeginInvoke(New MethodInvoker(Sub()
-                                                                    DialogDriver.Find(Of Button)(f, "browseButton").PerformClick()
-                                                                    f.Close()
-                                                                    CloseLater(Of ResourceManagerForm)()
-                                                                End Sub)),
-                         Sub(f)
-                             Application.OpenForms.OfType(Of AddResourceForm)().Single().FolderBrowserDialog1.SelectedPath = beside
-                             ButtonCalled("OK")(f)
-                         End Sub))
+                     ResourceFolderChosen(writer, beside))
     End Sub
+
+    ' Resource Manager > Add > Browse with the folder dialog answering the folder given; the messages shown.
+    Private Function ResourceFolderChosen(writer As frmMain, folder As String) As List(Of String)
+        Return Run(AddressOf writer.ResourceManagerAdminToolStripMenuItem.PerformClick,
+                   DialogDriver.ClickLater("addButton"),
+                   Sub(f) f.BeginInvoke(New MethodInvoker(Sub()
+                                                              DialogDriver.Find(Of Button)(f, "browseButton").PerformClick()
+                                                              f.Close()
+                                                              CloseLater(Of ResourceManagerForm)()
+                                                          End Sub)),
+                   Sub(f)
+                       Application.OpenForms.OfType(Of AddResourceForm)().Single().FolderBrowserDialog1.SelectedPath = folder
+                       ButtonCalled("OK")(f)
+                   End Sub)
+    End Function
 
     <Fact>
     Public Sub PriceManagerSellsAProfileInANewSaleItem()
