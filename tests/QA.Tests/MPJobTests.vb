@@ -14,7 +14,7 @@ Imports QAProduct
 Public Class MPJobTests
     Implements IDisposable
 
-    Private Shared ReadOnly MPBuild As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "004_QAProduct", "src", "bin", "MP", "Debug"))
+    Private Shared ReadOnly MPBuild As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "QAProduct", "src", "bin", "MP", "Debug"))
     Private ReadOnly m_Folder As String = Path.Combine(Path.GetTempPath(), "QA-mp-" & Guid.NewGuid().ToString())
     Private ReadOnly m_Kept As New Dictionary(Of String, Byte())
     Private ReadOnly m_Placed As New List(Of String)
