@@ -574,7 +574,7 @@ Public Class FrontNavigator
                     noOfRootFiles += 1
 
                     ' The node text drops the extension, so "Guide.pdf" shows as "Guide". The
-                    ' delete handler has to rebuild the extension from the node's icon.
+                    ' delete handler takes the file from the node's Tag.
                     NewSubNode = New Node(Path.GetFileNameWithoutExtension(g2.Name))
                     NewSubNode.Image = ImageList1.Images(imgIndex)
 
@@ -1318,8 +1318,9 @@ Public Class FrontNavigator
 
     ''' <summary>
     ''' Deletes the selected file and its node. Folder nodes, which have no Image, are refused. The
-    ''' disk path is rebuilt from node text, and the extension is recovered by finding which
-    ''' ImageList1 icon the node shows, then checking which candidate file exists.
+    ''' file is the one stored in the node's Tag; for a node without one, the disk path is rebuilt
+    ''' from node text, and the extension is recovered by finding which ImageList1 icon the node
+    ''' shows, then checking which candidate file exists.
     ''' </summary>
     Private Sub btnDelResource_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelResource.Click
         Dim treeControl As TreeControl = DirectCast(resRefSlidingTitleBar.Panel.Controls.Item(0), TreeControl)
@@ -1368,7 +1369,7 @@ Public Class FrontNavigator
             extenstion = ""
             ' Inverts the extension table. When one icon stands for several extensions, each
             ' candidate is probed on disk and the last one that exists wins. For example, if both
-            ' Guide.doc and Guide.rtf exist, Guide.rtf is deleted.
+            ' Guide.doc and Guide.rtf exist, the probe gives Guide.rtf.
             Select Case iconIndex
                 Case 11
                     If File.Exists(fileName & ".htm") Then
@@ -1416,9 +1417,14 @@ Public Class FrontNavigator
 
             End Select
 
-            ' If no probe matched, the extension stays empty, and the existence check runs on the
-            ' bare name.
-            fileName = fileName & extenstion
+            ' The file deleted is the one the node was made for; the path rebuilt above is used only
+            ' for a node without one. If no probe matched, the extension stays empty, and the
+            ' existence check runs on the bare name.
+            If treeControl.SelectedNode.Tag IsNot Nothing Then
+                fileName = DirectCast(treeControl.SelectedNode.Tag, ResTreeNodeInfo).resFileInfo.FullName
+            Else
+                fileName = fileName & extenstion
+            End If
             If Not File.Exists(fileName) Then
                 MsgBox("File " & fileName & " is mising.", MsgBoxStyle.OkOnly + MsgBoxStyle.Information)
                 Exit Sub

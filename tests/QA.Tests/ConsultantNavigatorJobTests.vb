@@ -286,7 +286,7 @@ Public Class ConsultantNavigatorJobTests
         DisplayAll(navigator)
         Dim tree As TreeControl = navigator.resRefSlidingTitleBar.Panel.Controls.OfType(Of TreeControl)().Single()
         Assert.Equal({"Marketing", "Strategy"}, tree.Nodes.Cast(Of Node)().Select(Function(n) n.Text).OrderBy(Function(t) t))
-        Dim source As String = Path.Combine(m_Folder, "Engagement Letter.rtf")
+        Dim source As String = Path.Combine(m_Folder, "Engagement Letter.doc")
         File.WriteAllText(source, "{\rtf1 Dear client\par}")
 
         Assert.Empty(Run(AddressOf navigator.btnAddSibling.PerformClick,
@@ -306,13 +306,17 @@ Public Class ConsultantNavigatorJobTests
                                  ButtonCalled("Open")(f)
                              Next
                          End Sub))
-        Dim added As String = Path.Combine(Application.StartupPath, "Resources", "Letters", "Engagement Letter.rtf")
+        Dim added As String = Path.Combine(Application.StartupPath, "Resources", "Letters", "Engagement Letter.doc")
         Assert.True(File.Exists(added))
         Assert.Equal({"Engagement Letter"}, letters.Nodes.Cast(Of Node)().Select(Function(n) n.Text))
 
+        ' Another file of the same name and icon beside it stays.
+        Dim beside As String = Path.ChangeExtension(added, ".rtf")
+        File.WriteAllText(beside, "{\rtf1 Kept\par}")
         letters.Nodes(0).Select()
         Assert.Empty(Run(AddressOf navigator.btnDelResource.PerformClick, ButtonCalled("Yes")))
         Assert.False(File.Exists(added))
+        Assert.True(File.Exists(beside))
         Assert.Empty(letters.Nodes)
     End Sub
 
