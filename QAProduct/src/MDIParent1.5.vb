@@ -542,12 +542,6 @@ Partial Public Class MDIParent1
             SaveFileDialog1.InitialDirectory = IO.Path.GetDirectoryName(EasyInterfaceForm.IMDFileInst.IMDFilePath)
             SaveFileDialog1.Filter = ProdTitle & " File (*" & ProdFileExt & ")|*" & ProdFileExt
             If (SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK) Then
-                ' The flag is set as soon as a target is chosen; the Finally block reads it to
-                ' decide whether to open the new file.
-                bIsSaveAsPerformed = True
-                If Not curControl Is Nothing Then
-                    curControl.Tag = ""
-                End If
                 ' The file is copied in two steps through the system temp folder, using the
                 ' target's file name, and overwrites are allowed each time. Example: for target
                 ' D:\Plans\A plus the extension, the file is first written to Temp\A plus the
@@ -556,6 +550,12 @@ Partial Public Class MDIParent1
                 File.Copy(My.Computer.FileSystem.SpecialDirectories.Temp & "\" & IO.Path.GetFileName(SaveFileDialog1.FileName), SaveFileDialog1.FileName, True)
                 If File.Exists(My.Computer.FileSystem.SpecialDirectories.Temp & "\" & IO.Path.GetFileName(SaveFileDialog1.FileName)) = True Then
                     Kill(My.Computer.FileSystem.SpecialDirectories.Temp & "\" & IO.Path.GetFileName(SaveFileDialog1.FileName))
+                End If
+                ' The flag is set once the copy is stored; the Finally block reads it to decide
+                ' whether to open the new file. A failed copy leaves the open plan as it is.
+                bIsSaveAsPerformed = True
+                If Not curControl Is Nothing Then
+                    curControl.Tag = ""
                 End If
             End If
         Catch ex As Exception

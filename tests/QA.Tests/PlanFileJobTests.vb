@@ -354,6 +354,38 @@ Public Class PlanFileJobTests
     End Sub
 
     <Fact>
+    Public Sub SaveAsOntoAFileInUseSaysSoAndGoesOnInThePlan()
+        Dim plan As String = OpenedPlan("Plan.qaf")
+        Dim target As String = Path.Combine(m_Folder, "In Use.qaf")
+        Dim shown As String = Nothing
+        Dim later As New List(Of String)
+        Dim guard As DialogDriver = Nothing
+
+        Using inUse As New FileStream(target, FileMode.Create, FileAccess.ReadWrite, FileShare.None)
+            ' Save is clicked once the step has returned, as the file dialog asks about the file that is there.
+            RunAnswering(AddressOf m_Parent.SaveAsToolStripMenuItem.PerformClick,
+                         Sub(f)
+                             DialogDriver.AllControls(f).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = target
+                             Dim save As Button = DialogDriver.AllControls(f).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Save")
+                             f.BeginInvoke(New MethodInvoker(AddressOf save.PerformClick))
+                         End Sub,
+                         Sub(f) DialogDriver.AllControls(f).OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick(),
+                         Sub(f)
+                             shown = f.Text
+                             f.Close()
+                             ' Any box after it is noted and closed.
+                             guard = New DialogDriver(Enumerable.Repeat(Of Action(Of Form))(Sub(box) If box IsNot m_Parent Then later.Add(box.Text) : box.Close(), 20).ToArray())
+                         End Sub)
+        End Using
+        guard.Dispose()
+
+        Assert.Equal("Error in SaveAsToolStripMenuItem_Click", shown)
+        Assert.Empty(later)
+        Assert.Equal(plan, Child(Of frmEasyInterface)().IMDFileInst.IMDFilePath)
+        Assert.Equal({plan}, RecentFiles())
+    End Sub
+
+    <Fact>
     Public Sub CheckForUpdatesWithNoServerSaysThereAreNone()
         OpenedPlan("Plan.qaf")
         Dim caption As String = Nothing
