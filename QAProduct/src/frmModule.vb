@@ -74,6 +74,11 @@ Public Class frmModule
     ''' </summary>
     Private m_PDFHTMFilePath As String
     Private m_SWFHTMFilePath As String
+    ''' <summary>
+    ''' True from a mouse press on the tree until the Click that ends it, which opens what the press
+    ''' selected.
+    ''' </summary>
+    Private m_TreeMousePressed As Boolean
 
     ''' <summary>
     ''' Restores a selection only when the tree has none. If the parent records this form as the
@@ -381,7 +386,12 @@ Public Class frmModule
     ''' Activated handler also open their file.
     ''' </summary>
     Private Sub TreeControl1_AfterSelect(ByVal tc As TreeControl, ByVal e As NodeEventArgs) Handles TreeControl1.AfterSelect
-        TreeControl1_Click(tc, e)
+        ' A selection made with the mouse button is opened by the Click that follows it.
+        If Not m_TreeMousePressed Then TreeControl1_Click(tc, e)
+    End Sub
+
+    Private Sub TreeControl1_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles TreeControl1.MouseDown
+        m_TreeMousePressed = True
     End Sub
 
     ''' <summary>
@@ -391,6 +401,7 @@ Public Class frmModule
     ''' commands apply, and open the file.
     ''' </summary>
     Private Sub TreeControl1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TreeControl1.Click
+        m_TreeMousePressed = False
         Try
             TreeControl1.GroupAutoCollapse = True
 
@@ -826,18 +837,20 @@ Public Class frmModule
     ''' Hides the loading cover once more than half of the page has loaded, and mirrors progress on
     ''' the parent's status progress bar. When progress reaches the maximum, it waits 200 ms on the
     ''' UI thread and then hides that bar. Example: with maximum 10000, a current value of 5001
-    ''' hides the cover.
+    ''' hides the cover. A current value of -1, which the browser gives once the page has loaded,
+    ''' counts as the maximum.
     ''' </summary>
     Private Sub WebBrowser1_ProgressChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserProgressChangedEventArgs) Handles WebBrowser1.ProgressChanged
-        If e.CurrentProgress > e.MaximumProgress / 2 Then TmpPanel.Visible = False
+        Dim CurrentProgress As Long = If(e.CurrentProgress = -1, e.MaximumProgress, e.CurrentProgress)
+        If CurrentProgress > e.MaximumProgress / 2 Then TmpPanel.Visible = False
 
         With m_MDIParentForm.ToolStripProgressBar1
             .Maximum = e.MaximumProgress
-            .Value = e.CurrentProgress
+            .Value = CurrentProgress
             .Visible = True
         End With
 
-        If e.CurrentProgress = e.MaximumProgress Then
+        If CurrentProgress = e.MaximumProgress Then
             System.Threading.Thread.Sleep(200)
             m_MDIParentForm.ToolStripProgressBar1.Visible = False
         End If

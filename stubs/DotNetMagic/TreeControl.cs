@@ -317,6 +317,7 @@ namespace Crownwood.DotNetMagic.Controls
             };
             view.DoubleClick += delegate (object sender, EventArgs e) { OnDoubleClick(e); };
             view.MouseClick += delegate (object sender, MouseEventArgs e) { OnMouseClick(e); };
+            view.MouseDown += delegate (object sender, MouseEventArgs e) { OnMouseDown(e); };
             view.GotFocus += delegate (object sender, EventArgs e) { OnGotFocus(e); };
             view.DragDrop += delegate (object sender, DragEventArgs e) { ClientDragDrop?.Invoke(this, e); };
             Controls.Add(view);

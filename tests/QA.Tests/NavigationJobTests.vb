@@ -101,6 +101,11 @@ Public Class NavigationJobTests
         Next
     End Sub
 
+    Private Declare Function XOpenDisplay Lib "libX11.so.6" (name As IntPtr) As IntPtr
+    Private Declare Function XCloseDisplay Lib "libX11.so.6" (display As IntPtr) As Integer
+    Private Declare Function XTestFakeMotionEvent Lib "libXtst.so.6" (display As IntPtr, screen As Integer, x As Integer, y As Integer, delay As UInteger) As Integer
+    Private Declare Function XTestFakeButtonEvent Lib "libXtst.so.6" (display As IntPtr, button As UInteger, isPress As Boolean, delay As UInteger) As Integer
+
     Private ReadOnly Property EasyInterface As frmEasyInterface
         Get
             Return CType(ShellField("_EasyInterfaceForm").GetValue(m_Shell), frmEasyInterface)
@@ -421,6 +426,9 @@ Public Class NavigationJobTests
             Assert.Equal({"Lesson 1"}, viewer.TreeControl1.Nodes(1).Nodes.Cast(Of Node)().Select(Function(n) n.Text))
             Assert.Equal("Intro", viewer.TreeControl1.SelectedNode.Text)
             Assert.Equal("WebBrowser", viewer.TabControl1.SelectedTab.Title)
+            ' The browser's last report on the page, -1 once it has loaded, ends the progress shown.
+            GetType(frmModule).GetMethod("WebBrowser1_ProgressChanged", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(viewer, {viewer.WebBrowser1, New WebBrowserProgressChangedEventArgs(-1, 10000)})
+            Assert.False(m_Shell.ToolStripProgressBar1.Visible)
             Assert.Empty(m_Unexpected)
         Finally
             For Each f As String In added
@@ -528,7 +536,7 @@ Public Class NavigationJobTests
     End Sub
 
     <Fact>
-    Public Sub ModuleViewerClickOpensTheClickedFile()
+    Public Sub ModuleViewerClickOpensTheClickedFileOnce()
         Dim moduleDir As String = Path.Combine(Application.StartupPath, "TraRes", "Module1")
         Dim added As String() = {Path.Combine(moduleDir, "Intro.htm"), Path.Combine(moduleDir, "Summary.htm")}
         For Each f As String In added
@@ -538,16 +546,28 @@ Public Class NavigationJobTests
             ClickView(m_Shell.Module1ToolStripButton)
             Dim viewer As frmModule = m_Shell.MdiChildren.OfType(Of frmModule)().Single()
             Dim opened As String = Nothing
+            Dim opens As Integer = 0
             AddHandler viewer.TreeControl1.Click, Sub() opened = CStr(GetType(frmModule).GetField("m_NavFilePath", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(viewer))
+            ' Each opening shows the loading cover first.
+            AddHandler viewer.TmpPanel.VisibleChanged, Sub() If viewer.TmpPanel.Visible Then opens += 1
             Dim tree As TreeView = viewer.TreeControl1.Controls.OfType(Of TreeView)().Single()
             Assert.NotNull(tree.SelectedNode)
             Dim target As TreeNode = tree.Nodes.Cast(Of TreeNode)().Single(Function(n) n IsNot tree.SelectedNode)
-            Dim at As Integer = ((target.Bounds.Top + 2) << 16) Or (target.Bounds.Left + 2)
-            DialogDriver.SendMessageTo(tree, &H201, at, 1)
-            DialogDriver.SendMessageTo(tree, &H202, at)
             Pump()
+            ' The pointer's own press and release, which the X server hands to the program.
+            Dim at As Drawing.Point = tree.PointToScreen(New Drawing.Point(target.Bounds.Left + 2, target.Bounds.Top + 2))
+            Dim display As IntPtr = XOpenDisplay(IntPtr.Zero)
+            XTestFakeMotionEvent(display, -1, at.X, at.Y, 0)
+            XTestFakeButtonEvent(display, 1, True, 0)
+            XTestFakeButtonEvent(display, 1, False, 0)
+            XTestFakeMotionEvent(display, -1, 0, 0, 0)
+            XCloseDisplay(display)
+            For i As Integer = 1 To 5
+                Pump()
+            Next
 
             Assert.Equal(Path.Combine(moduleDir, target.Text & ".htm"), opened)
+            Assert.Equal(1, opens)
             Assert.Empty(m_Unexpected)
         Finally
             For Each f As String In added
