@@ -407,7 +407,7 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' The path of the open file is passed only when one is loaded. On OK, that same path is
-    ''' reopened so the imported data is shown.
+    ''' reopened so the imported data is shown, again only when one is loaded.
     ''' </summary>
     Private Sub MainSpreadsheetxlsAdminToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MainSpreadsheetxlsAdminToolStripMenuItem.Click
         Dim ImportXLSToMDB As frmImportXLSToMDB
@@ -416,7 +416,7 @@ Partial Public Class frmMain
         If m_IMDFileInst Is Nothing = False Then
             ImportXLSToMDB.IMDFilePath = m_IMDFileInst.IMDFilePath
         End If
-        If ImportXLSToMDB.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+        If ImportXLSToMDB.ShowDialog() = System.Windows.Forms.DialogResult.OK And m_IMDFileInst Is Nothing = False Then
             Me.MDIParentForm.OpenSavedAsTemplateFile(m_IMDFileInst.IMDFilePath)
         End If
         ImportXLSToMDB.Dispose()
