@@ -134,12 +134,6 @@ Partial Public Class frmMain
             m_IMDFileInst.TreeViewInst.SaveTreeViewWindowWidth(m_IMDFileInst.DatabaseInst)
             SaveAsTempInst = New frmSaveAsTempl()
             If SaveAsTempInst.ShowDialog() = DialogResult.OK Then
-                ' TempCreated is set before the copies run. Finally therefore tries to open the
-                ' template path whenever the dialog returned OK.
-                TempCreated = True
-                ' Clearing the tag takes the panel out of the Save handler's "Report" and
-                ' "RTemplate" branches, so later Save clicks fall through to the node-based save.
-                If Not ChildControl Is Nothing Then ChildControl.Tag = ""
                 ' For a template named "Audit", the file is first copied to the user's Temp folder
                 ' as "Audit" followed by ProdFileExt, overwriting any earlier copy.
                 System.IO.File.Copy(m_IMDFileInst.IMDFilePath, My.Computer.FileSystem.SpecialDirectories.Temp + "\" & SaveAsTempInst.TemplateName & ProdFileExt, True)
@@ -150,6 +144,12 @@ Partial Public Class frmMain
                 If System.IO.File.Exists(My.Computer.FileSystem.SpecialDirectories.Temp & "\" & SaveAsTempInst.TemplateName & ProdFileExt) Then
                     Kill(My.Computer.FileSystem.SpecialDirectories.Temp & "\" & SaveAsTempInst.TemplateName & ProdFileExt)
                 End If
+                ' TempCreated is set once the template copy is stored, so Finally opens it only
+                ' then; a failed copy leaves the open plan as it is.
+                TempCreated = True
+                ' Clearing the tag takes the panel out of the Save handler's "Report" and
+                ' "RTemplate" branches, so later Save clicks fall through to the node-based save.
+                If Not ChildControl Is Nothing Then ChildControl.Tag = ""
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error in SaveAsTemplateAdminToolStripMenuItem_Click", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)

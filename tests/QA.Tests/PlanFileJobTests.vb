@@ -353,13 +353,26 @@ Public Class PlanFileJobTests
         Assert.Equal({copy, plan}, RecentFiles())
     End Sub
 
+    Private m_After As DialogDriver
+
+    ''' <summary>A step that notes the box's caption and closes it, then notes and closes any box after it.</summary>
+    Private Function NotedWithEachBoxAfterIt(shown As List(Of String)) As Action(Of Form)
+        Dim note As Action(Of Form) = Sub(box)
+                                          If box Is m_Parent Then Return
+                                          shown.Add(box.Text)
+                                          box.Close()
+                                      End Sub
+        Return Sub(f)
+                   note(f)
+                   m_After = New DialogDriver(Enumerable.Repeat(note, 20).ToArray())
+               End Sub
+    End Function
+
     <Fact>
     Public Sub SaveAsOntoAFileInUseSaysSoAndGoesOnInThePlan()
         Dim plan As String = OpenedPlan("Plan.qaf")
         Dim target As String = Path.Combine(m_Folder, "In Use.qaf")
-        Dim shown As String = Nothing
-        Dim later As New List(Of String)
-        Dim guard As DialogDriver = Nothing
+        Dim shown As New List(Of String)
 
         Using inUse As New FileStream(target, FileMode.Create, FileAccess.ReadWrite, FileShare.None)
             ' Save is clicked once the step has returned, as the file dialog asks about the file that is there.
@@ -370,17 +383,11 @@ Public Class PlanFileJobTests
                              f.BeginInvoke(New MethodInvoker(AddressOf save.PerformClick))
                          End Sub,
                          Sub(f) DialogDriver.AllControls(f).OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick(),
-                         Sub(f)
-                             shown = f.Text
-                             f.Close()
-                             ' Any box after it is noted and closed.
-                             guard = New DialogDriver(Enumerable.Repeat(Of Action(Of Form))(Sub(box) If box IsNot m_Parent Then later.Add(box.Text) : box.Close(), 20).ToArray())
-                         End Sub)
+                         NotedWithEachBoxAfterIt(shown))
         End Using
-        guard.Dispose()
+        m_After.Dispose()
 
-        Assert.Equal("Error in SaveAsToolStripMenuItem_Click", shown)
-        Assert.Empty(later)
+        Assert.Equal({"Error in SaveAsToolStripMenuItem_Click"}, shown)
         Assert.Equal(plan, Child(Of frmEasyInterface)().IMDFileInst.IMDFilePath)
         Assert.Equal({plan}, RecentFiles())
     End Sub
@@ -420,6 +427,29 @@ Public Class PlanFileJobTests
 
         Assert.Contains("Founded in 1990.", Answer(template, 3))
         Assert.Equal(template, Child(Of frmEasyInterface)().IMDFileInst.IMDFilePath.Replace("\"c, "/"c))
+    End Sub
+
+    <Fact>
+    Public Sub SaveAsTemplateOntoATemplateInUseSaysSoAndGoesOnInThePlan()
+        Dim template As String = Path.Combine(Application.StartupPath, "IMD Template", "Audit Plan.qaf")
+        m_Placed.Add(template)
+        Dim plan As String = OpenedPlan("Plan.qaf")
+        m_Parent.AssumptionToolStripButton.PerformClick()
+        Dim main As frmMain = Child(Of frmMain)()
+        Dim shown As New List(Of String)
+
+        Using inUse As New FileStream(template, FileMode.Create, FileAccess.ReadWrite, FileShare.None)
+            RunAnswering(AddressOf main.SaveAsTemplateAdminToolStripMenuItem.PerformClick,
+                         Sub(f)
+                             DialogDriver.Find(Of TextBox)(f, "TemplateNameTextBox").Text = "Audit Plan"
+                             DialogDriver.Click("btnOK")(f)
+                         End Sub,
+                         NotedWithEachBoxAfterIt(shown))
+        End Using
+        m_After.Dispose()
+
+        Assert.Equal({"Error in SaveAsTemplateAdminToolStripMenuItem_Click"}, shown)
+        Assert.Equal(plan, Child(Of frmEasyInterface)().IMDFileInst.IMDFilePath)
     End Sub
 
     <Fact>
