@@ -353,6 +353,45 @@ Public Class PlanFileJobTests
         Assert.Equal({copy, plan}, RecentFiles())
     End Sub
 
+    Private m_After As DialogDriver
+
+    ''' <summary>A step that notes the box's caption and closes it, then notes and closes any box after it.</summary>
+    Private Function NotedWithEachBoxAfterIt(shown As List(Of String)) As Action(Of Form)
+        Dim note As Action(Of Form) = Sub(box)
+                                          If box Is m_Parent Then Return
+                                          shown.Add(box.Text)
+                                          box.Close()
+                                      End Sub
+        Return Sub(f)
+                   note(f)
+                   m_After = New DialogDriver(Enumerable.Repeat(note, 20).ToArray())
+               End Sub
+    End Function
+
+    <Fact>
+    Public Sub SaveAsOntoAFileInUseSaysSoAndGoesOnInThePlan()
+        Dim plan As String = OpenedPlan("Plan.qaf")
+        Dim target As String = Path.Combine(m_Folder, "In Use.qaf")
+        Dim shown As New List(Of String)
+
+        Using inUse As New FileStream(target, FileMode.Create, FileAccess.ReadWrite, FileShare.None)
+            ' Save is clicked once the step has returned, as the file dialog asks about the file that is there.
+            RunAnswering(AddressOf m_Parent.SaveAsToolStripMenuItem.PerformClick,
+                         Sub(f)
+                             DialogDriver.AllControls(f).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = target
+                             Dim save As Button = DialogDriver.AllControls(f).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Save")
+                             f.BeginInvoke(New MethodInvoker(AddressOf save.PerformClick))
+                         End Sub,
+                         Sub(f) DialogDriver.AllControls(f).OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick(),
+                         NotedWithEachBoxAfterIt(shown))
+        End Using
+        m_After.Dispose()
+
+        Assert.Equal({"Error in SaveAsToolStripMenuItem_Click"}, shown)
+        Assert.Equal(plan, Child(Of frmEasyInterface)().IMDFileInst.IMDFilePath)
+        Assert.Equal({plan}, RecentFiles())
+    End Sub
+
     <Fact>
     Public Sub CheckForUpdatesWithNoServerSaysThereAreNone()
         OpenedPlan("Plan.qaf")
@@ -388,6 +427,29 @@ Public Class PlanFileJobTests
 
         Assert.Contains("Founded in 1990.", Answer(template, 3))
         Assert.Equal(template, Child(Of frmEasyInterface)().IMDFileInst.IMDFilePath.Replace("\"c, "/"c))
+    End Sub
+
+    <Fact>
+    Public Sub SaveAsTemplateOntoATemplateInUseSaysSoAndGoesOnInThePlan()
+        Dim template As String = Path.Combine(Application.StartupPath, "IMD Template", "Audit Plan.qaf")
+        m_Placed.Add(template)
+        Dim plan As String = OpenedPlan("Plan.qaf")
+        m_Parent.AssumptionToolStripButton.PerformClick()
+        Dim main As frmMain = Child(Of frmMain)()
+        Dim shown As New List(Of String)
+
+        Using inUse As New FileStream(template, FileMode.Create, FileAccess.ReadWrite, FileShare.None)
+            RunAnswering(AddressOf main.SaveAsTemplateAdminToolStripMenuItem.PerformClick,
+                         Sub(f)
+                             DialogDriver.Find(Of TextBox)(f, "TemplateNameTextBox").Text = "Audit Plan"
+                             DialogDriver.Click("btnOK")(f)
+                         End Sub,
+                         NotedWithEachBoxAfterIt(shown))
+        End Using
+        m_After.Dispose()
+
+        Assert.Equal({"Error in SaveAsTemplateAdminToolStripMenuItem_Click"}, shown)
+        Assert.Equal(plan, Child(Of frmEasyInterface)().IMDFileInst.IMDFilePath)
     End Sub
 
     <Fact>
