@@ -375,14 +375,10 @@ Public Class PlanFileJobTests
         Dim shown As New List(Of String)
 
         Using inUse As New FileStream(target, FileMode.Create, FileAccess.ReadWrite, FileShare.None)
-            ' Save is clicked once the step has returned, as the file dialog asks about the file that is there.
+            ' The file is chosen once the step has returned, as the file dialog asks about the file that is there.
             RunAnswering(AddressOf m_Parent.SaveAsToolStripMenuItem.PerformClick,
-                         Sub(f)
-                             DialogDriver.AllControls(f).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = target
-                             Dim save As Button = DialogDriver.AllControls(f).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Save")
-                             f.BeginInvoke(New MethodInvoker(AddressOf save.PerformClick))
-                         End Sub,
-                         Sub(f) DialogDriver.AllControls(f).OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick(),
+                         Sub(f) f.BeginInvoke(New MethodInvoker(Sub() DialogDriver.ChooseFile(target)(f))),
+                         ButtonCalled("OK"),
                          NotedWithEachBoxAfterIt(shown))
         End Using
         m_After.Dispose()
